@@ -1,0 +1,75 @@
+Partial Class Optimization
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Domestic As System.Windows.Forms.DataGridViewComboBoxColumn
+    Friend WithEvents FX As System.Windows.Forms.DataGridViewComboBoxColumn
+    Friend WithEvents cb_Crncy As System.Windows.Forms.ComboBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents OpenFileCldb As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents TreeRisk As System.Windows.Forms.TreeView
+    Friend WithEvents OpenFileClrp As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents LblP1 As System.Windows.Forms.Label
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents PortVAR As System.Windows.Forms.TextBox
+    Friend WithEvents CbFreq As System.Windows.Forms.ComboBox
+    Friend WithEvents CbConfidence As System.Windows.Forms.ComboBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents LblP7 As System.Windows.Forms.Label
+    Friend WithEvents LblP6 As System.Windows.Forms.Label
+    Friend WithEvents LblP5 As System.Windows.Forms.Label
+    Friend WithEvents LblP4 As System.Windows.Forms.Label
+    Friend WithEvents LblP3 As System.Windows.Forms.Label
+    Friend WithEvents LblP2 As System.Windows.Forms.Label
+    Friend WithEvents ImgRisk7 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgRisk6 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgRisk5 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgRisk4 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgRisk3 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgRisk2 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgRisk1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents ImgP1R1 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP1R3 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP1R2 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP7R3 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP7R2 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP7R1 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP6R3 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP6R2 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP6R1 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP5R3 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP5R2 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP5R1 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP4R3 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP4R2 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP4R1 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP3R3 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP3R2 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP3R1 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP2R3 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP2R2 As System.Windows.Forms.PictureBox
+    Friend WithEvents ImgP2R1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Lev12 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents SFperiodLen As System.Windows.Forms.ComboBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents ShortfallProb As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents MinRet As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents SFperiodNum As System.Windows.Forms.TextBox
+    Friend WithEvents SFexpRet As System.Windows.Forms.TextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents RemoveFromAvg As System.Windows.Forms.Button
+    Friend WithEvents AddToAvg As System.Windows.Forms.Button
+    Friend WithEvents GridAverage As System.Windows.Forms.DataGridView
+    Friend WithEvents AutoStep As System.Windows.Forms.CheckBox
+    Friend WithEvents LblTtlSim As System.Windows.Forms.Label
+    Friend WithEvents btnPrintReport As System.Windows.Forms.Button
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents lblStatus As System.Windows.Forms.Label
+
+
+    Friend WithEvents BG_Frontiera As System.ComponentModel.BackgroundWorker
+End Class

@@ -1,0 +1,4 @@
+Partial Class PortfolioBuilder
+    Inherits System.Windows.Forms.Form
+
+End Class

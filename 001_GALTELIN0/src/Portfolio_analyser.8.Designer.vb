@@ -1,0 +1,61 @@
+Partial Class Portfolio_analyser
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Private WithEvents PtfCompo As EvteRio.Windows.iGridLib.iGrid
+    Friend WithEvents lblStockName As System.Windows.Forms.TextBox
+    Friend WithEvents lblStockCrncy As System.Windows.Forms.TextBox
+    Friend WithEvents lblLastPrice As System.Windows.Forms.TextBox
+    Friend WithEvents lblCrossRate As System.Windows.Forms.TextBox
+    Public WithEvents AVsymbol As System.Windows.Forms.TextBox
+    Friend WithEvents BtnSearch As System.Windows.Forms.Button
+    Friend WithEvents BtnSubmitEtp As System.Windows.Forms.Button
+    Friend WithEvents btnSubmitFund As System.Windows.Forms.Button
+    Friend WithEvents IGrid1DefaultCellStyle2 As EvteRio.Windows.iGridLib.iGCellStyle
+    Friend WithEvents IGrid1DefaultColHdrStyle2 As EvteRio.Windows.iGridLib.iGColHdrStyle
+    Friend WithEvents iGholdings As EvteRio.Windows.iGridLib.iGrid
+    Friend WithEvents lblFndAmount As System.Windows.Forms.Label
+    Friend WithEvents DesFndAmt As System.Windows.Forms.Label
+    Friend WithEvents lblFndFx As System.Windows.Forms.Label
+    Friend WithEvents Label81 As System.Windows.Forms.Label
+    Friend WithEvents btnOpenFundAnalyzer As System.Windows.Forms.Button
+    Friend WithEvents TabControl2 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage6 As System.Windows.Forms.TabPage
+    Friend WithEvents txtNavDate As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents TabPage14 As System.Windows.Forms.TabPage
+    Friend WithEvents GrigliaBenchmark As EvteRio.Windows.iGridLib.iGrid
+    Friend WithEvents IGrid1DefaultCellStyle6 As EvteRio.Windows.iGridLib.iGCellStyle
+    Friend WithEvents IGrid1DefaultColHdrStyle6 As EvteRio.Windows.iGridLib.iGColHdrStyle
+    Friend WithEvents btnAutoFndBench As System.Windows.Forms.Button
+    Friend WithEvents btnAddMarket As System.Windows.Forms.Button
+    Friend WithEvents BgWorker As System.ComponentModel.BackgroundWorker
+    Friend WithEvents btnSaveFndBench As System.Windows.Forms.Button
+    Friend WithEvents btnShowHist As System.Windows.Forms.Button
+    Friend WithEvents Column17 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column18 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column19 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents AV_panel As System.Windows.Forms.Panel
+    Friend WithEvents Resize1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents txtKeyword As System.Windows.Forms.TextBox
+    Friend WithEvents AV_title As System.Windows.Forms.Label
+    Friend WithEvents gridResults As EvteRio.Windows.iGridLib.iGrid
+    Friend WithEvents IGrid1DefaultCellStyle8 As EvteRio.Windows.iGridLib.iGCellStyle
+    Friend WithEvents IGrid1DefaultColHdrStyle8 As EvteRio.Windows.iGridLib.iGColHdrStyle
+    Friend WithEvents FrameRicerca As System.Windows.Forms.GroupBox
+    Friend WithEvents AV_panel_IT As System.Windows.Forms.Panel
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents txtKeywordBorsaItaliana As System.Windows.Forms.TextBox
+    Friend WithEvents AV_title_ITA As System.Windows.Forms.Label
+    Friend WithEvents Resize2 As System.Windows.Forms.PictureBox
+    Friend WithEvents btnBorsaItaliana As System.Windows.Forms.Button
+    Friend WithEvents iGridBorsaItaliana As EvteRio.Windows.iGridLib.iGrid
+    Friend WithEvents IGrid1DefaultCellStyle7 As EvteRio.Windows.iGridLib.iGCellStyle
+    Friend WithEvents IGrid1DefaultColHdrStyle7 As EvteRio.Windows.iGridLib.iGColHdrStyle
+    Friend WithEvents IGrid1RowTextColCellStyle As EvteRio.Windows.iGridLib.iGCellStyle
+
+    Friend WithEvents PanelCompanyProfile As System.Windows.Forms.Panel
+    Friend WithEvents btnCompanyProfile As System.Windows.Forms.Button
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,57 @@
+Partial Class Questionnaire
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Q12 As System.Windows.Forms.TextBox
+    Friend WithEvents A12_7 As System.Windows.Forms.RadioButton
+    Friend WithEvents A12_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents A12_6 As System.Windows.Forms.RadioButton
+    Friend WithEvents A12_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents A12_5 As System.Windows.Forms.RadioButton
+    Friend WithEvents A12_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents A12_4 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox12 As System.Windows.Forms.GroupBox
+    Friend WithEvents Q13 As System.Windows.Forms.TextBox
+    Friend WithEvents A13_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents A13_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents A13_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents Q14 As System.Windows.Forms.TextBox
+    Friend WithEvents A14_7 As System.Windows.Forms.RadioButton
+    Friend WithEvents A14_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents A14_6 As System.Windows.Forms.RadioButton
+    Friend WithEvents A14_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents A14_5 As System.Windows.Forms.RadioButton
+    Friend WithEvents A14_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents A14_4 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox14 As System.Windows.Forms.GroupBox
+    Friend WithEvents Q15 As System.Windows.Forms.TextBox
+    Friend WithEvents A15_7 As System.Windows.Forms.RadioButton
+    Friend WithEvents A15_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents A15_6 As System.Windows.Forms.RadioButton
+    Friend WithEvents A15_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents A15_5 As System.Windows.Forms.RadioButton
+    Friend WithEvents A15_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents A15_4 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox15 As System.Windows.Forms.GroupBox
+    Friend WithEvents Q16 As System.Windows.Forms.TextBox
+    Friend WithEvents A16_7 As System.Windows.Forms.RadioButton
+    Friend WithEvents A16_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents A16_6 As System.Windows.Forms.RadioButton
+    Friend WithEvents A16_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents A16_5 As System.Windows.Forms.RadioButton
+    Friend WithEvents A16_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents A16_4 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox16 As System.Windows.Forms.GroupBox
+    Friend WithEvents Q17 As System.Windows.Forms.TextBox
+    Friend WithEvents A17_7 As System.Windows.Forms.RadioButton
+    Friend WithEvents A17_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents A17_6 As System.Windows.Forms.RadioButton
+    Friend WithEvents A17_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents A17_5 As System.Windows.Forms.RadioButton
+    Friend WithEvents A17_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents A17_4 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox
+    Friend WithEvents Q18 As System.Windows.Forms.TextBox
+    Friend WithEvents A18_7 As System.Windows.Forms.RadioButton
+    Friend WithEvents A18_1 As System.Windows.Forms.RadioButton
+End Class

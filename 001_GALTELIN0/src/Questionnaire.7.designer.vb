@@ -1,0 +1,57 @@
+Partial Class Questionnaire
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents A18_6 As System.Windows.Forms.RadioButton
+    Friend WithEvents A18_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents A18_5 As System.Windows.Forms.RadioButton
+    Friend WithEvents A18_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents A18_4 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox18 As System.Windows.Forms.GroupBox
+    Friend WithEvents Q19 As System.Windows.Forms.TextBox
+    Friend WithEvents A19_7 As System.Windows.Forms.RadioButton
+    Friend WithEvents A19_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents A19_6 As System.Windows.Forms.RadioButton
+    Friend WithEvents A19_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents A19_5 As System.Windows.Forms.RadioButton
+    Friend WithEvents A19_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents A19_4 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox19 As System.Windows.Forms.GroupBox
+    Friend WithEvents Q20 As System.Windows.Forms.TextBox
+    Friend WithEvents A20_7 As System.Windows.Forms.RadioButton
+    Friend WithEvents A20_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents A20_6 As System.Windows.Forms.RadioButton
+    Friend WithEvents A20_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents A20_5 As System.Windows.Forms.RadioButton
+    Friend WithEvents A20_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents A20_4 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox20 As System.Windows.Forms.GroupBox
+    Friend WithEvents Q21 As System.Windows.Forms.TextBox
+    Friend WithEvents A21_7 As System.Windows.Forms.RadioButton
+    Friend WithEvents A21_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents A21_6 As System.Windows.Forms.RadioButton
+    Friend WithEvents A21_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents A21_5 As System.Windows.Forms.RadioButton
+    Friend WithEvents A21_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents A21_4 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox21 As System.Windows.Forms.GroupBox
+    Friend WithEvents Q22 As System.Windows.Forms.TextBox
+    Friend WithEvents A22_7 As System.Windows.Forms.RadioButton
+    Friend WithEvents A22_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents A22_6 As System.Windows.Forms.RadioButton
+    Friend WithEvents A22_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents A22_5 As System.Windows.Forms.RadioButton
+    Friend WithEvents A22_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents A22_4 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox23 As System.Windows.Forms.GroupBox
+    Friend WithEvents Q24 As System.Windows.Forms.TextBox
+    Friend WithEvents A24_7 As System.Windows.Forms.RadioButton
+    Friend WithEvents A24_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents A24_6 As System.Windows.Forms.RadioButton
+    Friend WithEvents A24_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents A24_5 As System.Windows.Forms.RadioButton
+    Friend WithEvents A24_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents A24_4 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox22 As System.Windows.Forms.GroupBox
+    Friend WithEvents Q23 As System.Windows.Forms.TextBox
+    Friend WithEvents A23_3 As System.Windows.Forms.RadioButton
+End Class

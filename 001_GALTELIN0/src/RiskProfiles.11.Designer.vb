@@ -1,0 +1,4 @@
+Partial Class RiskProfiles
+    Inherits System.Windows.Forms.Form
+
+End Class
