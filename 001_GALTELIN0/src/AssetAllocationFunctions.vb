@@ -66,7 +66,7 @@ Module AssetAllocationFunctions
             DurrentData.AA_name = AllocationToSave(g).AA_name
             ' Every row of one save gets today's date, without zero padding: month 3, day 5 gives
             ' "-3-5", not "-03-05". DateFromString reads this form back.
-            DurrentData.AA_date = Year(Today).ToString & "-" & Month(Today).ToString & "-" & Day(Today).ToString
+            DurrentData.AA_date = Year(Today).ToString & "-" & Month(Today).ToString & "-" & DateAndTime.Day(Today).ToString
             DurrentData.AssetClass = AllocationToSave(g).AssetClass
             DurrentData.Curncy = AllocationToSave(g).Curncy
             DurrentData.ExpRet12m = AllocationToSave(g).ExpRet12m

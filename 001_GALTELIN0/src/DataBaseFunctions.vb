@@ -2120,7 +2120,7 @@ Module DataBaseFunctions
         Dim StrQuestData() As String
 
         UserSettings = GetSavedUserSettings()
-        Path = UserSettings.CldbPath & "\" & "SavedCrp.rpqs"
+        Path = UserSettings.DfltFolder & "\" & "SavedCrp.rpqs"
 
         If Not FileIO.FileSystem.FileExists(Path) Then Exit Function
 
@@ -2392,7 +2392,7 @@ Module DataBaseFunctions
 
         Db = GetSavedUserSettings()
 
-        DbpathFile = Db.FxdbPath & "\" & Db.FxdbFile
+        DbpathFile = Db.FxdbPath & "\" & Db.FxdbFile & "x"
 
         If Not FileIO.FileSystem.FileExists(DbpathFile) Then
             MsgBox("Impossibile trovare il file " & Db.FxdbFile, vbCritical, "FILE NON TROVATO")

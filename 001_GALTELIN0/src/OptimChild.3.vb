@@ -51,7 +51,6 @@ Partial Public Class OptimChild
     Dim ProfileOkImg As Bitmap = My.Resources.si16
     Dim IsSuitable As Bitmap = My.Resources.bulk_test_24
     Dim NotSuitable As Bitmap = My.Resources.no241
-    Dim docToPrint As New System.Drawing.Printing.PrintDocument()
 
     Private Sub OptimChild_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 

@@ -17,7 +17,7 @@ Partial Public Class OptimChild
 
 #Region " Print "
 
-    Private WithEvents docToPrint As PrintDocument
+    Private WithEvents docToPrint As New PrintDocument
     Private Sub btnPrintReport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrintReport.Click
         ' Reruns the suitability check before the dialog opens, so the check is refreshed even if
         ' printing is then cancelled.

@@ -11,6 +11,17 @@ Partial Public Class Optimization
         Me.Invoke(New MethodInvoker(AddressOf UpdateGridBG))
     End Sub
 
+    ''' <summary>
+    ''' Shows on TxtSimulazioni how many simulations the running frontier has completed.
+    ''' </summary>
+    Private Sub UpdateStatusStrip(ByVal StepCounter As Double)
+        TxtSimulazioni.Text = FormatNumber(StepCounter, 0, , , TriState.True)
+    End Sub
+
+    Private Sub UpdateGridBG()
+        GridPortfolios.Refresh()
+    End Sub
+
     Private Sub BG_Frontiera_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BG_Frontiera.RunWorkerCompleted
         btnBG.Text = "START"
         If e.Cancelled Then

@@ -571,9 +571,9 @@ Partial Public Class PortfolioBuilder
             singOutput.ClientRiskProfile = CliPtf.ClientRiskProfile
             ' Year, month and day are not zero-padded, so single-digit months and days are written
             ' with one digit. CreationDate and LastChange both get today.
-            singOutput.CreationDate = Year(Today).ToString() & "-" & Month(Today).ToString() & "-" & Day(Today).ToString()
+            singOutput.CreationDate = Year(Today).ToString() & "-" & Month(Today).ToString() & "-" & DateAndTime.Day(Today).ToString()
             singOutput.FxCrossRate = CDbl(singHolding.FxCrossRate.ToString())
-            singOutput.LastChange = Year(Today).ToString() & "-" & Month(Today).ToString() & "-" & Day(Today).ToString()
+            singOutput.LastChange = Year(Today).ToString() & "-" & Month(Today).ToString() & "-" & DateAndTime.Day(Today).ToString()
             singOutput.LastPrice = CDbl(singHolding.LastPrice.ToString())
             singOutput.LastPriceAdj = CDbl(singHolding.LastPriceAdj.ToString())
             singOutput.PtfCrncy = CliPtf.PtfCrncy.ToString()

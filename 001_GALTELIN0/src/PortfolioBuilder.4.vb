@@ -53,7 +53,7 @@ Partial Public Class PortfolioBuilder
         tmpHolding.RefMktAdjExposure = tmpHolding.Qty * tmpHolding.LastPriceAdj * tmpHolding.Beta
 
         ' Set a Unique ID for this portfolio holding
-        tmpHolding.HoldingID = Year(Now).ToString & Month(Now).ToString & Day(Now).ToString & Hour(Now).ToString & Minute(Now).ToString & Second(Now).ToString
+        tmpHolding.HoldingID = Year(Now).ToString & Month(Now).ToString & DateAndTime.Day(Now).ToString & Hour(Now).ToString & Minute(Now).ToString & Second(Now).ToString
 
         ' Add This asset to portfolio grid
         AddFundEtp(tmpHolding)

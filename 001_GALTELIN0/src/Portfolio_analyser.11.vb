@@ -148,7 +148,7 @@ Partial Public Class Portfolio_analyser
         ' Bond prices are per 100 of par, hence the division. For example, notional 10,000 at 98.5
         ' with cross rate 1 and beta 0.8 gives 10000 * 98.5 * 0.8 / 100 = 7,880.
         MyHolding.RefMktAdjExposure = MyHolding.Qty * MyHolding.LastPriceAdj * MyHolding.Beta / 100
-        MyHolding.HoldingID = Year(Now).ToString & Month(Now).ToString & Day(Now).ToString & Hour(Now).ToString &
+        MyHolding.HoldingID = Year(Now).ToString & Month(Now).ToString & DateAndTime.Day(Now).ToString & Hour(Now).ToString &
             Minute(Now).ToString & Second(Now).ToString
         AddStockEtp(MyHolding)
         txtNotional.Text = ""

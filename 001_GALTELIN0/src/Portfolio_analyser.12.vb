@@ -9,7 +9,6 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Partial Public Class Portfolio_analyser
     Inherits System.Windows.Forms.Form
 
-    Private Property GridAA As EvteRio.Windows.iGridLib.iGrid
 
 
     Private Sub BoxNew_CheckedChanged(sender As Object, e As EventArgs) Handles BoxNew.CheckedChanged
@@ -171,9 +170,9 @@ error1:
                 NewPtfLine.ClientRiskProfile = NewPtf.ClientRiskProfile
                 ' Dates are written as year-month-day without zero padding, so single-digit months
                 ' and days produce one digit.
-                NewPtfLine.CreationDate = Year(CurrentHolding.CreationDate).ToString & "-" & Month(CurrentHolding.CreationDate).ToString & "-" & Day(CurrentHolding.CreationDate).ToString
+                NewPtfLine.CreationDate = Year(CurrentHolding.CreationDate).ToString & "-" & Month(CurrentHolding.CreationDate).ToString & "-" & DateAndTime.Day(CurrentHolding.CreationDate).ToString
                 NewPtfLine.FxCrossRate = CDbl(CurrentHolding.FxCrossRate.ToString)
-                NewPtfLine.LastChange = Year(Today()).ToString & "-" & Month(Today()).ToString & "-" & Day(Today()).ToString
+                NewPtfLine.LastChange = Year(Today()).ToString & "-" & Month(Today()).ToString & "-" & DateAndTime.Day(Today()).ToString
                 NewPtfLine.LastPrice = CDbl(CurrentHolding.LastPrice.ToString)
                 NewPtfLine.LastPriceAdj = CDbl(CurrentHolding.LastPriceAdj.ToString)
                 NewPtfLine.PtfCrncy = NewPtf.PtfCrncy.ToString
@@ -208,7 +207,7 @@ nextHolding:   'alternativa a define subprocedures
         If IsNewPtf = False Then
             Dim PtfNameToSet As String = ComboPtf.Text
             Dim SelectedPtf As SavedPortfolio = GetPortfolioRevisions(PtfNameToSet, CurrentSettings.CptfPath, CurrentSettings.CptfFile)
-            Dim NewPtfLastChange As String = Year(SelectedPtf.FirstDate).ToString & "-" & Month(SelectedPtf.FirstDate).ToString & "-" & Day(SelectedPtf.FirstDate).ToString
+            Dim NewPtfLastChange As String = Year(SelectedPtf.FirstDate).ToString & "-" & Month(SelectedPtf.FirstDate).ToString & "-" & DateAndTime.Day(SelectedPtf.FirstDate).ToString
 
             Dim AlreadySavedPtf As ClientPortfolio
             ' A missing client code is stored as an empty string, so the ToString call below and
@@ -260,9 +259,9 @@ nextLine:
                 NewPtfLine.Beta = CDbl(CurrentHolding.Beta.ToString)
                 NewPtfLine.ClientCode = AlreadySavedPtf.ClientCode.ToString
                 NewPtfLine.ClientRiskProfile = AlreadySavedPtf.ClientRiskProfile
-                NewPtfLine.CreationDate = Year(CurrentHolding.CreationDate).ToString & "-" & Month(CurrentHolding.CreationDate).ToString & "-" & Day(CurrentHolding.CreationDate).ToString
+                NewPtfLine.CreationDate = Year(CurrentHolding.CreationDate).ToString & "-" & Month(CurrentHolding.CreationDate).ToString & "-" & DateAndTime.Day(CurrentHolding.CreationDate).ToString
                 NewPtfLine.FxCrossRate = CDbl(CurrentHolding.FxCrossRate.ToString)
-                NewPtfLine.LastChange = Year(Today()).ToString & "-" & Month(Today()).ToString & "-" & Day(Today()).ToString
+                NewPtfLine.LastChange = Year(Today()).ToString & "-" & Month(Today()).ToString & "-" & DateAndTime.Day(Today()).ToString
                 NewPtfLine.LastPrice = CDbl(CurrentHolding.LastPrice.ToString)
                 NewPtfLine.LastPriceAdj = CDbl(CurrentHolding.LastPriceAdj.ToString)
                 NewPtfLine.PtfCrncy = AlreadySavedPtf.PtfCrncy.ToString

@@ -336,7 +336,7 @@ Partial Public Class Portfolio_analyser
             End If
         End If
 
-        Dim PtfRetVol As PortfolioRetVol
+        Dim PtfRetVol As MarkowOpt
 
         PtfRetVol = GetPortfolioRetVol(ClientPtf, GetSelectedRefReturn())
 

@@ -14,6 +14,7 @@ Partial Public Class Portfolio_analyser
     ''' results.
     ''' </summary>
     Private Function SmartAssetAdvise(ByVal FixedMkts() As String) As PublicStructures.AlternativeMkt()
+        Dim altMkt() As PublicStructures.AlternativeMkt
         '********************************************************************************************
         ' Verifiche di ingresso
         ' a. Se non ci sono mercati prefissati restituisco un errore
@@ -46,9 +47,9 @@ Partial Public Class Portfolio_analyser
             ' On this error the function still returns an array, not Nothing. It holds one row
             ' whose AltMktName is the marker "less than 1" and whose other fields keep their
             ' defaults. Callers must check that name before treating the row as a candidate.
-            SmartAssetAdvise = New PublicStructures.AlternativeMkt(0) {}
-            SmartAssetAdvise(0).AltMktName = "less than 1"
-            Exit Function
+            altMkt = New PublicStructures.AlternativeMkt(0) {}
+            altMkt(0).AltMktName = "less than 1"
+            Return altMkt
         End If
 
         '----------------------------------------------------------------
@@ -59,9 +60,9 @@ Partial Public Class Portfolio_analyser
             w = MsgBox(LastError, vbInformation, "")
             ' This is the same one-row return, with the marker "more than 11" in AltMktName and
             ' every other field left at its default.
-            SmartAssetAdvise = New PublicStructures.AlternativeMkt(0) {}
-            SmartAssetAdvise(0).AltMktName = "more than 11"
-            Exit Function
+            altMkt = New PublicStructures.AlternativeMkt(0) {}
+            altMkt(0).AltMktName = "more than 11"
+            Return altMkt
         End If
         '********************************************************************************************
         '********************************************************************************************
@@ -80,33 +81,33 @@ Partial Public Class Portfolio_analyser
                 ' chosen markets never gets a row. Nothing drops the other chosen markets: if
                 ' FixedMkts(1) is a partner of FixedMkts(0), it becomes a row like any other
                 ' partner.
-                SmartAssetAdvise = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {} ' Preparo la risposta
+                altMkt = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {} ' Preparo la risposta
                 For k = 0 To Rho12.GetUpperBound(0)
                     ' The sum starts from this single correlation with FixedMkts(0). Each later
                     ' merge pass adds to it.
-                    SmartAssetAdvise(k).SumOfRhos = Rho12(k).Rho
+                    altMkt(k).SumOfRhos = Rho12(k).Rho
                     ' A pair may hold the chosen market in either Mkt1 or Mkt2. The candidate is
                     ' whichever side differs from FixedMkts(0).
                     If Rho12(k).Mkt1 <> FixedMkts(0) Then
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt1
+                        altMkt(k).AltMktCode = Rho12(k).Mkt1
                     Else
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt2
+                        altMkt(k).AltMktCode = Rho12(k).Mkt2
                     End If
                     ' RefMktCode starts as the first chosen market's code. Each later pass appends
                     ' "-" and its own code only when it matches this row, so the string lists
                     ' exactly the chosen markets that contributed to SumOfRhos, in FixedMkts
                     ' order.
-                    SmartAssetAdvise(k).RefMktCode = FixedMkts(0)
+                    altMkt(k).RefMktCode = FixedMkts(0)
                     ' AltMktName must be set before the next two lines, because currency and area
                     ' are looked up by name. Asset class, by contrast, is looked up by code.
-                    SmartAssetAdvise(k).AltMktName = GetMktName(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).AltCrncy = GetMktCrncy(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltGeoArea = GetMktArea(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltAssetClass = GetMktClass(SmartAssetAdvise(k).AltMktCode)
+                    altMkt(k).AltMktName = GetMktName(altMkt(k).AltMktCode)
+                    altMkt(k).AltCrncy = GetMktCrncy(altMkt(k).AltMktName)
+                    altMkt(k).AltGeoArea = GetMktArea(altMkt(k).AltMktName)
+                    altMkt(k).AltAssetClass = GetMktClass(altMkt(k).AltMktCode)
                     ' ExpRet9m comes from GetMktExpRetVol for this market under the reference
                     ' return picked by GetSelectedRefReturn. ReturnBaseChanged then moves it from
                     ' the "9m" base to "12m". GetSelectedRefReturn is read again for every row.
-                    SmartAssetAdvise(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(SmartAssetAdvise(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
+                    altMkt(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(altMkt(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
                 Next
 
             ' Two chosen markets: Case 1's rows plus one merge pass that adds FixedMkts(1) using
@@ -116,20 +117,20 @@ Partial Public Class Portfolio_analyser
                 Rho12 = SortRhoAray(Rho12)
                 Rho21 = GetRhoPairsFullList(FixedMkts(1))
                 Rho21 = SortRhoAray(Rho21)
-                SmartAssetAdvise = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {} ' Preparo la risposta
+                altMkt = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {} ' Preparo la risposta
                 For k = 0 To Rho12.GetUpperBound(0)
-                    SmartAssetAdvise(k).SumOfRhos = Rho12(k).Rho
+                    altMkt(k).SumOfRhos = Rho12(k).Rho
                     If Rho12(k).Mkt1 <> FixedMkts(0) Then
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt1
+                        altMkt(k).AltMktCode = Rho12(k).Mkt1
                     Else
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt2
+                        altMkt(k).AltMktCode = Rho12(k).Mkt2
                     End If
-                    SmartAssetAdvise(k).RefMktCode = FixedMkts(0)
-                    SmartAssetAdvise(k).AltMktName = GetMktName(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).AltCrncy = GetMktCrncy(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltGeoArea = GetMktArea(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltAssetClass = GetMktClass(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(SmartAssetAdvise(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
+                    altMkt(k).RefMktCode = FixedMkts(0)
+                    altMkt(k).AltMktName = GetMktName(altMkt(k).AltMktCode)
+                    altMkt(k).AltCrncy = GetMktCrncy(altMkt(k).AltMktName)
+                    altMkt(k).AltGeoArea = GetMktArea(altMkt(k).AltMktName)
+                    altMkt(k).AltAssetClass = GetMktClass(altMkt(k).AltMktCode)
+                    altMkt(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(altMkt(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
 
                 Next
                 ' Pairs are matched to rows by code, not by position. The order SortRhoAray gave
@@ -147,18 +148,18 @@ Partial Public Class Portfolio_analyser
                     ' correlation is added twice and FixedMkts(1) is appended twice. Each merge
                     ' pass compares every pair with every row, so the work for one chosen market
                     ' is the list length times the row count.
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
+                    For j = 0 To altMkt.GetUpperBound(0)
                         ' A partner of the current chosen market that has no row is skipped. A row
                         ' whose code is not in the current list keeps its sum unchanged, so sums
                         ' built from different numbers of terms are ranked side by side. Example:
                         ' with chosen A, B, C, market X pairs with A at 0.30, B at 0.10 and C at
                         ' -0.20, giving SumOfRhos 0.20 and RefMktCode "A-B-C". Market Y pairs only
                         ' with A at 0.40 and C at 0.10, giving 0.50 and "A-C".
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho21(k).Rho
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho21(k).Rho
                             ' The hyphen is added only together with a code, so RefMktCode never
                             ' starts or ends with "-".
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(1)
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(1)
                         End If
                     Next
                 Next
@@ -173,21 +174,21 @@ Partial Public Class Portfolio_analyser
                 Rho13 = GetRhoPairsFullList(FixedMkts(2))
                 Rho13 = SortRhoAray(Rho13)
 
-                SmartAssetAdvise = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
+                altMkt = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
 
                 For k = 0 To Rho12.GetUpperBound(0)
-                    SmartAssetAdvise(k).SumOfRhos = Rho12(k).Rho
+                    altMkt(k).SumOfRhos = Rho12(k).Rho
                     If Rho12(k).Mkt1 <> FixedMkts(0) Then
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt1
+                        altMkt(k).AltMktCode = Rho12(k).Mkt1
                     Else
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt2
+                        altMkt(k).AltMktCode = Rho12(k).Mkt2
                     End If
-                    SmartAssetAdvise(k).RefMktCode = FixedMkts(0)
-                    SmartAssetAdvise(k).AltMktName = GetMktName(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).AltCrncy = GetMktCrncy(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltGeoArea = GetMktArea(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltAssetClass = GetMktClass(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(SmartAssetAdvise(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
+                    altMkt(k).RefMktCode = FixedMkts(0)
+                    altMkt(k).AltMktName = GetMktName(altMkt(k).AltMktCode)
+                    altMkt(k).AltCrncy = GetMktCrncy(altMkt(k).AltMktName)
+                    altMkt(k).AltGeoArea = GetMktArea(altMkt(k).AltMktName)
+                    altMkt(k).AltAssetClass = GetMktClass(altMkt(k).AltMktCode)
+                    altMkt(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(altMkt(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
                 Next
                 ' StrMkt2 here plays the same part StrMkt1 plays in Case 2 and from Case 8 on. It
                 ' only holds the partner code of the current pair.
@@ -197,10 +198,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho21(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho21(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(1)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho21(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(1)
                         End If
                     Next
                 Next
@@ -210,10 +211,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho13(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho13(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(2)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho13(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(2)
                         End If
                     Next
                 Next
@@ -230,21 +231,21 @@ Partial Public Class Portfolio_analyser
                 Rho43 = GetRhoPairsFullList(FixedMkts(3))
                 Rho43 = SortRhoAray(Rho43)
 
-                SmartAssetAdvise = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
+                altMkt = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
 
                 For k = 0 To Rho12.GetUpperBound(0)
-                    SmartAssetAdvise(k).SumOfRhos = Rho12(k).Rho
+                    altMkt(k).SumOfRhos = Rho12(k).Rho
                     If Rho12(k).Mkt1 <> FixedMkts(0) Then
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt1
+                        altMkt(k).AltMktCode = Rho12(k).Mkt1
                     Else
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt2
+                        altMkt(k).AltMktCode = Rho12(k).Mkt2
                     End If
-                    SmartAssetAdvise(k).RefMktCode = FixedMkts(0)
-                    SmartAssetAdvise(k).AltMktName = GetMktName(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).AltCrncy = GetMktCrncy(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltGeoArea = GetMktArea(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltAssetClass = GetMktClass(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(SmartAssetAdvise(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
+                    altMkt(k).RefMktCode = FixedMkts(0)
+                    altMkt(k).AltMktName = GetMktName(altMkt(k).AltMktCode)
+                    altMkt(k).AltCrncy = GetMktCrncy(altMkt(k).AltMktName)
+                    altMkt(k).AltGeoArea = GetMktArea(altMkt(k).AltMktName)
+                    altMkt(k).AltAssetClass = GetMktClass(altMkt(k).AltMktCode)
+                    altMkt(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(altMkt(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
                 Next
                 For k = 0 To Rho21.GetUpperBound(0)
                     If Rho21(k).Mkt1 <> FixedMkts(1) Then
@@ -252,10 +253,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho21(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho21(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(1)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho21(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(1)
                         End If
                     Next
                 Next
@@ -265,10 +266,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho13(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho13(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(2)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho13(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(2)
                         End If
                     Next
                 Next
@@ -278,10 +279,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho43(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho43(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(3)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho43(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(3)
                         End If
                     Next
                 Next
@@ -300,21 +301,21 @@ Partial Public Class Portfolio_analyser
                 Rho51 = GetRhoPairsFullList(FixedMkts(4))
                 Rho51 = SortRhoAray(Rho51)
 
-                SmartAssetAdvise = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
+                altMkt = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
 
                 For k = 0 To Rho12.GetUpperBound(0)
-                    SmartAssetAdvise(k).SumOfRhos = Rho12(k).Rho
+                    altMkt(k).SumOfRhos = Rho12(k).Rho
                     If Rho12(k).Mkt1 <> FixedMkts(0) Then
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt1
+                        altMkt(k).AltMktCode = Rho12(k).Mkt1
                     Else
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt2
+                        altMkt(k).AltMktCode = Rho12(k).Mkt2
                     End If
-                    SmartAssetAdvise(k).RefMktCode = FixedMkts(0)
-                    SmartAssetAdvise(k).AltMktName = GetMktName(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).AltCrncy = GetMktCrncy(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltGeoArea = GetMktArea(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltAssetClass = GetMktClass(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(SmartAssetAdvise(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
+                    altMkt(k).RefMktCode = FixedMkts(0)
+                    altMkt(k).AltMktName = GetMktName(altMkt(k).AltMktCode)
+                    altMkt(k).AltCrncy = GetMktCrncy(altMkt(k).AltMktName)
+                    altMkt(k).AltGeoArea = GetMktArea(altMkt(k).AltMktName)
+                    altMkt(k).AltAssetClass = GetMktClass(altMkt(k).AltMktCode)
+                    altMkt(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(altMkt(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
                 Next
                 For k = 0 To Rho21.GetUpperBound(0)
                     If Rho21(k).Mkt1 <> FixedMkts(1) Then
@@ -322,10 +323,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho21(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho21(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(1)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho21(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(1)
                         End If
                     Next
                 Next
@@ -335,10 +336,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho13(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho13(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(2)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho13(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(2)
                         End If
                     Next
                 Next
@@ -348,10 +349,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho43(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho43(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(3)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho43(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(3)
                         End If
                     Next
                 Next
@@ -361,10 +362,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho51(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho51(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(4)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho51(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(4)
                         End If
                     Next
                 Next
@@ -385,21 +386,21 @@ Partial Public Class Portfolio_analyser
                 Rho16 = GetRhoPairsFullList(FixedMkts(5))
                 Rho16 = SortRhoAray(Rho16)
 
-                SmartAssetAdvise = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
+                altMkt = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
 
                 For k = 0 To Rho12.GetUpperBound(0)
-                    SmartAssetAdvise(k).SumOfRhos = Rho12(k).Rho
+                    altMkt(k).SumOfRhos = Rho12(k).Rho
                     If Rho12(k).Mkt1 <> FixedMkts(0) Then
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt1
+                        altMkt(k).AltMktCode = Rho12(k).Mkt1
                     Else
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt2
+                        altMkt(k).AltMktCode = Rho12(k).Mkt2
                     End If
-                    SmartAssetAdvise(k).RefMktCode = FixedMkts(0)
-                    SmartAssetAdvise(k).AltMktName = GetMktName(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).AltCrncy = GetMktCrncy(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltGeoArea = GetMktArea(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltAssetClass = GetMktClass(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(SmartAssetAdvise(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
+                    altMkt(k).RefMktCode = FixedMkts(0)
+                    altMkt(k).AltMktName = GetMktName(altMkt(k).AltMktCode)
+                    altMkt(k).AltCrncy = GetMktCrncy(altMkt(k).AltMktName)
+                    altMkt(k).AltGeoArea = GetMktArea(altMkt(k).AltMktName)
+                    altMkt(k).AltAssetClass = GetMktClass(altMkt(k).AltMktCode)
+                    altMkt(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(altMkt(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
                 Next
                 For k = 0 To Rho21.GetUpperBound(0)
                     If Rho21(k).Mkt1 <> FixedMkts(1) Then
@@ -407,10 +408,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho21(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho21(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(1)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho21(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(1)
                         End If
                     Next
                 Next
@@ -420,10 +421,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho13(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho13(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(2)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho13(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(2)
                         End If
                     Next
                 Next
@@ -433,10 +434,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho43(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho43(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(3)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho43(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(3)
                         End If
                     Next
                 Next
@@ -446,10 +447,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho51(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho51(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(4)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho51(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(4)
                         End If
                     Next
                 Next
@@ -459,10 +460,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho16(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho16(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(5)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho16(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(5)
                         End If
                     Next
                 Next
@@ -485,21 +486,21 @@ Partial Public Class Portfolio_analyser
                 Rho67 = GetRhoPairsFullList(FixedMkts(6))
                 Rho67 = SortRhoAray(Rho67)
 
-                SmartAssetAdvise = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
+                altMkt = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
 
                 For k = 0 To Rho12.GetUpperBound(0)
-                    SmartAssetAdvise(k).SumOfRhos = Rho12(k).Rho
+                    altMkt(k).SumOfRhos = Rho12(k).Rho
                     If Rho12(k).Mkt1 <> FixedMkts(0) Then
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt1
+                        altMkt(k).AltMktCode = Rho12(k).Mkt1
                     Else
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt2
+                        altMkt(k).AltMktCode = Rho12(k).Mkt2
                     End If
-                    SmartAssetAdvise(k).RefMktCode = FixedMkts(0)
-                    SmartAssetAdvise(k).AltMktName = GetMktName(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).AltCrncy = GetMktCrncy(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltGeoArea = GetMktArea(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltAssetClass = GetMktClass(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(SmartAssetAdvise(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
+                    altMkt(k).RefMktCode = FixedMkts(0)
+                    altMkt(k).AltMktName = GetMktName(altMkt(k).AltMktCode)
+                    altMkt(k).AltCrncy = GetMktCrncy(altMkt(k).AltMktName)
+                    altMkt(k).AltGeoArea = GetMktArea(altMkt(k).AltMktName)
+                    altMkt(k).AltAssetClass = GetMktClass(altMkt(k).AltMktCode)
+                    altMkt(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(altMkt(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
                 Next
                 For k = 0 To Rho21.GetUpperBound(0)
                     If Rho21(k).Mkt1 <> FixedMkts(1) Then
@@ -507,10 +508,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho21(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho21(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(1)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho21(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(1)
                         End If
                     Next
                 Next
@@ -520,10 +521,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho13(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho13(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(2)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho13(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(2)
                         End If
                     Next
                 Next
@@ -533,10 +534,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho43(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho43(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(3)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho43(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(3)
                         End If
                     Next
                 Next
@@ -546,10 +547,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho51(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho51(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(4)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho51(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(4)
                         End If
                     Next
                 Next
@@ -559,10 +560,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho16(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho16(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(5)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho16(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(5)
                         End If
                     Next
                 Next
@@ -572,10 +573,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt2 = Rho67(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt2 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho67(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(6)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt2 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho67(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(6)
                         End If
                     Next
                 Next
@@ -601,21 +602,21 @@ Partial Public Class Portfolio_analyser
                 Rho78 = GetRhoPairsFullList(FixedMkts(7))
                 Rho78 = SortRhoAray(Rho78)
 
-                SmartAssetAdvise = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
+                altMkt = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
 
                 For k = 0 To Rho12.GetUpperBound(0)
-                    SmartAssetAdvise(k).SumOfRhos = Rho12(k).Rho
+                    altMkt(k).SumOfRhos = Rho12(k).Rho
                     If Rho12(k).Mkt1 <> FixedMkts(0) Then
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt1
+                        altMkt(k).AltMktCode = Rho12(k).Mkt1
                     Else
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt2
+                        altMkt(k).AltMktCode = Rho12(k).Mkt2
                     End If
-                    SmartAssetAdvise(k).RefMktCode = FixedMkts(0)
-                    SmartAssetAdvise(k).AltMktName = GetMktName(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).AltCrncy = GetMktCrncy(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltGeoArea = GetMktArea(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltAssetClass = GetMktClass(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(SmartAssetAdvise(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
+                    altMkt(k).RefMktCode = FixedMkts(0)
+                    altMkt(k).AltMktName = GetMktName(altMkt(k).AltMktCode)
+                    altMkt(k).AltCrncy = GetMktCrncy(altMkt(k).AltMktName)
+                    altMkt(k).AltGeoArea = GetMktArea(altMkt(k).AltMktName)
+                    altMkt(k).AltAssetClass = GetMktClass(altMkt(k).AltMktCode)
+                    altMkt(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(altMkt(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
                 Next
                 For k = 0 To Rho21.GetUpperBound(0)
                     If Rho21(k).Mkt1 <> FixedMkts(1) Then
@@ -623,10 +624,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho21(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho21(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(1)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho21(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(1)
                         End If
                     Next
                 Next
@@ -636,10 +637,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho13(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho13(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(2)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho13(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(2)
                         End If
                     Next
                 Next
@@ -649,10 +650,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho43(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho43(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(3)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho43(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(3)
                         End If
                     Next
                 Next
@@ -662,10 +663,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho51(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho51(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(4)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho51(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(4)
                         End If
                     Next
                 Next
@@ -675,10 +676,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho16(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho16(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(5)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho16(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(5)
                         End If
                     Next
                 Next
@@ -688,10 +689,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho67(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho67(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(6)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho67(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(6)
                         End If
                     Next
                 Next
@@ -701,10 +702,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho78(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho78(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(7)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho78(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(7)
                         End If
                     Next
                 Next
@@ -731,21 +732,21 @@ Partial Public Class Portfolio_analyser
                 Rho89 = GetRhoPairsFullList(FixedMkts(8))
                 Rho89 = SortRhoAray(Rho89)
 
-                SmartAssetAdvise = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
+                altMkt = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
 
                 For k = 0 To Rho12.GetUpperBound(0)
-                    SmartAssetAdvise(k).SumOfRhos = Rho12(k).Rho
+                    altMkt(k).SumOfRhos = Rho12(k).Rho
                     If Rho12(k).Mkt1 <> FixedMkts(0) Then
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt1
+                        altMkt(k).AltMktCode = Rho12(k).Mkt1
                     Else
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt2
+                        altMkt(k).AltMktCode = Rho12(k).Mkt2
                     End If
-                    SmartAssetAdvise(k).RefMktCode = FixedMkts(0)
-                    SmartAssetAdvise(k).AltMktName = GetMktName(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).AltCrncy = GetMktCrncy(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltGeoArea = GetMktArea(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltAssetClass = GetMktClass(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(SmartAssetAdvise(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
+                    altMkt(k).RefMktCode = FixedMkts(0)
+                    altMkt(k).AltMktName = GetMktName(altMkt(k).AltMktCode)
+                    altMkt(k).AltCrncy = GetMktCrncy(altMkt(k).AltMktName)
+                    altMkt(k).AltGeoArea = GetMktArea(altMkt(k).AltMktName)
+                    altMkt(k).AltAssetClass = GetMktClass(altMkt(k).AltMktCode)
+                    altMkt(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(altMkt(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
                 Next
                 For k = 0 To Rho21.GetUpperBound(0)
                     If Rho21(k).Mkt1 <> FixedMkts(1) Then
@@ -753,10 +754,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho21(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho21(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(1)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho21(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(1)
                         End If
                     Next
                 Next
@@ -766,10 +767,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho13(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho13(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(2)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho13(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(2)
                         End If
                     Next
                 Next
@@ -779,10 +780,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho43(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho43(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(3)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho43(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(3)
                         End If
                     Next
                 Next
@@ -792,10 +793,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho51(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho51(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(4)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho51(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(4)
                         End If
                     Next
                 Next
@@ -805,10 +806,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho16(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho16(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(5)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho16(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(5)
                         End If
                     Next
                 Next
@@ -818,10 +819,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho67(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho67(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(6)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho67(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(6)
                         End If
                     Next
                 Next
@@ -831,10 +832,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho78(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho78(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(7)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho78(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(7)
                         End If
                     Next
                 Next
@@ -844,10 +845,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho89(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho89(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(8)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho89(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(8)
                         End If
                     Next
                 Next
@@ -876,21 +877,21 @@ Partial Public Class Portfolio_analyser
                 Rho910 = GetRhoPairsFullList(FixedMkts(9))
                 Rho910 = SortRhoAray(Rho910)
 
-                SmartAssetAdvise = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
+                altMkt = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
 
                 For k = 0 To Rho12.GetUpperBound(0)
-                    SmartAssetAdvise(k).SumOfRhos = Rho12(k).Rho
+                    altMkt(k).SumOfRhos = Rho12(k).Rho
                     If Rho12(k).Mkt1 <> FixedMkts(0) Then
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt1
+                        altMkt(k).AltMktCode = Rho12(k).Mkt1
                     Else
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt2
+                        altMkt(k).AltMktCode = Rho12(k).Mkt2
                     End If
-                    SmartAssetAdvise(k).RefMktCode = FixedMkts(0)
-                    SmartAssetAdvise(k).AltMktName = GetMktName(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).AltCrncy = GetMktCrncy(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltGeoArea = GetMktArea(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltAssetClass = GetMktClass(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(SmartAssetAdvise(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
+                    altMkt(k).RefMktCode = FixedMkts(0)
+                    altMkt(k).AltMktName = GetMktName(altMkt(k).AltMktCode)
+                    altMkt(k).AltCrncy = GetMktCrncy(altMkt(k).AltMktName)
+                    altMkt(k).AltGeoArea = GetMktArea(altMkt(k).AltMktName)
+                    altMkt(k).AltAssetClass = GetMktClass(altMkt(k).AltMktCode)
+                    altMkt(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(altMkt(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
                 Next
                 For k = 0 To Rho21.GetUpperBound(0)
                     If Rho21(k).Mkt1 <> FixedMkts(1) Then
@@ -898,10 +899,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho21(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho21(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(1)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho21(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(1)
                         End If
                     Next
                 Next
@@ -911,10 +912,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho13(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho13(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(2)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho13(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(2)
                         End If
                     Next
                 Next
@@ -924,10 +925,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho43(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho43(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(3)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho43(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(3)
                         End If
                     Next
                 Next
@@ -937,10 +938,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho51(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho51(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(4)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho51(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(4)
                         End If
                     Next
                 Next
@@ -950,10 +951,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho16(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho16(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(5)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho16(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(5)
                         End If
                     Next
                 Next
@@ -963,10 +964,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho67(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho67(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(6)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho67(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(6)
                         End If
                     Next
                 Next
@@ -976,10 +977,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho78(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho78(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(7)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho78(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(7)
                         End If
                     Next
                 Next
@@ -989,10 +990,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho89(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho89(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(8)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho89(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(8)
                         End If
                     Next
                 Next
@@ -1003,10 +1004,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho910(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho910(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(9)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho910(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(9)
                         End If
                     Next
                 Next
@@ -1037,21 +1038,21 @@ Partial Public Class Portfolio_analyser
                 Rho1011 = GetRhoPairsFullList(FixedMkts(10))
                 Rho1011 = SortRhoAray(Rho1011)
 
-                SmartAssetAdvise = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
+                altMkt = New PublicStructures.AlternativeMkt(Rho12.GetUpperBound(0)) {}
 
                 For k = 0 To Rho12.GetUpperBound(0)
-                    SmartAssetAdvise(k).SumOfRhos = Rho12(k).Rho
+                    altMkt(k).SumOfRhos = Rho12(k).Rho
                     If Rho12(k).Mkt1 <> FixedMkts(0) Then
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt1
+                        altMkt(k).AltMktCode = Rho12(k).Mkt1
                     Else
-                        SmartAssetAdvise(k).AltMktCode = Rho12(k).Mkt2
+                        altMkt(k).AltMktCode = Rho12(k).Mkt2
                     End If
-                    SmartAssetAdvise(k).RefMktCode = FixedMkts(0)
-                    SmartAssetAdvise(k).AltMktName = GetMktName(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).AltCrncy = GetMktCrncy(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltGeoArea = GetMktArea(SmartAssetAdvise(k).AltMktName)
-                    SmartAssetAdvise(k).AltAssetClass = GetMktClass(SmartAssetAdvise(k).AltMktCode)
-                    SmartAssetAdvise(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(SmartAssetAdvise(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
+                    altMkt(k).RefMktCode = FixedMkts(0)
+                    altMkt(k).AltMktName = GetMktName(altMkt(k).AltMktCode)
+                    altMkt(k).AltCrncy = GetMktCrncy(altMkt(k).AltMktName)
+                    altMkt(k).AltGeoArea = GetMktArea(altMkt(k).AltMktName)
+                    altMkt(k).AltAssetClass = GetMktClass(altMkt(k).AltMktCode)
+                    altMkt(k).ExpRet12m = ReturnBaseChanged(GetMktExpRetVol(altMkt(k).AltMktName, GetSelectedRefReturn()).ExpRet9m, "9m", "12m")
                 Next
                 For k = 0 To Rho21.GetUpperBound(0)
                     If Rho21(k).Mkt1 <> FixedMkts(1) Then
@@ -1059,10 +1060,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho21(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho21(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(1)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho21(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(1)
                         End If
                     Next
                 Next
@@ -1072,10 +1073,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho13(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho13(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(2)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho13(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(2)
                         End If
                     Next
                 Next
@@ -1085,10 +1086,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho43(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho43(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(3)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho43(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(3)
                         End If
                     Next
                 Next
@@ -1098,10 +1099,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho51(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho51(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(4)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho51(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(4)
                         End If
                     Next
                 Next
@@ -1111,10 +1112,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho16(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho16(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(5)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho16(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(5)
                         End If
                     Next
                 Next
@@ -1124,10 +1125,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho67(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho67(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(6)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho67(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(6)
                         End If
                     Next
                 Next
@@ -1137,10 +1138,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho78(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho78(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(7)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho78(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(7)
                         End If
                     Next
                 Next
@@ -1150,10 +1151,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho89(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho89(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(8)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho89(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(8)
                         End If
                     Next
                 Next
@@ -1164,10 +1165,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho910(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho910(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(9)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho910(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(9)
                         End If
                     Next
                 Next
@@ -1177,10 +1178,10 @@ Partial Public Class Portfolio_analyser
                     Else
                         StrMkt1 = Rho1011(k).Mkt2
                     End If
-                    For j = 0 To SmartAssetAdvise.GetUpperBound(0)
-                        If SmartAssetAdvise(j).AltMktCode = StrMkt1 Then
-                            SmartAssetAdvise(j).SumOfRhos = SmartAssetAdvise(j).SumOfRhos + Rho1011(k).Rho
-                            SmartAssetAdvise(j).RefMktCode = SmartAssetAdvise(j).RefMktCode + "-" + FixedMkts(10)
+                    For j = 0 To altMkt.GetUpperBound(0)
+                        If altMkt(j).AltMktCode = StrMkt1 Then
+                            altMkt(j).SumOfRhos = altMkt(j).SumOfRhos + Rho1011(k).Rho
+                            altMkt(j).RefMktCode = altMkt(j).RefMktCode + "-" + FixedMkts(10)
                         End If
                     Next
                 Next
@@ -1190,7 +1191,7 @@ Partial Public Class Portfolio_analyser
 
         ' This is the only ordering that reaches the caller. The SortRhoAray calls in each Case
         ' set the row order before the sums are merged, and this sort replaces that order.
-        SmartAssetAdvise = SortAltMktArray(SmartAssetAdvise)
+        altMkt = SortAltMktArray(altMkt)
 
         ' The result must hold at least one row here. With an empty result the upper bound is -1,
         ' so neither index 0 nor the upper bound can be read. That means the first chosen market's
@@ -1200,18 +1201,19 @@ Partial Public Class Portfolio_analyser
         ' The last entry is taken as the smallest SumOfRhos and the first as the largest. This
         ' holds only while SortAltMktArray orders the rows by SumOfRhos from high to low; any
         ' other order would pass a wrong range to every rating below.
-        MinSumOfRhos = SmartAssetAdvise(SmartAssetAdvise.GetUpperBound(0)).SumOfRhos
-        MaxSumOfRhos = SmartAssetAdvise(0).SumOfRhos
+        MinSumOfRhos = altMkt(altMkt.GetUpperBound(0)).SumOfRhos
+        MaxSumOfRhos = altMkt(0).SumOfRhos
 
 
-        For k = 0 To SmartAssetAdvise.GetUpperBound(0)
+        For k = 0 To altMkt.GetUpperBound(0)
             ' Every row is rated against the same Min and Max from this call's list, so Power is
             ' relative to the other candidates of this call. It is not an absolute score. When all
             ' sums are equal, Min equals Max and DiversificationPower receives a range of zero
             ' width.
-            SmartAssetAdvise(k).Power = DiversificationPower(MinSumOfRhos, MaxSumOfRhos, SmartAssetAdvise(k).SumOfRhos)
+            altMkt(k).Power = DiversificationPower(MinSumOfRhos, MaxSumOfRhos, altMkt(k).SumOfRhos)
         Next
 
+        Return altMkt
     End Function
 
     

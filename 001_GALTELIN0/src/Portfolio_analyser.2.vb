@@ -353,7 +353,7 @@ Partial Public Class Portfolio_analyser
             .RefMktAdjExposure = .Qty * .LastPriceAdj * .Beta
             ' The ID is the current time down to the second. Its parts are concatenated without
             ' zero padding.
-            .HoldingID = Year(Now).ToString & Month(Now).ToString & Day(Now).ToString & Hour(Now).ToString & Minute(Now).ToString & Second(Now).ToString
+            .HoldingID = Year(Now).ToString & Month(Now).ToString & DateAndTime.Day(Now).ToString & Hour(Now).ToString & Minute(Now).ToString & Second(Now).ToString
 
         End With
 

@@ -146,7 +146,7 @@ Partial Public Class Portfolio_analyser
             Holding.RefMktAdjExposure = CDbl(FixDecimalPoint(fndUnits.Text)) * Holding.LastPriceAdj * Holding.Beta
 
             ' Create a unique ID for each position added 
-            If I = 0 Then Holding.HoldingID = Year(Now).ToString & Month(Now).ToString & Day(Now).ToString & Hour(Now).ToString & Minute(Now).ToString & Second(Now).ToString
+            If I = 0 Then Holding.HoldingID = Year(Now).ToString & Month(Now).ToString & DateAndTime.Day(Now).ToString & Hour(Now).ToString & Minute(Now).ToString & Second(Now).ToString
 
             ' each benchmark beta (with related market weightings) will be added as a separate holding with the same ID
             ' so we need to add a counter to differentiate different betas/exposures for the unique first part of the ID 
@@ -261,7 +261,7 @@ Partial Public Class Portfolio_analyser
         ' 1200.
         Holding.RefMktAdjExposure = Holding.Qty * Holding.LastPriceAdj * Holding.Beta
         ' An ETP gets a single holding, so its ID has no _n/m suffix.
-        Holding.HoldingID = Year(Now).ToString & Month(Now).ToString & Day(Now).ToString & Hour(Now).ToString & Minute(Now).ToString & Second(Now).ToString
+        Holding.HoldingID = Year(Now).ToString & Month(Now).ToString & DateAndTime.Day(Now).ToString & Hour(Now).ToString & Minute(Now).ToString & Second(Now).ToString
         AddStockEtp(Holding)
 
         txtEtpName.Text = ""

@@ -4,7 +4,7 @@
 ''' changes the source. Fields declared with Dim are public. A new instance has Nothing strings and
 ''' arrays, zero numbers, False flags, and Date fields at Date.MinValue rather than Nothing.
 ''' </summary>
-Module PublicStructures
+Partial Module PublicStructures
 
     Public Structure UserSettings
         Dim DfltFolder As String

@@ -5,6 +5,7 @@ Partial Public Module PublicStructures
     ''' backslash and its File field, so both halves must be set together. Switch-like settings such
     ''' as UseRetsFromFile and DEVELOP are held as strings, not Booleans.
     ''' </summary>
+#If False Then ' one copy stands in PublicStructures.2.vb
     Structure UserSettings
         Dim DbPath As String
         Dim DbFile As String
@@ -34,6 +35,7 @@ Partial Public Module PublicStructures
         Dim DfltRfMktReturn As Double
         Dim DfltFolder As String
     End Structure
+#End If
 
     ''' <summary>
     ''' Reduced form of Market, holding only the description, code and duration.
@@ -49,6 +51,7 @@ Partial Public Module PublicStructures
     ''' exactly, and GetMktName matches MktCode. Each takes the first line that fits, so both values
     ''' should be unique in the file.
     ''' </summary>
+#If False Then ' one copy stands in PublicStructures.2.vb
     Structure Market
         Dim Des As String
         Dim MktType As String
@@ -58,11 +61,13 @@ Partial Public Module PublicStructures
         Dim MktCode As String
         Dim Duration As String
     End Structure
+#End If
 
     ''' <summary>
     ''' One record of the EFRV file. GetMktExpRetVol matches it on Des and may then replace ExpRet9m
     ''' from an alternative set matched on Code, so Code must agree with the codes in those files.
     ''' </summary>
+#If False Then ' one copy stands in PublicStructures.2.vb
     Structure SavedRetsAndVols
         Dim Des As String
         Dim Code As String
@@ -79,6 +84,7 @@ Partial Public Module PublicStructures
         Dim SDexpVol As Double
         Dim SkexpVol As Double
     End Structure
+#End If
 
     ''' <summary>
     ''' Every weight and return is kept as text for display and must be converted before any
@@ -258,6 +264,7 @@ Partial Public Module PublicStructures
     ''' slot whose Code is empty as free, so a parsed line with an empty Code is overwritten by the
     ''' next line read.
     ''' </summary>
+#If False Then ' one copy stands in PublicStructures.2.vb
     Structure SavedReturns
         Dim Code As String
         Dim ExpRet3m As Double
@@ -265,6 +272,7 @@ Partial Public Module PublicStructures
         Dim ExpRet9m As Double
         Dim ExpRet12m As Double
     End Structure
+#End If
 
     Structure SavedVols
         Dim Code As String
@@ -385,6 +393,7 @@ Partial Public Module PublicStructures
     ''' RelWgh is the only numeric weight, which lets SortSicavReportDataByRelWgh compare it
     ''' directly. The other weights are text.
     ''' </summary>
+#If False Then ' one copy stands in PublicStructures.2.vb
     Structure DatiPerReportSicavPortfolio
         Dim MktName As String
         Dim PositionSizeMktCurrency As String
@@ -406,6 +415,7 @@ Partial Public Module PublicStructures
         Dim MktArea As String
         Dim MktAsset As String
     End Structure
+#End If
 
     Structure Mkt2MktCorrels
         Dim Mkt1 As String
@@ -422,6 +432,7 @@ Partial Public Module PublicStructures
     ''' <summary>
     ''' AmtArea is the key SortGeoAreaByTtlAmt orders by, largest first.
     ''' </summary>
+#If False Then ' one copy stands in PublicStructures.2.vb
     Structure AreeGeografiche
         Dim Area As String
         Dim MktCode As String
@@ -435,10 +446,12 @@ Partial Public Module PublicStructures
         Dim AmtArea As Double
         Dim AreaAmtPct As Double
     End Structure
+#End If
 
     ''' <summary>
     ''' SectorAmt is the key SortSectorsByTtlAmt orders by, largest first.
     ''' </summary>
+#If False Then ' one copy stands in PublicStructures.2.vb
     Structure Settori
         Dim Asset As String
         Dim SectorCode As String
@@ -446,10 +459,12 @@ Partial Public Module PublicStructures
         Dim SectorAmt As Double
         Dim SectorAmtPct As Double
     End Structure
+#End If
 
     ''' <summary>
     ''' RtgAmt is the key SortRatingsByTtlAmt orders by, largest first.
     ''' </summary>
+#If False Then ' one copy stands in PublicStructures.2.vb
     Structure Ratings
         Dim RtgCode As String
         Dim RtgName As String
@@ -457,6 +472,7 @@ Partial Public Module PublicStructures
         Dim RtgAmt As Double
         Dim RtgAmtPct As Double
     End Structure
+#End If
 
 
 End Module

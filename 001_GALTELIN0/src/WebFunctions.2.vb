@@ -123,6 +123,7 @@ Partial Module WebFunctions
     ''' data row.
     ''' </summary>
     Public Function ParseCorrelatedEtf(ByVal HtmlCode As String) As CorrelatedFund()
+        Dim correlatedEtf() As CorrelatedFund
 
 
         Dim iStart As Integer, iEnd As Integer, iindex As Integer
@@ -141,8 +142,8 @@ Partial Module WebFunctions
         If iStart <= 0 Then
             Dim noResult(0) As CorrelatedFund
             noResult(0).ISIN = ""
-            ParseCorrelatedEtf = noResult
-            Exit Function
+            correlatedEtf = noResult
+            Return correlatedEtf
         End If
         Dim iposition As Integer
         ' The end value is evaluated once and only bounds the loop. Each matching pass consumes
@@ -157,10 +158,10 @@ Partial Module WebFunctions
 
                 ' The result stays Nothing until the first row, so the first pass makes a
                 ' one-element array and each later pass grows it by one.
-                If Not IsNothing(ParseCorrelatedEtf) Then
-                    ReDim Preserve ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0) + 1)
+                If Not IsNothing(correlatedEtf) Then
+                    ReDim Preserve correlatedEtf(correlatedEtf.GetUpperBound(0) + 1)
                 Else
-                    ReDim Preserve ParseCorrelatedEtf(0)
+                    ReDim Preserve correlatedEtf(0)
                 End If
                 Dim sstring As String
                 iindex = InStr(iTemp, sTDSearch)
@@ -169,87 +170,88 @@ Partial Module WebFunctions
 
                 sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
 
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).ISIN = sstring
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).ISIN = sstring
 
                 iindex = InStr(iTemp, sTDSearch)
                 iTemp = Right(iTemp, Len(iTemp) - (iindex) - Len(iindex) + 1)
                 sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).CRNCY = sstring
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).CRNCY = sstring
 
                 iindex = InStr(iTemp, sTDSearch)
                 iTemp = Right(iTemp, Len(iTemp) - (iindex) - Len(iindex) + 1)
                 sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).Name = sstring
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).Name = sstring
 
                 iindex = InStr(iTemp, sTDSearch)
                 iTemp = Right(iTemp, Len(iTemp) - (iindex) - Len(iindex) + 1)
                 sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).Type = sstring
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).Type = sstring
 
                 iindex = InStr(iTemp, sTDSearch)
                 iTemp = Right(iTemp, Len(iTemp) - (iindex) - Len(iindex) + 1)
                 sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).MktName = sstring
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).MktName = sstring
 
                 iindex = InStr(iTemp, sTDSearch)
                 iTemp = Right(iTemp, Len(iTemp) - (iindex) - Len(iindex) + 1)
                 sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).MktCode = sstring
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).MktCode = sstring
 
                 iindex = InStr(iTemp, sTDSearch)
                 iTemp = Right(iTemp, Len(iTemp) - (iindex) - Len(iindex) + 1)
                 sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).MktCrncy = sstring
-
-                iindex = InStr(iTemp, sTDSearch)
-                iTemp = Right(iTemp, Len(iTemp) - (iindex) - Len(iindex) + 1)
-                sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
-                sstring = FixDecimalPoint(sstring)
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).Rho = sstring
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).MktCrncy = sstring
 
                 iindex = InStr(iTemp, sTDSearch)
                 iTemp = Right(iTemp, Len(iTemp) - (iindex) - Len(iindex) + 1)
                 sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
                 sstring = FixDecimalPoint(sstring)
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).RhoFxAdj = sstring
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).Rho = sstring
 
                 iindex = InStr(iTemp, sTDSearch)
                 iTemp = Right(iTemp, Len(iTemp) - (iindex) - Len(iindex) + 1)
                 sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
                 sstring = FixDecimalPoint(sstring)
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).Alpha = sstring
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).RhoFxAdj = sstring
 
                 iindex = InStr(iTemp, sTDSearch)
                 iTemp = Right(iTemp, Len(iTemp) - (iindex) - Len(iindex) + 1)
                 sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
                 sstring = FixDecimalPoint(sstring)
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).AlphaFxAdj = sstring
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).Alpha = sstring
+
+                iindex = InStr(iTemp, sTDSearch)
+                iTemp = Right(iTemp, Len(iTemp) - (iindex) - Len(iindex) + 1)
+                sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
+                sstring = FixDecimalPoint(sstring)
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).AlphaFxAdj = sstring
 
 
                 iindex = InStr(iTemp, sTDSearch)
                 iTemp = Right(iTemp, Len(iTemp) - (iindex) - Len(iindex) + 1)
                 sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
                 sstring = FixDecimalPoint(sstring)
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).Beta = sstring
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).Beta = sstring
 
                 iindex = InStr(iTemp, sTDSearch)
                 iTemp = Right(iTemp, Len(iTemp) - (iindex) - Len(iindex) + 1)
                 sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
                 sstring = FixDecimalPoint(sstring)
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).BetaFxAdj = sstring
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).BetaFxAdj = sstring
 
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).AdjBeta = 0.65 * ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).Beta + 0.35
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).AdjBetaFxAdj = 0.65 * ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).BetaFxAdj + 0.35
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).AdjBeta = 0.65 * correlatedEtf(correlatedEtf.GetUpperBound(0)).Beta + 0.35
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).AdjBetaFxAdj = 0.65 * correlatedEtf(correlatedEtf.GetUpperBound(0)).BetaFxAdj + 0.35
 
                 iindex = InStr(iTemp, sTDSearch)
                 iTemp = Right(iTemp, Len(iTemp) - (iindex) - Len(iindex) + 1)
                 sstring = Mid(iTemp, 1, InStr(iTemp, "</td>") - 1)
                 sstring = FixDecimalPoint(sstring)
-                ParseCorrelatedEtf(ParseCorrelatedEtf.GetUpperBound(0)).AsOfDate = sstring
+                correlatedEtf(correlatedEtf.GetUpperBound(0)).AsOfDate = sstring
 
             End If
         Next i
 
+        Return correlatedEtf
     End Function
 
     ''' <summary>
@@ -305,20 +307,21 @@ Partial Module WebFunctions
     ''' element carries only the AssetName "no data found".
     ''' </summary>
     Public Function ParseInstrument(ByVal HtmlCode As String) As Instrument()
+        Dim instruments() As Instrument
 
         Dim iindex As Integer
         Dim iTemp As String = ExtractString(HtmlCode, "<table", "</table")
         Dim sstring As String
 
-        ReDim ParseInstrument(0)
+        ReDim instruments(0)
 
         If IsNothing(iTemp) Then
-            ParseInstrument(0).AssetName = "no data found"
-            Exit Function
+            instruments(0).AssetName = "no data found"
+            Return instruments
         End If
         If iTemp = "no data" Then
-            ParseInstrument(0).AssetName = "no data found"
-            Exit Function
+            instruments(0).AssetName = "no data found"
+            Return instruments
         End If
 
         ' Entities are decoded before the cells are cut, so names show "&" rather than "&amp;".
@@ -332,16 +335,16 @@ Partial Module WebFunctions
                 iTemp = GetRightTxt(iTemp, iindex + 9)
                 ' The array already holds one element from the ReDim above, so an empty AssetID in
                 ' slot 0 means no row has been stored yet.
-                If Not IsNothing(ParseInstrument(0).AssetID) Then
-                    ReDim Preserve ParseInstrument(ParseInstrument.GetUpperBound(0) + 1)
+                If Not IsNothing(instruments(0).AssetID) Then
+                    ReDim Preserve instruments(instruments.GetUpperBound(0) + 1)
                 Else
-                    ReDim Preserve ParseInstrument(0)
+                    ReDim Preserve instruments(0)
                 End If
-                ParseInstrument(ParseInstrument.GetUpperBound(0)).AssetID = ExtractStringOccurrence(iTemp, "<td>", 1, "</td>")
-                ParseInstrument(ParseInstrument.GetUpperBound(0)).AssetCrncy = ExtractStringOccurrence(iTemp, "<td>", 2, "</td>")
+                instruments(instruments.GetUpperBound(0)).AssetID = ExtractStringOccurrence(iTemp, "<td>", 1, "</td>")
+                instruments(instruments.GetUpperBound(0)).AssetCrncy = ExtractStringOccurrence(iTemp, "<td>", 2, "</td>")
                 sstring = ExtractStringOccurrence(iTemp, "<td>", 3, "</td>")
-                ParseInstrument(ParseInstrument.GetUpperBound(0)).AssetName = ExtractStringOccurrence(iTemp, "<td>", 4, "</td>")
-                ParseInstrument(ParseInstrument.GetUpperBound(0)).AssetType = ExtractStringOccurrence(iTemp, "<td>", 5, "</td>")
+                instruments(instruments.GetUpperBound(0)).AssetName = ExtractStringOccurrence(iTemp, "<td>", 4, "</td>")
+                instruments(instruments.GetUpperBound(0)).AssetType = ExtractStringOccurrence(iTemp, "<td>", 5, "</td>")
                 sstring = ExtractStringOccurrence(iTemp, "<td>", 10, "</td>")
                 sstring = ExtractStringOccurrence(iTemp, "<td>", 11, "</td>")
                 sstring = ExtractStringOccurrence(iTemp, "<td>", 12, "</td>")
@@ -357,6 +360,7 @@ Partial Module WebFunctions
             End If
         Next i
 
+        Return instruments
     End Function
 
     Public Function ParseUserData(ByVal HtmlCode As String) As EfUser

@@ -92,7 +92,7 @@ Public Class frmMain
             PrimaInstallazione()
         Else
             Dim sett As UserSettings
-            Dim sr As New IO.StreamReader(appPath & "\Settings.stgs")
+            Dim sr As New IO.StreamReader(appPath & "\settings.stgs")
             ' Only the first line of the file is parsed.
             sett = ParseUserSettings(sr.ReadLine)
 
@@ -538,7 +538,7 @@ Public Class frmMain
     Private Sub BG_FxRates_DoWork(sender As Object, e As ComponentModel.DoWorkEventArgs) Handles BG_FxRates.DoWork
         Dim update As Boolean = True
         Dim rates() As FxRates = GetSavedFxList(True)
-        If rates(0).FxDate = Today Then update = False
+        If IsNothing(rates) OrElse rates(0).FxDate = Today Then update = False
         ' The upper bound 31 gives 32 slots (indexes 0 to 31), one per currency below. Adding a
         ' currency means raising this bound and adding one more block.
         Dim RatesOut(31) As FxRates
