@@ -4,7 +4,7 @@ Imports Microsoft.VisualBasic.FileIO.FileSystem
 Partial Public Class ManageCustomers
     Inherits System.Windows.Forms.Form
 
-    Private Sub ManageCustomers_Load(sender As Object, e As EventArgs)
+    Private Sub ManageCustomers_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         PopulateCRPbox()
         PopulateSrc_Profilebox()
         PopulateListOfClients()

@@ -113,7 +113,7 @@ Partial Public Class Portfolio_analyser
         If isFormOpened(ManageCustomers) = True Then
             ManageCustomers.BringToFront()
         Else
-            Dim childForm As New ManageCustomers
+            Dim childForm As ManageCustomers = ManageCustomers
             childForm.MdiParent = frmMain
             childForm.Show()
             ' This is set after Show, on the newly created child.

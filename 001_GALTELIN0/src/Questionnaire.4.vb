@@ -169,7 +169,7 @@ Partial Public Class Questionnaire
         End If
     End Sub
 
-    Private Sub Questionnaire_Load(sender As Object, e As EventArgs)
+    Private Sub Questionnaire_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         PopulateClientList()
     End Sub
 

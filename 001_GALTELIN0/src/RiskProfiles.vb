@@ -8,7 +8,7 @@ Partial Public Class RiskProfiles
     ''' Both grids are filled from their files before the remaining setup steps and the client
     ''' profile settings run.
     ''' </summary>
-    Private Sub RiskProfiles_Load(sender As Object, e As EventArgs)
+    Private Sub RiskProfiles_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         LoadCustomMarketRisks()
         LoadAutoMarketRisks()
         PreSettings()

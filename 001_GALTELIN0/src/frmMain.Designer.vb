@@ -47,6 +47,10 @@ Partial Class frmMain
         Me.FundUniverseToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PreferredInstrumentsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PortafoglioInSICAVToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MorningstarToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SicavOnlineToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TassiDiCambioToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.GetUserInfoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.FORECASTSToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.BrowseExpectedReturnsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.CheckUpdatesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -148,7 +152,7 @@ Partial Class frmMain
         '
         'FILEToolStripMenuItem1
         '
-        Me.FILEToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LoginToolStripMenuItem1, Me.SettingsToolStripMenuItem, Me.SetupToolStripMenuItem, Me.ExitToolStripMenuItem})
+        Me.FILEToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LoginToolStripMenuItem1, Me.SettingsToolStripMenuItem, Me.SetupToolStripMenuItem, Me.GetUserInfoToolStripMenuItem, Me.ExitToolStripMenuItem})
         Me.FILEToolStripMenuItem1.Name = "FILEToolStripMenuItem1"
         Me.FILEToolStripMenuItem1.Size = New System.Drawing.Size(40, 22)
         Me.FILEToolStripMenuItem1.Text = "FILE"
@@ -232,7 +236,7 @@ Partial Class frmMain
         '
         'PORTFOLIOTOOLSToolStripMenuItem
         '
-        Me.PORTFOLIOTOOLSToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PortfolioAnalyserToolStripMenuItem, Me.PortfolioBuilderToolStripMenuItem, Me.PortfolioManagerToolStripMenuItem, Me.FundUniverseToolStripMenuItem, Me.PreferredInstrumentsToolStripMenuItem, Me.PortafoglioInSICAVToolStripMenuItem})
+        Me.PORTFOLIOTOOLSToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PortfolioAnalyserToolStripMenuItem, Me.PortfolioBuilderToolStripMenuItem, Me.PortfolioManagerToolStripMenuItem, Me.FundUniverseToolStripMenuItem, Me.PreferredInstrumentsToolStripMenuItem, Me.PortafoglioInSICAVToolStripMenuItem, Me.MorningstarToolStripMenuItem, Me.SicavOnlineToolStripMenuItem})
         Me.PORTFOLIOTOOLSToolStripMenuItem.Name = "PORTFOLIOTOOLSToolStripMenuItem"
         Me.PORTFOLIOTOOLSToolStripMenuItem.Size = New System.Drawing.Size(71, 22)
         Me.PORTFOLIOTOOLSToolStripMenuItem.Text = "Portafogli"
@@ -284,10 +288,18 @@ Partial Class frmMain
         Me.PortafoglioInSICAVToolStripMenuItem.Name = "PortafoglioInSICAVToolStripMenuItem"
         Me.PortafoglioInSICAVToolStripMenuItem.Size = New System.Drawing.Size(221, 30)
         Me.PortafoglioInSICAVToolStripMenuItem.Text = "Portafoglio in SICAV"
+        Me.MorningstarToolStripMenuItem.Name = "MorningstarToolStripMenuItem"
+        Me.MorningstarToolStripMenuItem.Text = "Analisi fondo (Morningstar)"
+        Me.SicavOnlineToolStripMenuItem.Name = "SicavOnlineToolStripMenuItem"
+        Me.SicavOnlineToolStripMenuItem.Text = "Analisi SICAV online"
+        Me.TassiDiCambioToolStripMenuItem.Name = "TassiDiCambioToolStripMenuItem"
+        Me.TassiDiCambioToolStripMenuItem.Text = "Tassi di cambio"
+        Me.GetUserInfoToolStripMenuItem.Name = "GetUserInfoToolStripMenuItem"
+        Me.GetUserInfoToolStripMenuItem.Text = "Info utente"
         '
         'FORECASTSToolStripMenuItem
         '
-        Me.FORECASTSToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BrowseExpectedReturnsToolStripMenuItem, Me.CheckUpdatesToolStripMenuItem, Me.MarketDatabaseToolStripMenuItem})
+        Me.FORECASTSToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BrowseExpectedReturnsToolStripMenuItem, Me.CheckUpdatesToolStripMenuItem, Me.MarketDatabaseToolStripMenuItem, Me.TassiDiCambioToolStripMenuItem})
         Me.FORECASTSToolStripMenuItem.Name = "FORECASTSToolStripMenuItem"
         Me.FORECASTSToolStripMenuItem.Size = New System.Drawing.Size(70, 22)
         Me.FORECASTSToolStripMenuItem.Text = "Previsioni"
@@ -1160,6 +1172,10 @@ Partial Class frmMain
     Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents VideoguidesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PortafoglioInSICAVToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MorningstarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SicavOnlineToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TassiDiCambioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GetUserInfoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BG_FxRates As System.ComponentModel.BackgroundWorker
 
 End Class

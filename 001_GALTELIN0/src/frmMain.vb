@@ -27,7 +27,7 @@ Public Class frmMain
         If isFormOpened(ManageCustomers) Then
             ManageCustomers.BringToFront()
         Else
-            Dim cl As New ManageCustomers
+            Dim cl As ManageCustomers = ManageCustomers
             cl.MdiParent = Me
             cl.Show()
             ' The tab is chosen after Show, on the new window (index 2 is the third tab).
@@ -339,7 +339,7 @@ Public Class frmMain
         ptf.Show()
     End Sub
 
-    Private Sub GetUserInfoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub GetUserInfoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GetUserInfoToolStripMenuItem.Click
         GetHostName()
     End Sub
 
@@ -500,7 +500,7 @@ Public Class frmMain
         System.Diagnostics.Process.Start("http://www.vendor.example/videoguides.aspx")
     End Sub
 
-    Private Sub MorningstarToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub MorningstarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MorningstarToolStripMenuItem.Click
         Dim ms As New Morningstar
         Morningstar.MdiParent = Me
         Morningstar.Show()
@@ -512,7 +512,7 @@ Public Class frmMain
         PortfolioCalculator.Show()
     End Sub
 
-    Private Sub SicavOnlineToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub SicavOnlineToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SicavOnlineToolStripMenuItem.Click
         Dim sic As New SicavOnline
         SicavOnline.MdiParent = Me
         SicavOnline.Show()
@@ -524,7 +524,7 @@ Public Class frmMain
         SicavPortfolio.Show()
     End Sub
 
-    Private Sub TassiDiCambioToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub TassiDiCambioToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TassiDiCambioToolStripMenuItem.Click
         Dim fx As New TassiFX
         TassiFX.MdiParent = Me
         TassiFX.Show()
