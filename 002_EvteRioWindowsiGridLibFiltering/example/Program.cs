@@ -23,7 +23,7 @@ namespace AutoFilterExample
 
       string[] headers = { "Fund", "Units", "Price", "Bought" };
       foreach (string header in headers)
-        grid.Cols.Add().Text = header;
+        grid.Cols.Add(header, 120).Text = header;
       grid.Cols[3].CellStyle.FormatString = "{0:d}";
 
       object[,] data =

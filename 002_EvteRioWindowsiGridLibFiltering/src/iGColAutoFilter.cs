@@ -26,7 +26,6 @@ namespace EvteRio.Windows.iGridLib.Filtering
 
     public void ShowFilterBox()
     {
-      fAFM.CheckAFMAttachedToGrid();
       fAFM.ShowFilterBox(fColIndex);
     }
   }
