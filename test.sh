@@ -2,7 +2,7 @@
 # Builds everything and runs the tests under Mono and Xvfb; the last line reads "N passed, N failed".
 set -euo pipefail
 cd "$(dirname "$0")"
-export MONO_IOMAP=all
+export MONO_IOMAP=all LANG=it_IT.UTF-8
 dotnet build GALTELIN.sln -nologo -v q
 out=tests/GALTELIN0.Tests/bin/Debug/net48
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)

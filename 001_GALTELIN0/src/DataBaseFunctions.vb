@@ -2077,7 +2077,7 @@ Module DataBaseFunctions
         Dim IdxArr As Integer
 
         UserSettings = GetSavedUserSettings()
-        Path = UserSettings.CldbPath & "\" & "SavedCrp.rpqs"
+        Path = UserSettings.DfltFolder & "\" & "SavedCrp.rpqs"
 
         If Not FileIO.FileSystem.FileExists(Path) Then Exit Function
 
@@ -2392,7 +2392,7 @@ Module DataBaseFunctions
 
         Db = GetSavedUserSettings()
 
-        DbpathFile = Db.FxdbPath & "\" & Db.FxdbFile & "x"
+        DbpathFile = Db.DfltFolder & "\FXdatabase.fxdb"
 
         If Not FileIO.FileSystem.FileExists(DbpathFile) Then
             MsgBox("Impossibile trovare il file " & Db.FxdbFile, vbCritical, "FILE NON TROVATO")

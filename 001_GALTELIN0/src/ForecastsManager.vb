@@ -17,9 +17,7 @@ Public Class ForecastsManager
         Dim myUsr As PublicStructures.UserSettings = DataBaseFunctions.GetSavedUserSettings
         Dim DialogResult As DialogResult
 
-        ' The market file is looked up under DfltFolder here but under MkdbPath in
-        ' ManageCorrelations and for the .efrt files.
-        OpenFileMkts.InitialDirectory = myUsr.DfltFolder
+        OpenFileMkts.InitialDirectory = myUsr.MkdbPath
         OpenFileMkts.FileName = OpenFileMkts.InitialDirectory & "\" & myUsr.MkdbFile
         ' Yes opens the picker and No aborts. Cancel, or a closed picker, falls through to the
         ' existence check below, which aborts if the file is still missing.
@@ -284,8 +282,8 @@ Public Class ForecastsManager
     ''' <summary>
     ''' This handler works on CurrentCell, not on e's row and column. Any programmatic write
     ''' anywhere in the grid therefore reformats whichever cell is current. Writing back into
-    ''' CurrentCell raises this event again, so the formatting must give the same text when applied
-    ''' to its own output.
+    ''' CurrentCell raises this event again (under Mono even when the value is unchanged), so the
+    ''' text is written back only when the formatting changes it.
     ''' </summary>
     Private Sub MarketsGrid_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles MarketsGrid.CellValueChanged
         If MarketsGrid.CurrentCell Is Nothing Then Exit Sub
@@ -294,10 +292,10 @@ Public Class ForecastsManager
         Dim myVal As String = CStr(MarketsGrid.CurrentCell.Value)
         If myCol = 3 Or myCol = 4 Then
             Dim percString As String = PublicFunctions.FormatPct(myVal)
-            MarketsGrid.CurrentCell.Value = percString
+            If myVal <> percString Then MarketsGrid.CurrentCell.Value = percString
         End If
         If myCol = 2 Then
-            MarketsGrid.CurrentCell.Value = FormatDateTime(CDate(MarketsGrid.CurrentCell.Value), DateFormat.ShortDate)
+            If myVal <> FormatDateTime(CDate(myVal), DateFormat.ShortDate) Then MarketsGrid.CurrentCell.Value = FormatDateTime(CDate(myVal), DateFormat.ShortDate)
         End If
     End Sub
 
@@ -341,8 +339,8 @@ Public Class ForecastsManager
             MarketsGrid.Item(4, i).Value = PublicFunctions.FormatPct(CStr(CDbl(CStr(myRetsAndVols.ExpVol1w)) * 100))
             ' The service reports an unknown market code through this EngName text, which selects
             ' the not-available icon.
-            If myRetsAndVols.EngName <> "codice mercato non valido" Then MarketsGrid.Item(5, i).Value = My.Resources.Updated16
-            If myRetsAndVols.EngName = "codice mercato non valido" Then MarketsGrid.Item(5, i).Value = My.Resources.na_icon
+            If myRetsAndVols.EngName <> "invalid market code" Then MarketsGrid.Item(5, i).Value = My.Resources.Updated16
+            If myRetsAndVols.EngName = "invalid market code" Then MarketsGrid.Item(5, i).Value = My.Resources.na_icon
         Next
         If normalizza = True Then
             Dim rangeMaxRet As Double = -0.1
@@ -481,8 +479,8 @@ Public Class ForecastsManager
             If myRetsAndVols.StartDate > #1/1/2000# Then MarketsGrid.Item(2, myRow).Value = FormatDateTime(myRetsAndVols.StartDate, DateFormat.ShortDate)
             MarketsGrid.Item(3, myRow).Value = PublicFunctions.FormatPct(CStr(CDbl(CStr(myRetsAndVols.ExpRet9m)) * 100))
             MarketsGrid.Item(4, myRow).Value = PublicFunctions.FormatPct(CStr(CDbl(CStr(myRetsAndVols.ExpVol1w)) * 100))
-            If myRetsAndVols.EngName <> "codice mercato non valido" Then MarketsGrid.Item(5, myRow).Value = My.Resources.Updated16
-            If myRetsAndVols.EngName = "codice mercato non valido" Then MarketsGrid.Item(5, myRow).Value = My.Resources.na_icon
+            If myRetsAndVols.EngName <> "invalid market code" Then MarketsGrid.Item(5, myRow).Value = My.Resources.Updated16
+            If myRetsAndVols.EngName = "invalid market code" Then MarketsGrid.Item(5, myRow).Value = My.Resources.na_icon
         End If
     End Sub
     ''' <summary>

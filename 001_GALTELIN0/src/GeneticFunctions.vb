@@ -582,6 +582,11 @@ Module GeneticFunctions
         Dim TotalIndividuals As Integer = 0
         Dim AllSubSetsFound As Boolean = False
 
+        ' A bucket that got no individuals (Nothing) takes part as an empty one.
+        If IsNothing(SubSet1) Then SubSet1 = New PublicStructures.Individual() {}
+        If IsNothing(SubSet2) Then SubSet2 = New PublicStructures.Individual() {}
+        If IsNothing(SubSet3) Then SubSet3 = New PublicStructures.Individual() {}
+
         'count the individuals of the new population
         If Not IsNothing(SubSet1) Then TotalIndividuals = TotalIndividuals + SubSet1.GetUpperBound(0)
         If Not IsNothing(SubSet2) Then TotalIndividuals = TotalIndividuals + SubSet2.GetUpperBound(0)
@@ -625,8 +630,9 @@ Module GeneticFunctions
         ' on the pair (CrossCount, CrossCount+1).
         If CrossCount / 2 <> Int(CrossCount / 2) Then CrossCount = CrossCount + 1
         ' This crosses the pairs (0,1), (2,3) … (CrossCount, CrossCount+1). For example, with
-        ' upper bound 20, CrossCount is 12 and indices 0..13 are crossed.
-        For i = 0 To CrossCount Step 2
+        ' upper bound 20, CrossCount is 12 and indices 0..13 are crossed. A pair needs both its
+        ' members, so with upper bound 0 nothing is crossed and with 2 only (0,1).
+        For i = 0 To Math.Min(CrossCount, SubSet3.GetUpperBound(0) - 1) Step 2
             Dim Children() As PublicStructures.Individual = CrossingOver(SubSet3(i), SubSet3(i + 1))
             SubSet3(i) = Children(0)
             SubSet3(i + 1) = Children(1)
@@ -634,7 +640,7 @@ Module GeneticFunctions
         ' Continuing that example, DuplicationEnd is 18, so indices 13..18 go through Duplication
         ' and 19..20 are mutated.
         Dim DuplicationEnd As Integer = CInt(Int(1.5 * CrossCount))
-        For i = CrossCount + 1 To DuplicationEnd
+        For i = CrossCount + 1 To Math.Min(DuplicationEnd, SubSet3.GetUpperBound(0))
             ' Duplication returns its input, so these individuals pass into the new population
             ' unchanged.
             SubSet3(i) = Duplication(SubSet3(i))

@@ -126,10 +126,9 @@ Public Class Genetic_Optimizator
             ' and the reference-return code are read again from the form on every generation.
             Dim NewPop As Population = Reproduction(Sel_Individuals, OK_Individuals, N_Individuals, RepFactor, CBstepSize.Text, SharpeWeight, GetSelectedRefReturn)
 
-            ' Each bucket is reset to one default element rather than to Nothing. A bucket that
-            ' gets no members in this generation is therefore passed to the next Reproduction call
-            ' as a one-element array holding that empty slot. In the first generation the same
-            ' bucket would be passed as Nothing.
+            ' Each bucket is reset to one default element rather than to Nothing; a bucket that
+            ' gets no members in this generation is set back to Nothing after the loop, as in the
+            ' first generation, so Reproduction never gets that empty slot.
             ReDim Sel_Individuals(0)
             ReDim OK_Individuals(0)
             ReDim N_Individuals(0)
@@ -165,6 +164,9 @@ Public Class Genetic_Optimizator
                     End If
                 End If
             Next
+            If IsNothing(Sel_Individuals(0).MktArray) Then Sel_Individuals = Nothing
+            If IsNothing(OK_Individuals(0).MktArray) Then OK_Individuals = Nothing
+            If IsNothing(N_Individuals(0).MktArray) Then N_Individuals = Nothing
 
             SendPopulationToGrid(NewPop, gen)
             ' This repaints after each generation so progress is visible while the loop keeps the

@@ -583,7 +583,7 @@ Partial Public Class OptimChild
         If NumSelected = 12 Then Comb = 4368
 
         LblWait.Visible = True
-        ActiveForm.Refresh()
+        Me.Refresh()
 
         'Perla nuova analisi
         Dim AutoFrontierNotAvailable As Boolean = True

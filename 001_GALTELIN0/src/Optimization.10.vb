@@ -38,6 +38,7 @@ Partial Public Class Optimization
             GetPortfolio.Ret1y = GridAllocations(49, I).Value : GetPortfolio.Vol1y = GridAllocations(50, I).Value : GetPortfolio.Ret_Vol = GridAllocations(51, I).Value : GetPortfolio.NumOfAssets = GridAllocations(52, I).Value
             Exit Function
 ErrorHandler:
+            On Error GoTo -1
             ' The shifts add up, so successive tries use (r+0.01, v), (r-0.01, v), (r, v-0.01) and
             ' (r, v+0.01) around the original r and v.
             If J = 1 Then

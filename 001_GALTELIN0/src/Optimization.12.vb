@@ -244,6 +244,8 @@ Partial Public Class Optimization
             ' The currency is read once, so every holding is profiled against the same currency.
             For n = 0 To OptimalPort.NumOfAssets - 1
                 PortAssets(n).MktRiskProfile = GetMktRiskProfile(PortAssets(n).MktCodes, Crncy)
+                ' Suitability reads each market's return and volatility by name.
+                PortAssets(n).MktName = GetMktName(PortAssets(n).MktCodes)
             Next n
 
             For n = 0 To OptimalPort.NumOfAssets - 1

@@ -359,8 +359,8 @@ Partial Public Class Optimization
         x = x + 30
         e.Graphics.DrawString("Tolleranza al rischio", CFont10B, Brushes.DarkGray, 80, x)
         e.Graphics.DrawString("Ast. Allocation", CFont10B, Brushes.DarkGray, AstAllocPos, x)
-        e.Graphics.DrawString("Portfolio VAR", CFont10B, Brushes.DarkGray, VarPos, x)
-        e.Graphics.DrawString("Portfolio Vol.", CFont10B, Brushes.DarkGray, VolPos, x)
+        e.Graphics.DrawString("Portfolio Vol.", CFont10B, Brushes.DarkGray, VarPos, x)
+        e.Graphics.DrawString("Portfolio VAR", CFont10B, Brushes.DarkGray, VolPos, x)
         ' **********************************************************************************************
         'P1
         x = x + 25
@@ -389,7 +389,7 @@ Partial Public Class Optimization
 
         End If
         Coord1.X = VarPos + 40 : R1.Location = Coord1
-        ' ImgP1R1, ImgP1R2 and ImgP1R3 feed the asset allocation, VAR and volatility columns in
+        ' ImgP1R1, ImgP1R2 and ImgP1R3 feed the asset allocation, volatility and VAR columns in
         ' that order. The same pattern holds for P2 to P7.
         If ImgP1R2.Image Is SuitableImg Then
             e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)

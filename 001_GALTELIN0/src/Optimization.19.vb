@@ -358,6 +358,8 @@ Partial Public Class Optimization
                 ' less and none has shorting enabled.
                 Dim msg As DialogResult
                 msg = MsgBox(MarketName, MsgBoxStyle.Critical, "Ottimizzazione non eseguibile")
+                btnBG.Text = "START"
+                Exit Sub
 
             End If
 

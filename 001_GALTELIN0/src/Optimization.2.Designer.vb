@@ -296,6 +296,7 @@ Partial Class Optimization
         MinRet.Name = "MinRet"
         MinRet.Size = New System.Drawing.Size(48, 20)
         MinRet.TabIndex = 275
+        MinRet.Text = "0%"
         MinRet.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         ToolTip1.SetToolTip(MinRet, "This is the minimum annual rate of reuturn that" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "you'ld like to earn over the specified time horizon")
         ShortfallProb.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))

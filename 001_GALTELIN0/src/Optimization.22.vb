@@ -798,16 +798,16 @@ Partial Public Class Optimization
         Dim Prof6Vol As Boolean = False
         Dim Prof7Vol As Boolean = False
 
-        ' Rule 2 reads volatility from GridDetails cell Item(1, 1), not from Vol1y, and compares
+        ' Rule 2 reads the average's volatility from TxtAvgVol and compares
         ' it with SigmaMax. Both lose the "%" and are divided by 100, so they only need to be in
         ' the same units. Example: "12.5%" against "15%" passes and "16%" fails; equality passes.
-        If CDbl(Replace(GridDetails.Item(1, 1).Value, "%", "")) / 100 <= CDbl(Replace(ClientRiskProfileArr(0).SigmaMax, "%", "")) / 100 Then Prof1Vol = True
-        If CDbl(Replace(GridDetails.Item(1, 1).Value, "%", "")) / 100 <= CDbl(Replace(ClientRiskProfileArr(1).SigmaMax, "%", "")) / 100 Then Prof2Vol = True
-        If CDbl(Replace(GridDetails.Item(1, 1).Value, "%", "")) / 100 <= CDbl(Replace(ClientRiskProfileArr(2).SigmaMax, "%", "")) / 100 Then Prof3Vol = True
-        If CDbl(Replace(GridDetails.Item(1, 1).Value, "%", "")) / 100 <= CDbl(Replace(ClientRiskProfileArr(3).SigmaMax, "%", "")) / 100 Then Prof4Vol = True
-        If CDbl(Replace(GridDetails.Item(1, 1).Value, "%", "")) / 100 <= CDbl(Replace(ClientRiskProfileArr(4).SigmaMax, "%", "")) / 100 Then Prof5Vol = True
-        If CDbl(Replace(GridDetails.Item(1, 1).Value, "%", "")) / 100 <= CDbl(Replace(ClientRiskProfileArr(5).SigmaMax, "%", "")) / 100 Then Prof6Vol = True
-        If CDbl(Replace(GridDetails.Item(1, 1).Value, "%", "")) / 100 <= CDbl(Replace(ClientRiskProfileArr(6).SigmaMax, "%", "")) / 100 Then Prof7Vol = True
+        If CDbl(Replace(TxtAvgVol.Text, "%", "")) / 100 <= CDbl(Replace(ClientRiskProfileArr(0).SigmaMax, "%", "")) / 100 Then Prof1Vol = True
+        If CDbl(Replace(TxtAvgVol.Text, "%", "")) / 100 <= CDbl(Replace(ClientRiskProfileArr(1).SigmaMax, "%", "")) / 100 Then Prof2Vol = True
+        If CDbl(Replace(TxtAvgVol.Text, "%", "")) / 100 <= CDbl(Replace(ClientRiskProfileArr(2).SigmaMax, "%", "")) / 100 Then Prof3Vol = True
+        If CDbl(Replace(TxtAvgVol.Text, "%", "")) / 100 <= CDbl(Replace(ClientRiskProfileArr(3).SigmaMax, "%", "")) / 100 Then Prof4Vol = True
+        If CDbl(Replace(TxtAvgVol.Text, "%", "")) / 100 <= CDbl(Replace(ClientRiskProfileArr(4).SigmaMax, "%", "")) / 100 Then Prof5Vol = True
+        If CDbl(Replace(TxtAvgVol.Text, "%", "")) / 100 <= CDbl(Replace(ClientRiskProfileArr(5).SigmaMax, "%", "")) / 100 Then Prof6Vol = True
+        If CDbl(Replace(TxtAvgVol.Text, "%", "")) / 100 <= CDbl(Replace(ClientRiskProfileArr(6).SigmaMax, "%", "")) / 100 Then Prof7Vol = True
 
         ' Same exact-"N" rule as Rule 1: a disabled volatility check counts as passed.
         If ClientRiskProfileArr(0).Rule2ON = "N" Then Prof1Vol = True
@@ -831,12 +831,12 @@ Partial Public Class Optimization
         Dim ConfLevel As Double
         Dim TimeBucket As String
 
-        ' Return and volatility for the VaR test come from GridDetails, not from the averaged
-        ' portfolio computed above. The yearly volatility is converted to one week and the return
+        ' Return and volatility for the VaR test are the averaged portfolio's, from TxtAvgRet
+        ' and TxtAvgVol. The yearly volatility is converted to one week and the return
         ' is taken as a fraction. Despite the Prof1 names, these two values are used for all seven
         ' profiles.
-        Prof1Sgm = PortfolioFunctions.SigmaBasedChangedIID((CDbl(Replace(GridDetails.Item(1, 1).Value, "%", "")) / 100), "1y", "1w")
-        Prof1Ret = CDbl(Replace(GridDetails.Item(1, 0).Value, "%", "")) / 100
+        Prof1Sgm = PortfolioFunctions.SigmaBasedChangedIID((CDbl(Replace(TxtAvgVol.Text, "%", "")) / 100), "1y", "1w")
+        Prof1Ret = CDbl(Replace(TxtAvgRet.Text, "%", "")) / 100
         ' ConfLevel stays in percent units: "99%" becomes 99, not 0.99, and GetVar receives it
         ' that way.
         ConfLevel = CDbl(Replace(ClientRiskProfileArr(0).VarConf, "%", ""))

@@ -336,7 +336,7 @@ Partial Public Class Optimization
 
         ' These two AltMktName values mean no alternatives were produced. The grid and filters are
         ' then left as they were. Element 0 must exist for this check.
-        If mktAlternatives(0).AltMktName = "less than 1" Or mktAlternatives(0).AltMktName = "more than 11" Then Exit Sub
+        If mktAlternatives(0).AltMktName = "meno di 1" Or mktAlternatives(0).AltMktName = "più di 11" Then Exit Sub
 
         GridAlternatives.Rows.Clear()
         ' Set before rows are added so every new row takes the 18 pixel height.

@@ -95,7 +95,7 @@ Partial Public Class Optimization
                     altMkt(i).AltMktName = GetMktName(altMkt(i).AltMktCode)
                     altMkt(i).AltCrncy = GetMktCrncy(altMkt(i).AltMktName)
                     altMkt(i).AltGeoArea = GetMktArea(altMkt(i).AltMktName)
-                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktCode)
+                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktName)
                     ' ExpRet9m is scaled linearly to twelve months, not compounded. A nine-month
                     ' figure of 6 becomes 6 / 9 * 12 = 8, and -3 becomes -4. The lookup uses the
                     ' market name, so AltMktName must already be set.
@@ -128,7 +128,7 @@ Partial Public Class Optimization
                     altMkt(i).AltMktName = GetMktName(altMkt(i).AltMktCode)
                     altMkt(i).AltCrncy = GetMktCrncy(altMkt(i).AltMktName)
                     altMkt(i).AltGeoArea = GetMktArea(altMkt(i).AltMktName)
-                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktCode)
+                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktName)
                     altMkt(i).ExpRet12m = (GetMktExpRetVol(altMkt(i).AltMktName, GetSelectedRefReturn).ExpRet9m / 9) * 12
                 Next
                 ' The order of this list does not change the result, because each entry is matched
@@ -184,7 +184,7 @@ Partial Public Class Optimization
                     altMkt(i).AltMktName = GetMktName(altMkt(i).AltMktCode)
                     altMkt(i).AltCrncy = GetMktCrncy(altMkt(i).AltMktName)
                     altMkt(i).AltGeoArea = GetMktArea(altMkt(i).AltMktName)
-                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktCode)
+                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktName)
                     altMkt(i).ExpRet12m = (GetMktExpRetVol(altMkt(i).AltMktName, GetSelectedRefReturn).ExpRet9m / 9) * 12
                 Next
                 For i = 0 To rhoPairsRefRowArray1.GetUpperBound(0)
@@ -241,7 +241,7 @@ Partial Public Class Optimization
                     altMkt(i).AltMktName = GetMktName(altMkt(i).AltMktCode)
                     altMkt(i).AltCrncy = GetMktCrncy(altMkt(i).AltMktName)
                     altMkt(i).AltGeoArea = GetMktArea(altMkt(i).AltMktName)
-                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktCode)
+                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktName)
                     altMkt(i).ExpRet12m = (GetMktExpRetVol(altMkt(i).AltMktName, GetSelectedRefReturn).ExpRet9m / 9) * 12
                 Next
                 For i = 0 To rhoPairsRefRowArray1.GetUpperBound(0)
@@ -313,7 +313,7 @@ Partial Public Class Optimization
                     altMkt(i).AltMktName = GetMktName(altMkt(i).AltMktCode)
                     altMkt(i).AltCrncy = GetMktCrncy(altMkt(i).AltMktName)
                     altMkt(i).AltGeoArea = GetMktArea(altMkt(i).AltMktName)
-                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktCode)
+                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktName)
                     altMkt(i).ExpRet12m = (GetMktExpRetVol(altMkt(i).AltMktName, GetSelectedRefReturn).ExpRet9m / 9) * 12
                 Next
                 For i = 0 To rhoPairsRefRowArray1.GetUpperBound(0)
@@ -396,7 +396,7 @@ Partial Public Class Optimization
                     altMkt(i).AltMktName = GetMktName(altMkt(i).AltMktCode)
                     altMkt(i).AltCrncy = GetMktCrncy(altMkt(i).AltMktName)
                     altMkt(i).AltGeoArea = GetMktArea(altMkt(i).AltMktName)
-                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktCode)
+                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktName)
                     altMkt(i).ExpRet12m = (GetMktExpRetVol(altMkt(i).AltMktName, GetSelectedRefReturn).ExpRet9m / 9) * 12
                 Next
                 For i = 0 To rhoPairsRefRowArray1.GetUpperBound(0)
@@ -495,7 +495,7 @@ Partial Public Class Optimization
                     altMkt(i).AltMktName = GetMktName(altMkt(i).AltMktCode)
                     altMkt(i).AltCrncy = GetMktCrncy(altMkt(i).AltMktName)
                     altMkt(i).AltGeoArea = GetMktArea(altMkt(i).AltMktName)
-                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktCode)
+                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktName)
                     altMkt(i).ExpRet12m = (GetMktExpRetVol(altMkt(i).AltMktName, GetSelectedRefReturn).ExpRet9m / 9) * 12
                 Next
                 For i = 0 To rhoPairsRefRowArray1.GetUpperBound(0)
@@ -607,7 +607,7 @@ Partial Public Class Optimization
                     altMkt(i).AltMktName = GetMktName(altMkt(i).AltMktCode)
                     altMkt(i).AltCrncy = GetMktCrncy(altMkt(i).AltMktName)
                     altMkt(i).AltGeoArea = GetMktArea(altMkt(i).AltMktName)
-                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktCode)
+                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktName)
                     altMkt(i).ExpRet12m = (GetMktExpRetVol(altMkt(i).AltMktName, GetSelectedRefReturn).ExpRet9m / 9) * 12
                 Next
                 For i = 0 To rhoPairsRefRowArray1.GetUpperBound(0)
@@ -734,7 +734,7 @@ Partial Public Class Optimization
                     altMkt(i).AltMktName = GetMktName(altMkt(i).AltMktCode)
                     altMkt(i).AltCrncy = GetMktCrncy(altMkt(i).AltMktName)
                     altMkt(i).AltGeoArea = GetMktArea(altMkt(i).AltMktName)
-                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktCode)
+                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktName)
                     altMkt(i).ExpRet12m = (GetMktExpRetVol(altMkt(i).AltMktName, GetSelectedRefReturn).ExpRet9m / 9) * 12
                 Next
                 For i = 0 To rhoPairsRefRowArray1.GetUpperBound(0)
@@ -876,7 +876,7 @@ Partial Public Class Optimization
                     altMkt(i).AltMktName = GetMktName(altMkt(i).AltMktCode)
                     altMkt(i).AltCrncy = GetMktCrncy(altMkt(i).AltMktName)
                     altMkt(i).AltGeoArea = GetMktArea(altMkt(i).AltMktName)
-                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktCode)
+                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktName)
                     altMkt(i).ExpRet12m = (GetMktExpRetVol(altMkt(i).AltMktName, GetSelectedRefReturn).ExpRet9m / 9) * 12
                 Next
                 For i = 0 To rhoPairsRefRowArray1.GetUpperBound(0)
@@ -1034,7 +1034,7 @@ Partial Public Class Optimization
                     altMkt(i).AltMktName = GetMktName(altMkt(i).AltMktCode)
                     altMkt(i).AltCrncy = GetMktCrncy(altMkt(i).AltMktName)
                     altMkt(i).AltGeoArea = GetMktArea(altMkt(i).AltMktName)
-                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktCode)
+                    altMkt(i).AltAssetClass = GetMktClass(altMkt(i).AltMktName)
                     altMkt(i).ExpRet12m = (GetMktExpRetVol(altMkt(i).AltMktName, GetSelectedRefReturn).ExpRet9m / 9) * 12
                 Next
                 For i = 0 To rhoPairsRefRowArray1.GetUpperBound(0)

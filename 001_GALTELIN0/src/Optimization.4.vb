@@ -285,6 +285,8 @@ Partial Public Class Optimization
         ' Values are divided by 100 for FormatPercent, and the third column is return over
         ' volatility, for example 7.35 / 12.5 = 0.588.
         GridAverage.Rows.Add(FormatPercent(ExpRet / 100, 2), FormatPercent(ExpVol / 100, 2), FormatNumber(ExpRet / ExpVol, 3))
+        ' Mono raises RowsAdded before the new row's values are set, so the average is taken again.
+        GetAvgPtf()
 
         MsgError = MsgBox("Allocazione aggiunta con successo" & vbLf & NumberOfPtf + 1 & " allocazioni da mediare")
 

@@ -17,6 +17,8 @@ Public Class PCA
         With Me.GridCorrel
             .Rows.Clear()
             .ColumnCount = CSng(Me.TxtNumOfAssets.Text)
+            ' Off before RowCount, so that all n rows are real rows (Mono drops values set in the new-row placeholder).
+            .AllowUserToAddRows = False
             .RowCount = CSng(Me.TxtNumOfAssets.Text)
             .RowTemplate.Height = 16
             .CellBorderStyle = DataGridViewCellBorderStyle.Sunken
@@ -25,7 +27,7 @@ Public Class PCA
             .AllowUserToOrderColumns = False
             .AllowUserToDeleteRows = False
 
-            .Rows(n - 1).ReadOnly = True
+            ' No read-only last row: Mono drops values set in read-only cells (its diagonal, mirrored rhos).
         End With
 
         Me.GridCorrel.ColumnHeadersHeight = 25

@@ -154,6 +154,7 @@ Partial Public Class PortfolioBuilder
 
         lblGettingData.Visible = False
         SendInstrumentsToGrid(portfolio)
+        populateCombos()
 
     End Sub
 
@@ -276,7 +277,7 @@ Partial Public Class PortfolioBuilder
             .CellStyle.Type = iGCellType.Text
             .CellStyle.FormatString = "{0:#.00%}"
             .ColHdrStyle.TextAlign = iGContentAlignment.MiddleCenter
-            .Key = "Sigma1y"
+            .Key = "Sigma1Y"
         End With
         iGCol = iGridStrumenti.Cols.Add()
         With iGCol
@@ -285,7 +286,7 @@ Partial Public Class PortfolioBuilder
             .CellStyle.Type = iGCellType.Text
             .CellStyle.FormatString = "{0:#.00%}"
             .ColHdrStyle.TextAlign = iGContentAlignment.MiddleCenter
-            .Key = "Sigma3y"
+            .Key = "Sigma3Y"
         End With
         iGCol = iGridStrumenti.Cols.Add()
         With iGCol
@@ -294,7 +295,7 @@ Partial Public Class PortfolioBuilder
             .CellStyle.Type = iGCellType.Text
             .CellStyle.FormatString = "{0:#.00%}"
             .ColHdrStyle.TextAlign = iGContentAlignment.MiddleCenter
-            .Key = "Sigma5y"
+            .Key = "Sigma5Y"
         End With
         iGCol = iGridStrumenti.Cols.Add()
         With iGCol
@@ -321,6 +322,15 @@ Partial Public Class PortfolioBuilder
             .CellStyle.Type = iGCellType.Text
             .ColHdrStyle.TextAlign = iGContentAlignment.MiddleCenter
             .Key = "Ret_Vol_Ratio_5y"
+        End With
+        iGCol = iGridStrumenti.Cols.Add()
+        With iGCol
+            ' Fund house of a FUND, exchange suffix of an ETP: read by the filters and populateCombos.
+            .Text = "Info"
+            .Width = 90
+            .CellStyle.Type = iGCellType.Text
+            .ColHdrStyle.TextAlign = iGContentAlignment.MiddleCenter
+            .Key = "Info"
         End With
         iGridStrumenti.TreeLines.Visible = False
         iGridStrumenti.TreeLines.Color = Color.DarkGray

@@ -541,9 +541,11 @@ Partial Public Class PortfolioBuilder
         If Not FileIO.FileSystem.FileExists(my_sCptfFile) Then Exit Sub
 
         Dim sr As New StreamReader(my_sCptfFile)
-        ' All existing lines are copied unchanged, and the new holdings are written after them.
+        ' Existing lines are copied unchanged, except an overwritten portfolio's own lines, and the
+        ' new holdings are written after them.
         Do Until sr.EndOfStream
-            sw.WriteLine(sr.ReadLine())
+            Dim oldLine As String = sr.ReadLine()
+            If Not (WriteToDisk And ParseSavedPortfolioData(oldLine).PtfName = CliPtf.PtfName) Then sw.WriteLine(oldLine)
         Loop
         sr.Close()
         sr.Dispose()

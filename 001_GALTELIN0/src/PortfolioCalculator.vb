@@ -144,9 +144,8 @@ Public Class PortfolioCalculator
                 Return
             End If
         Next
-        ' The % suffix makes 0% and 1% Integer literals, so only weights strictly between 0 and 1
-        ' pass; "100" gives 1 and is rejected, as is 0.
-        If Wgh > 0% And Wgh < 1% Then
+        ' Weights above 0 up to 1 pass: "100" gives 1 and is accepted, 0 is rejected.
+        If Wgh > 0 And Wgh <= 1 Then
             AddMktToGrid(MktName, Wgh, Leverage, ShortPos)
             UpdateTtlWgh()
             IncreaseNumOfMkts()
@@ -194,6 +193,7 @@ Public Class PortfolioCalculator
             userAssetAllocation(i).MktName = iGholdings.Rows(i).Cells(2).Value
             userAssetAllocation(i).MktCodes = GetMktCode(userAssetAllocation(i).MktName)
             userAssetAllocation(i).GeoArea = GetMktArea(userAssetAllocation(i).MktName)
+            userAssetAllocation(i).Curncy = GetMktCrncy(userAssetAllocation(i).MktName)
             ' The cell holds text such as "25.00%" from AddMktToGrid; stripping the sign and
             ' dividing by 100 gives back 0.25.
             userAssetAllocation(i).WghValues = CDbl(Replace(FixDecimalPoint(iGholdings.Rows(i).Cells(1).Value), "%", "")) / 100
@@ -321,7 +321,7 @@ Public Class PortfolioCalculator
 
         If selectedAAname = "" Then
             MsgBox("Select an asset allocation to open", MsgBoxStyle.Critical, "No asset allocation")
-            End
+            Exit Sub
         End If
 
         Dim userSettings As PublicStructures.UserSettings = GetSavedUserSettings()

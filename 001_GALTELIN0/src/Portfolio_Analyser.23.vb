@@ -305,7 +305,7 @@ Partial Public Class Portfolio_analyser
         Col.CellStyle.Type = iGCellType.Text
         Col.CellStyle.TextAlign = iGContentAlignment.MiddleRight
         Col.CellStyle.ReadOnly = iGBool.False
-        Col.Key = "Fx"
+        Col.Key = "FX"
 
         ' Quantity cells cannot be selected, though they are not marked read-only.
         Col = iGholdings.Cols.Add

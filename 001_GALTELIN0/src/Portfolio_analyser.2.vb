@@ -53,13 +53,13 @@ Partial Public Class Portfolio_analyser
 
         SavedPtfList = GetListOfPortfolios(MyUserSettings.CptfPath, MyUserSettings.CptfFile)
 
-        ' When no portfolio list comes back, this exit also skips the Alpha Vantage key prompt
-        ' below.
-        If IsNothing(SavedPtfList) Then Exit Sub
+        ' When no portfolio list comes back, the combo stays empty; the key prompt below still runs.
+        If Not IsNothing(SavedPtfList) Then
         For i As Integer = 0 To SavedPtfList.GetUpperBound(0)
 
             ComboPtf.Items.Add(SavedPtfList(i).PtfName)
         Next
+        End If
         ' Symbol search goes through Alpha Vantage, so an empty key opens the dialog that asks for
         ' one.
         If MyUserSettings.AV_API = "" Then
@@ -90,7 +90,7 @@ Partial Public Class Portfolio_analyser
 
     End Sub
 
-    Private Sub lblStockCrncy_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblStockCrncy_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblStockCrncy.TextChanged
 
         lblAmnt2.Text = "Valore in " & lblStockCrncy.Text
         If lblStockCrncy.Text = "GBp" Then lblAmnt2.Text = "Valore in GBP"
@@ -143,7 +143,7 @@ Partial Public Class Portfolio_analyser
             unita = CDbl(EtpUnits.Text)
             Fxriferimento = CDbl(lblEtpFx.Text)
             Dim PtfCrncyNoSpaces As String = Replace(PtfCrncy.Text, " ", "")
-            Dim etpcrncy As String = txtEtpCrncy.Text
+            Dim etpcrncy As String = txtEtpCur.Text
             conversione = unita * prezzo
             ' As with stocks, ETP prices in GBp are pence.
             If etpcrncy = "GBp" Then conversione = unita * prezzo / 100
@@ -166,7 +166,7 @@ Partial Public Class Portfolio_analyser
             unita = CDbl(fndUnits.Text)
             Fxriferimento = CDbl(lblFndFx.Text)
             Dim PtfCrncyNoSpaces As String = Replace(PtfCrncy.Text, " ", "")
-            Dim fndcrncy As String = txtFndCrncy.Text
+            Dim fndcrncy As String = lblFndCrncy.Text
             conversione = unita * prezzo
             ' Fund prices in GBp are pence too. Only the portfolio-currency amount is shown for
             ' funds.

@@ -6,7 +6,7 @@ Imports System.Windows.Forms.DataVisualization
 Partial Public Class Portfolio_analyser
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents docToPrint As System.Drawing.Printing.PrintDocument
+    Private WithEvents docToPrint As New System.Drawing.Printing.PrintDocument
 #Region "Private Variables"
 #End Region
 #Region "Methods"

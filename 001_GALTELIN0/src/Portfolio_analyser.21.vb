@@ -8,9 +8,9 @@ Partial Public Class Portfolio_analyser
 
 
     ''' <summary>
-    ''' Handles one page per call. The page number comes from a static counter, so page 1 lists the
-    ''' holdings, page MaxPages+1 shows composition and risk, MaxPages+2 shows the recommended
-    ''' portfolio and gap lists, and MaxPages+3 shows the backtest.
+    ''' Handles one page per call. The page number comes from a static counter, so pages 1 to
+    ''' MaxPages list the holdings, 40 a page, page MaxPages+1 shows composition and risk,
+    ''' MaxPages+2 shows the recommended portfolio and gap lists, and MaxPages+3 shows the backtest.
     ''' </summary>
     Private Sub document_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles docToPrint.PrintPage
 
@@ -82,7 +82,7 @@ Partial Public Class Portfolio_analyser
         Dim RefY As Integer = 50
         Dim RefX As Integer = 60
 
-        If PageNum = 1 Then
+        If PageNum <= MaxPages Then
 
             RefY = RefY + 60
             e.Graphics.DrawString("PORTFOLIO ANALYSIS AND OPTIMIZATION REPORT", myfontTitle, Brushes.DarkBlue, RefX, RefY)
@@ -114,7 +114,7 @@ Partial Public Class Portfolio_analyser
             e.Graphics.DrawLine(myPen, RefX + 10, RefY + 15, RefX + 615 + 70, RefY + 15)
 
 
-            For i As Integer = 0 To iGholdings.Rows.Count - 1
+            For i As Integer = (PageNum - 1) * 40 To Math.Min(PageNum * 40, iGholdings.Rows.Count) - 1
                 ' Hidden grid rows are skipped and take no vertical space.
                 If iGholdings.Rows(i).Visible = False Then Continue For
                 RefY = RefY + 19

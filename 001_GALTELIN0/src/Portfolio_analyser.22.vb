@@ -249,8 +249,7 @@ SkipCross:
             SinglePosition.LastPriceAdj = SinglePosition.LastPrice / SinglePosition.FxCrossRate
             SinglePosition.HoldingID = PtfLoaded(i).HoldingID
 
-            ' Only fund holdings are written to the grid. Other types are priced but get no row
-            ' here.
+            ' Every holding gets a grid row; a fund's first sub-position also gets a header row.
             If SinglePosition.AssetType = "Fund" Then
 
                 ' The first sub-position of a fund ("_1/" in HoldingID) gets a header row. Its
@@ -270,6 +269,7 @@ SkipCross:
                     FundHeader.Cells("Exposure").Value = FormatNumber(SinglePosition.RefMktAdjExposure / SinglePosition.Beta, 2) & " " & SinglePosition.PtfCrncy
                     FundHeader.Cells("Exposure").BackColor = Color.AntiqueWhite
                 End If
+            End If
 
                 Dim iRow As iGRow = iGholdings.Rows.Add
                 iRow.Height = 20
@@ -294,8 +294,6 @@ SkipCross:
 
                 Me.iGholdings.Refresh()
 
-            End If
-
         Next
 
         lblLoading.Text = ""
@@ -304,10 +302,11 @@ SkipCross:
     End Sub
 
     ''' <summary>
-    ''' Stores the current grid allocation under a new unique name with today's date.
+    ''' Stores the efficient allocation picked on the frontier (PtfCompo) under a new unique name
+    ''' with today's date.
     ''' </summary>
     Private Sub BtnSaveOptimalAllocation_Click(sender As Object, e As EventArgs) Handles BtnSaveOptimalAllocation.Click
-        Dim CurrentAA() As AssetAllocation = GetAAfromGrid()
+        Dim CurrentAA() As AssetAllocation = GetOptimalPtfCompo()
         Dim AaName As String
         Dim iResp As DialogResult
 
@@ -433,6 +432,9 @@ SkipCross:
             Next
 
             NewAA = GetAutoFrontier(ToOptimize)
+            ' No frontier (under 2 or over 12 sub-markets, e.g. the 13 EUR bond markets): the row
+            ' stays as it is.
+            If IsNothing(NewAA) OrElse NewAA.Length = 0 Then Exit Sub
             MkwOpt = AvgSharpePortfolio(10, NewAA)
             ' The factor is 0.02 over the parent weight, e.g. 0.02 / 0.10 = 0.2. A parent weight
             ' of zero gives an infinite factor.

@@ -462,10 +462,9 @@ Partial Public Class Portfolio_analyser
 
     Private Sub btnShowHist_Click(sender As System.Object, e As System.EventArgs) Handles btnShowHist.Click
         Dim testform As New StoricoBenchmark
+        ' An open history window is closed and a new one opened for the current fund.
         If PublicFunctions.isFormOpened(testform) Then
-            testform.Close()
-            OpenAgainFundAnalyzer()
-            Exit Sub
+            Application.OpenForms(testform.Name).Close()
         End If
 
         ' The same length rules apply: 3 characters for the currency, 12 for the ISIN.

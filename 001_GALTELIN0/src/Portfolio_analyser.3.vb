@@ -54,7 +54,7 @@ Partial Public Class Portfolio_analyser
             TempHold.AssetName = iGholdings.Cells(RowRef, "AssetName").Value
             TempHold.AssetID = iGholdings.Cells(RowRef, "ID").Value
             TempHold.AssetCrncy = iGholdings.Cells(RowRef, "Crncy").Value
-            TempHold.FxCrossRate = iGholdings.Cells(RowRef, "Fx").Value
+            TempHold.FxCrossRate = iGholdings.Cells(RowRef, "FX").Value
             TempHold.Qty = iGholdings.Cells(RowRef, "Qty").Value
             Dim x As String = PublicFunctions.CleanNonNumeric(iGholdings.Cells(RowRef, "LastPrice").Value)
             x = PublicFunctions.FixDecimalPoint(x)
@@ -211,7 +211,7 @@ RefMktSelected:
             If ChkSectors.GetItemCheckState(40) = CheckState.Checked Then MktsToTest = AddThemeMobility(MktsToTest)
             If ChkSectors.GetItemCheckState(41) = CheckState.Checked Then MktsToTest = AddThemeWater(MktsToTest)
             'Areas
-            If ChkAreas.GetItemCheckState(0) = CheckState.Checked Then MktsToTest = AddAustralia(MktsToTest)
+            If ChkAreas.GetItemCheckState(0) = CheckState.Checked Then MktsToTest = AddNorthAmerica(MktsToTest)
             If ChkAreas.GetItemCheckState(1) = CheckState.Checked Then MktsToTest = AddEurope(MktsToTest)
             If ChkAreas.GetItemCheckState(2) = CheckState.Checked Then MktsToTest = AddAsianMkts(MktsToTest)
             If ChkAreas.GetItemCheckState(3) = CheckState.Checked Then MktsToTest = AddEmergingMkts(MktsToTest)

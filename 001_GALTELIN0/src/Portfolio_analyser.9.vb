@@ -24,10 +24,9 @@ Partial Public Class Portfolio_analyser
         comboCrncy.Items.Clear()
         comboCrncy.Items.Add("all")
 
-        ' Rows are added for indexes 0 to the array's upper bound minus one, so the last array
-        ' entry is never shown. Because the grid was cleared above, row index J always matches
-        ' array index J.
-        Dim uBound As Integer = fundList.GetUpperBound(0) - 1
+        ' Rows are added for every array entry. Because the grid was cleared above, row index J
+        ' always matches array index J.
+        Dim uBound As Integer = fundList.GetUpperBound(0)
         Dim skipAdd As Boolean = False
 
         For J As Integer = 0 To uBound

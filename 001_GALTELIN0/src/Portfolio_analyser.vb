@@ -40,10 +40,10 @@ Partial Public Class Portfolio_analyser
     Friend WithEvents ComboPrevisioni As System.Windows.Forms.ComboBox
 
     ''' <summary>
-    ''' These Image fields are private and not WithEvents. Each is Nothing until assigned, and Image
-    ''' implements IDisposable.
+    ''' Images of the load and save panels' toggles: ImgOpen / ImgSaveOpen while collapsed (the
+    ''' designer's Open16), ImgClose while expanded.
     ''' </summary>
-    Private ImgClose, ImgOpen, ImgSaveOpen As Image
+    Private ImgClose As Image = My.Resources._1uparrow, ImgOpen As Image = My.Resources.Open16, ImgSaveOpen As Image = My.Resources.Open16
     ''' <summary>
     ''' This array is Nothing until it is assigned. For Nothing, UBound and For Each throw, and
     ''' Length needs a null check first.

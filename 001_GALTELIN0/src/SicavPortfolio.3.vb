@@ -48,7 +48,7 @@ Partial Public Class SicavPortfolio
             If LookThrough(i).PRICE_VAL > 0 Then
                 LookThrough(i).HeldInPortfolio.LastPrice = LookThrough(i).PRICE_VAL
             Else
-                LookThrough(i).HeldInPortfolio.LastPrice = iGridSicav.Rows(i).Cells("LastNav").Value
+                LookThrough(i).HeldInPortfolio.LastPrice = iGridSicav.Rows(i).Cells("LastNAV").Value
             End If
 
             If LookThrough(i).CRNCY = "EUR" Then

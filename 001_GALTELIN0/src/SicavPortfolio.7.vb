@@ -229,6 +229,133 @@ Partial Public Class SicavPortfolio
         End If
     End Sub
 
+    ''' <summary>
+    ''' Draws one page of the look-through report per call. Page 0 holds the totals, the averages and
+    ''' the funds listed in iGridSicav; page 1 the six charts; the next pages the look-through tree of
+    ''' GridLookThrough down to the asset-class rows, 45 rows a page.
+    ''' </summary>
+    Private Sub document_PrintPage(sender As Object, e As Printing.PrintPageEventArgs) Handles docToPrint.PrintPage
+
+        Dim newFont2 As Font = New Font("Century Gothic", 20, FontStyle.Regular)
+        Dim newFont3 As Font = New Font("Century Gothic", 12, FontStyle.Regular)
+        Dim newFont4 As Font = New Font("Tahoma", 10, FontStyle.Regular)
+        Dim newFont43 As Font = New Font("Tahoma", 8, FontStyle.Underline)
+        Dim newFont5 As Font = New Font("Arial", 8, FontStyle.Regular)
+        Dim pn As New Pen(Brushes.DarkBlue)
+        pn.Width = 1
+        pn.DashStyle = Drawing2D.DashStyle.Solid
+        Dim rightAligned As New StringFormat
+        rightAligned.Alignment = StringAlignment.Far
+
+        ' Static keeps the page index across PrintPage calls of one print job; the last page
+        ' resets it to 0 so the next job starts again from page one.
+        Static currentPage As Integer = 0
+        Dim pageBreak As Integer = 45
+        Dim x As Integer = 120
+        Dim start As Integer = 90
+        Dim rightMargin As Integer = 760
+
+        ' Only the fund rows (level 1) and their asset-class rows (levels 2 and 3) of the tree are
+        ' printed.
+        Dim treeRows As New List(Of Integer)
+        For r As Integer = 0 To GridLookThrough.Rows.Count - 1
+            If GridLookThrough.Rows(r).Level <= 3 Then treeRows.Add(r)
+        Next
+        ' Pages 0 and 1 come first, then one page per 45 tree rows.
+        Dim totPage As Integer = 1 + RoundUp(treeRows.Count / pageBreak)
+
+        If currentPage = 0 Then
+            e.Graphics.DrawString("Portafoglio in SICAV - analisi look-through", newFont2, Brushes.DarkBlue, start - 5, x)
+            x = x + 35
+            e.Graphics.DrawString(FormatDateTime(Today, DateFormat.ShortDate), newFont4, Brushes.DarkBlue, start, x)
+            x = x + 25
+            e.Graphics.DrawLine(pn, start, x, rightMargin, x)
+            x = x + 15
+            e.Graphics.DrawString("Valuta di base: " & lblBaseCrncy.Text, newFont4, Brushes.DarkBlue, start, x)
+            x = x + 20
+            e.Graphics.DrawString("Controvalore totale: " & lblM2M_totale.Text, newFont4, Brushes.DarkBlue, start, x)
+            x = x + 20
+            e.Graphics.DrawString("Totale analizzato: " & lblM2M_analizzato.Text & "   (" & lblCopertura.Text & ")", newFont4, Brushes.DarkBlue, start, x)
+            x = x + 20
+            e.Graphics.DrawString("Non analizzato: " & lblM2M_escluso.Text, newFont4, Brushes.DarkBlue, start, x)
+            x = x + 30
+            e.Graphics.DrawString("Stima Duration: " & txtAvgDuration.Text & "    Rating medio: " & txtAvgRtg.Text & "    Cedola media: " & txtAvgYield.Text, newFont4, Brushes.DarkBlue, start, x)
+            x = x + 45
+
+            Dim col1 As Integer = start
+            Dim col2 As Integer = col1 + 100
+            Dim col3 As Integer = col2 + 300
+            Dim col4 As Integer = col3 + 130
+            Dim col5 As Integer = col4 + 130
+            e.Graphics.DrawString("ISIN", newFont43, Brushes.DarkBlue, col1, x)
+            e.Graphics.DrawString("NOME SICAV", newFont43, Brushes.DarkBlue, col2, x)
+            e.Graphics.DrawString("VALUTA", newFont43, Brushes.DarkBlue, col3, x)
+            e.Graphics.DrawString("QUOTE", newFont43, Brushes.DarkBlue, col4, x, rightAligned)
+            e.Graphics.DrawString("ANALISI", newFont43, Brushes.DarkBlue, col5, x, rightAligned)
+            x = x + 5
+            For j As Integer = 0 To iGridSicav.Rows.Count - 1
+                x = x + 18
+                ' The page holds about 35 funds below the figures; the rest is left off.
+                If x > 1050 Then Exit For
+                Dim res As String = iGridSicav.Cells(j, "FundName").Text
+                If Len(res) > 45 Then res = Mid(res, 1, 42) & "..."
+                e.Graphics.DrawString(iGridSicav.Cells(j, "FundIsin").Text, newFont5, Brushes.DarkBlue, col1, x)
+                e.Graphics.DrawString(res, newFont5, Brushes.DarkBlue, col2, x)
+                e.Graphics.DrawString(iGridSicav.Cells(j, "FundCrncy").Text, newFont5, Brushes.DarkBlue, col3 + 3, x)
+                e.Graphics.DrawString(iGridSicav.Cells(j, "Shares").Text, newFont5, Brushes.DarkBlue, col4, x, rightAligned)
+                ' LookThrough(j) describes grid row j after ANALISI; a fund without analytic data is
+                ' the one listed in iGridEscluse.
+                If Not IsNothing(LookThrough) AndAlso j <= LookThrough.GetUpperBound(0) Then
+                    e.Graphics.DrawString(If(LookThrough(j).GenericError = "No SicavOnline", "esclusa", "analizzata"), newFont5, Brushes.DarkBlue, col5, x, rightAligned)
+                End If
+            Next
+        End If
+
+        If currentPage = 1 Then
+            ' Six charts, two a row, each under its title.
+            Dim charts() As DataVisualization.Charting.Chart = {ClassChart, GeoChart, SectorChart, ChartStyle, RatingChart, MaturityChart}
+            Dim titles() As String = {"Asset allocation complessiva", "Esposizione per area geografica", "Esposizione per settore",
+                                      "Stile azionario", "Rating", "Composizione per scadenze"}
+            For k As Integer = 0 To charts.GetUpperBound(0)
+                Dim cx As Integer = start + (k Mod 2) * 340
+                Dim cy As Integer = x + (k \ 2) * 320
+                e.Graphics.DrawString(titles(k), newFont3, Brushes.DarkBlue, cx, cy)
+                Dim rect As New Rectangle(cx, cy + 25, 320, 270)
+                charts(k).Printing.PrintPaint(e.Graphics, rect)
+            Next
+        End If
+
+        If currentPage > 1 Then
+            e.Graphics.DrawString("Composizione look-through dei fondi", newFont3, Brushes.DarkBlue, start, x)
+            x = x + 40
+            For j As Integer = (currentPage - 2) * pageBreak To Math.Min((currentPage - 1) * pageBreak - 1, treeRows.Count - 1)
+                Dim r As Integer = treeRows(j)
+                x = x + 18
+                If GridLookThrough.Rows(r).Level = 1 Then
+                    ' A fund row: ISIN, name and currency, with a rule above it.
+                    x = x + 6
+                    e.Graphics.DrawLine(pn, start, x - 3, rightMargin, x - 3)
+                    e.Graphics.DrawString(GridLookThrough.Cells(r, "isin").Text & "  " & GridLookThrough.Cells(r, "name").Text & "  " &
+                                          GridLookThrough.Cells(r, "crncy").Text & "  " & GridLookThrough.Cells(r, "free1").Text, newFont4, Brushes.DarkBlue, start, x)
+                Else
+                    e.Graphics.DrawString(GridLookThrough.Cells(r, "name").Text, newFont5, Brushes.DarkBlue, start + 40 * (GridLookThrough.Rows(r).Level - 1), x)
+                    e.Graphics.DrawString(GridLookThrough.Cells(r, "free1").Text, newFont5, Brushes.DarkBlue, start + 480, x, rightAligned)
+                    e.Graphics.DrawString(GridLookThrough.Cells(r, "free2").Text, newFont5, Brushes.DarkBlue, start + 500, x)
+                End If
+            Next
+        End If
+
+        'condizioni multi pagina
+        If currentPage < totPage Then
+            e.HasMorePages = True
+            currentPage += 1
+        Else
+            e.HasMorePages = False
+            currentPage = 0
+        End If
+
+    End Sub
+
     Private Sub Button1_Click_1(sender As System.Object, e As System.EventArgs)
         ClassChart.Series("Classes").IsVisibleInLegend = True
     End Sub
@@ -331,8 +458,8 @@ Partial Public Class SicavPortfolio
         ' to 4.
         ReDim LoadedPortfolio(xlRange.Rows.Count - 1)
         ' Cells(i, n) counts from the top-left of UsedRange, not from A1, so the four columns are
-        ' taken relative to the used area.
-        For i = 1 To xlRange.Rows.Count
+        ' taken relative to the used area. Row 1 is the header: slot 0 stays empty and is skipped below.
+        For i = 2 To xlRange.Rows.Count
             nowValue = xlRange.Cells(i, 1)
             LoadedPortfolio(i - 1).FndName = nowValue.value
             nowValue = xlRange.Cells(i, 2)
@@ -340,7 +467,7 @@ Partial Public Class SicavPortfolio
             nowValue = xlRange.Cells(i, 3)
             LoadedPortfolio(i - 1).FndCrncy = nowValue.value
             nowValue = xlRange.Cells(i, 4)
-            ' CDbl turns an empty cell into 0 but throws on non-numeric text, so every used row
+            ' CDbl turns an empty cell into 0 but throws on non-numeric text, so every data row
             ' needs a number or a blank in column 4.
             LoadedPortfolio(i - 1).FndQty = CDbl(nowValue.value)
         Next

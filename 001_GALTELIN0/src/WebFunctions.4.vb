@@ -99,9 +99,15 @@ Partial Module WebFunctions
     End Sub
 
 
+    ''' <summary>
+    ''' Name, exchange and profile from the company overview of the ticker (GetYName reads the name).
+    ''' </summary>
     Public Function GetStockInfo(ticker As String) As PublicStructures.StockInfo
         Dim Result As PublicStructures.StockInfo
-
+        Dim Profile As PublicStructures.CompanyProfile = YahooFunctions.GetAV_CompanyOverview(ticker)
+        Result.Name = Profile.Name
+        Result.Exchange = Profile.Exchange
+        Result.Profile = Profile.Description
         Return Result
     End Function
     Public Function ReutersSymbolLookup(testo As String) As PublicStructures.ReutersLookupResult()
@@ -421,24 +427,75 @@ Partial Module WebFunctions
 
         Return result
     End Function
+    ''' <summary>
+    ''' Asset class weights of the fund page, in percent as the page shows them (Morningstar
+    ''' divides them by 100 for its chart).
+    ''' </summary>
     Public Function MorningstarAstAlloc(url As String) As ClassAlloc
         Dim result As ClassAlloc
-
-
+        Dim PageText As String = MorningstarGetHTTP(url)
+        result.EquityWgh = MorningstarLineNumber(PageText, "Azioni")
+        result.BondWgh = MorningstarLineNumber(PageText, "Obbligazioni")
+        result.CashWgh = MorningstarLineNumber(PageText, "Liquidità")
+        result.OtherWgh = MorningstarLineNumber(PageText, "Altro")
         Return result
     End Function
 
+    ''' <summary>
+    ''' The Morningstar category, read like the Assogestioni one; "" when the page has none.
+    ''' </summary>
     Public Function MorningstarCategory(url As String) As String
         Dim result As String
+        result = MorningstarLineText(MorningstarGetHTTP(url), "Categoria Morningstar")
         Return result
     End Function
+    ''' <summary>
+    ''' Maturity buckets of the bond part: page percentages returned as fractions of 1.
+    ''' </summary>
     Public Function MorningstarMaturityAlloc(url As String) As MaturityAlloc
         Dim result As MaturityAlloc
+        Dim PageText As String = MorningstarGetHTTP(url)
+        result.PCT_1_3 = MorningstarLineNumber(PageText, "Da 1 a 3 anni") / 100
+        result.PCT_3_5 = MorningstarLineNumber(PageText, "Da 3 a 5 anni") / 100
+        result.PCT_5_7 = MorningstarLineNumber(PageText, "Da 5 a 7 anni") / 100
+        result.PCT_7_10 = MorningstarLineNumber(PageText, "Da 7 a 10 anni") / 100
+        result.PCT_10_15 = MorningstarLineNumber(PageText, "Da 10 a 15 anni") / 100
+        result.PCT_15_20 = MorningstarLineNumber(PageText, "Da 15 a 20 anni") / 100
+        result.PCT_20_30 = MorningstarLineNumber(PageText, "Da 20 a 30 anni") / 100
+        result.PCT_oltre30 = MorningstarLineNumber(PageText, "Oltre 30 anni") / 100
         Return result
     End Function
+    ''' <summary>
+    ''' Credit quality of the bond part: page percentages returned as fractions of 1.
+    ''' </summary>
     Public Function MorningstarRatingAlloc(url As String) As RatingAlloc
         Dim result As RatingAlloc
+        Dim PageText As String = MorningstarGetHTTP(url)
+        result.AAA = MorningstarLineNumber(PageText, "AAA") / 100
+        result.AA = MorningstarLineNumber(PageText, "AA") / 100
+        result.A = MorningstarLineNumber(PageText, "A") / 100
+        result.BBB = MorningstarLineNumber(PageText, "BBB") / 100
+        result.BB = MorningstarLineNumber(PageText, "BB") / 100
+        result.B = MorningstarLineNumber(PageText, "B") / 100
         Return result
+    End Function
+    ''' <summary>
+    ''' Text of the "line text" cell in the row whose heading cell reads label
+    ''' (`>label</td><td class="line text">value</td>`); "" when the page has no such row.
+    ''' </summary>
+    Private Function MorningstarLineText(PageText As String, label As String) As String
+        Dim strDoppio As String = """"
+        If InStr(PageText, ">" & label & "</td>", CompareMethod.Binary) <= 0 Then Return ""
+        Dim RowText As String = ExtractString(PageText, ">" & label & "</td>", "</tr>")
+        Return CleanedText(ExtractString(RowText, "line text" & strDoppio & ">", "</td>"))
+    End Function
+    ''' <summary>
+    ''' The number in that cell ("12,5" or "12.5"); 0 when the row is missing or not a number.
+    ''' </summary>
+    Private Function MorningstarLineNumber(PageText As String, label As String) As Double
+        Dim value As String = FixDecimalPoint(Replace(MorningstarLineText(PageText, label), "%", ""))
+        If Not IsNumeric(value) Then Return 0
+        Return CDbl(value)
     End Function
 
     Public Function MorningstarGetHTTP(url As String) As String

@@ -1236,7 +1236,7 @@ Partial Module WebFunctions
          rin.AVG_DUR = AvgDuration(rin)
          'ASSOGEST
          ur = GetFundUrl(isin, crncy)
-         If ur <> "" Then
+         If ur <> "no data" Then
             Dim r2 As Fund
             r2 = MorningstarIT_basic(ur)
             rin.ASSOGEST = r2.ASSOGEST

@@ -5,7 +5,7 @@ Imports System.Data.OleDb
 
 Partial Module WebFunctions
 
-    Private DB_Con As New OleDbConnection
+    Private DB_Con As OleDbConnection
     Private DB_path As String
     Private DB_name As String
     Private DB_provider As String
@@ -40,6 +40,7 @@ Partial Module WebFunctions
             myHttpWebResponse = CType(myHttpWebRequest.GetResponse(), HttpWebResponse)
             myStreamReader = New StreamReader(myHttpWebResponse.GetResponseStream())
             HtmlCode = myStreamReader.ReadToEnd()
+            myHttpWebResponse.Close()
         Catch e As Exception
         End Try
         Return HtmlCode

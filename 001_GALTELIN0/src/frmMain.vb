@@ -73,7 +73,7 @@ Public Class frmMain
         ' RowTemplate only affects rows added afterwards, so the height must be set before the
         ' checks below add their alerts.
         GridAlerts.Rows.Clear()
-        GridAlerts.RowTemplate.Height = 17
+        GridAlerts.RowTemplate.Height = 18
         ' Paints the form before the checks, which may block on message boxes or the setup dialog.
         Me.Refresh()
         ' Configuration is checked first: on a first run the setup dialog is modal and finishes
@@ -88,7 +88,7 @@ Public Class frmMain
     Private Sub CheckConfiguration()
         Dim appPath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
         ' A missing Settings.stgs next to the executable is treated as a first installation.
-        If Not FileIO.FileSystem.FileExists(appPath & "\Settings.stgs") Then
+        If Not FileIO.FileSystem.FileExists(appPath & "\settings.stgs") Then
             PrimaInstallazione()
         Else
             Dim sett As UserSettings
@@ -182,7 +182,7 @@ Public Class frmMain
         GridAlerts.Item(1, GridAlerts.Rows.Count - 1).Value = Message
         ' Column 2 holds the "hide" text that GridAlerts_MouseDown reacts to.
         GridAlerts.Item(2, GridAlerts.Rows.Count - 1).Value = "hide"
-        ' The grid is 38 pixels tall and rows are 17, so only two rows fit (2 x 17 = 34). From the
+        ' The grid is 38 pixels tall and rows are 18, so only two rows fit (2 x 18 = 36). From the
         ' third alert on, the down arrow signals more rows.
         If GridAlerts.Rows.Count > 2 Then imgDown.Visible = True
     End Sub
@@ -223,6 +223,7 @@ Public Class frmMain
         fpath = OpenFileEfrv.FileName
         sr = New IO.StreamReader(fpath)
         line = sr.ReadLine
+        sr.Close()
         ' Only the first line of the file is parsed, and its LastUpdate is all that is used here.
         Efrv = ParseSavedRetsAndVols(line)
         LastEfrvUpdate = Efrv.LastUpdate
@@ -261,6 +262,7 @@ Public Class frmMain
         fpath = OpenFileRfct.FileName
         sr = New IO.StreamReader(fpath)
         line = sr.ReadLine
+        sr.Close()
         Rfct = ParseSavedCorr(line)
         Dim LastRhoDate As Date = Rfct.LastUpdate
         Dim LastRatesDate As Date = WebFunctions.LastRhoDate()
@@ -367,15 +369,15 @@ Public Class frmMain
         Dim fm As New ForecastsManager
         fm.MdiParent = Me
         fm.Show()
-        ' Tab 0 is used for returns and volatilities, tab 1 for correlations.
-        fm.TabControl1.SelectedIndex = 0
+        ' Tab 0 holds the historical sets, tab 1 returns and volatilities, tab 2 correlations.
+        fm.TabControl1.SelectedIndex = 1
     End Sub
 
     Private Sub CorrelationsToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles CorrelationsToolStripMenuItem1.Click
         Dim fm As New ForecastsManager
         fm.MdiParent = Me
         fm.Show()
-        fm.TabControl1.SelectedIndex = 1
+        fm.TabControl1.SelectedIndex = 2
     End Sub
 
     Private Sub AddNewClientToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AddNewClientToolStripMenuItem.Click

@@ -41,8 +41,6 @@ namespace System.Windows.Forms.DataVisualization.Charting
 
     public class ChartArea : ChartNamedElement
     {
-        public ChartArea() { }
-        public ChartArea(string name) { Name = name; }
         public Axis AxisX { get; } = new Axis(true);
         public Axis AxisY { get; } = new Axis(false);
         public Axis AxisX2 { get; } = new Axis(true);
@@ -216,7 +214,6 @@ namespace System.Windows.Forms.DataVisualization.Charting
         public SeriesChartType ChartType { get; set; } = SeriesChartType.Column;
         public string ChartArea { get; set; } = "";
         public string Legend { get; set; } = "";
-        public bool Enabled { get; set; } = true;
         public ChartColorPalette Palette { get; set; }
         public ChartValueType XValueType { get; set; }
         public bool IsXValueIndexed { get; set; }
@@ -232,8 +229,6 @@ namespace System.Windows.Forms.DataVisualization.Charting
 
     public class DataPoint : DataPointCustomProperties
     {
-        public DataPoint() { }
-        public DataPoint(double xValue, double yValue) { XValue = xValue; YValues = new[] { yValue }; }
         public double XValue { get; set; }
         public double[] YValues { get; set; } = { 0 };
     }
@@ -261,7 +256,6 @@ namespace System.Windows.Forms.DataVisualization.Charting
         public Font Font { get; set; } = new Font("Microsoft Sans Serif", 8);
         public string Text { get; set; } = "";
         public bool Visible { get; set; } = true;
-        public Color ForeColor { get; set; } = Color.Black;
         public double X { get; set; } = double.NaN;
         public double Y { get; set; } = double.NaN;
     }
@@ -273,7 +267,6 @@ namespace System.Windows.Forms.DataVisualization.Charting
         public ChartElementType ChartElementType { get; internal set; }
         public Series Series { get; internal set; }
         public int PointIndex { get; internal set; } = -1;
-        public object Object { get; internal set; }
     }
 
     public class ToolTipEventArgs : EventArgs

@@ -46,8 +46,7 @@ namespace System.Windows.Forms.DataVisualization.Charting
             {
                 var h = lastHits[i];
                 if (h.Path != null ? h.Path.IsVisible(x, y) : h.Rect.Contains(x, y))
-                    return new HitTestResult { ChartElementType = ChartElementType.DataPoint, Series = h.Series, PointIndex = h.Index,
-                        Object = h.Index < h.Series.Points.Count ? h.Series.Points[h.Index] : null };
+                    return new HitTestResult { ChartElementType = ChartElementType.DataPoint, Series = h.Series, PointIndex = h.Index };
             }
             return new HitTestResult();
         }
@@ -61,7 +60,7 @@ namespace System.Windows.Forms.DataVisualization.Charting
             var h = HitTest(e.X, e.Y);
             string key = h.Series == null ? "" : h.Series.Name + "/" + h.PointIndex;
             if (key != hoverKey) { hoverKey = key; Invalidate(); }
-            var args = new ToolTipEventArgs(e.X, e.Y, h.Object is DataPoint p ? p.ToolTip : "", h);
+            var args = new ToolTipEventArgs(e.X, e.Y, h.Series != null && h.PointIndex < h.Series.Points.Count ? h.Series.Points[h.PointIndex].ToolTip : "", h);
             GetToolTipText?.Invoke(this, args);
             if ((args.Text ?? "") != tipText)
             {
@@ -92,15 +91,14 @@ namespace System.Windows.Forms.DataVisualization.Charting
                 var area = areas[a];
                 var r = new RectangleF(rest.X, rest.Y + a * rest.Height / areas.Count, rest.Width, rest.Height / areas.Count);
                 if (area.BackColor.A > 0) using (var br = new SolidBrush(area.BackColor)) g.FillRectangle(br, r);
-                var ss = Series.Where(s => s.Enabled && AreaOf(s) == area && s.Points.Count > 0).ToList();
+                var ss = Series.Where(s => AreaOf(s) == area && s.Points.Count > 0).ToList();
                 if (ss.Count == 0) continue;
                 var pie = ss.FirstOrDefault(s => s.ChartType == SeriesChartType.Doughnut);
                 if (pie != null) DrawPie(g, r, pie, hits); else DrawXY(g, r, area, ss, hits);
             }
 
             foreach (var an in Annotations.Where(t => t.Visible))
-                using (var br = new SolidBrush(an.ForeColor))
-                    g.DrawString(an.Text, an.Font, br, b.X + (float)(double.IsNaN(an.X) ? 0 : an.X) * b.Width / 100f,
+                g.DrawString(an.Text, an.Font, Brushes.Black, b.X + (float)(double.IsNaN(an.X) ? 0 : an.X) * b.Width / 100f,
                         b.Y + (float)(double.IsNaN(an.Y) ? 0 : an.Y) * b.Height / 100f);
             g.Restore(state);
         }
@@ -152,7 +150,7 @@ namespace System.Windows.Forms.DataVisualization.Charting
         RectangleF DrawLegend(Graphics g, Rectangle b, RectangleF rest, Legend lg)
         {
             var items = new List<(string text, Color color)>();
-            foreach (var s in Series.Where(s => s.Enabled && LegendOf(s) == lg))
+            foreach (var s in Series.Where(s => LegendOf(s) == lg))
             {
                 if (s.ChartType == SeriesChartType.Doughnut)
                 {

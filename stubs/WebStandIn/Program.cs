@@ -31,6 +31,8 @@ static class Program
         }
     }
 
+    // Serves the requests of one connection (kept alive, so a client that leaves responses open
+    // still gets its connection back once it has read the body).
     static void Serve(TcpClient client)
     {
         using (client)
@@ -38,45 +40,55 @@ static class Program
             try
             {
                 Stream s = client.GetStream();
-                var (method, target, headers) = ReadRequest(s);
-                if (method == null) return;
-                string host;
-                string pathQuery;
-                bool https = false;
-                if (method == "CONNECT")
+                string tunnelHost = null;
+                while (true)
                 {
-                    host = target.Split(':')[0].ToLowerInvariant();
-                    Write(s, "HTTP/1.1 200 Connection established\r\n\r\n");
-                    var ssl = new SslStream(s, false);
-                    ssl.AuthenticateAsServer(CertFor(host), false, false);
-                    s = ssl;
-                    (method, target, headers) = ReadRequest(s);
+                    var (method, target, headers) = ReadRequest(s);
                     if (method == null) return;
-                    pathQuery = target;
-                    https = true;
+                    if (method == "CONNECT")
+                    {
+                        tunnelHost = target.Split(':')[0].ToLowerInvariant();
+                        Write(s, "HTTP/1.1 200 Connection established\r\n\r\n");
+                        var ssl = new SslStream(s, false);
+                        ssl.AuthenticateAsServer(CertFor(tunnelHost), false, false);
+                        s = ssl;
+                        continue;
+                    }
+                    string host, pathQuery;
+                    if (tunnelHost != null)
+                    {
+                        host = tunnelHost;
+                        pathQuery = target;
+                    }
+                    else if (target.StartsWith("http://", StringComparison.OrdinalIgnoreCase))
+                    {
+                        var u = new Uri(target);
+                        host = u.Host.ToLowerInvariant();
+                        pathQuery = u.PathAndQuery;
+                    }
+                    else
+                    {
+                        host = (headers.GetValueOrDefault("host") ?? "").Split(':')[0].ToLowerInvariant();
+                        pathQuery = target;
+                    }
+                    Console.WriteLine($"{method} {(tunnelHost != null ? "https" : "http")}://{host}{pathQuery}");
+                    var (status, type, body) = sites.Answer(host, pathQuery);
+                    byte[] b = Encoding.UTF8.GetBytes(body);
+                    bool close = (headers.GetValueOrDefault("connection") ?? headers.GetValueOrDefault("proxy-connection") ?? "")
+                        .Equals("close", StringComparison.OrdinalIgnoreCase);
+                    Write(s, $"HTTP/1.1 {status} {(status == 200 ? "OK" : "Not Found")}\r\nContent-Type: {type}; charset=utf-8\r\n" +
+                             $"Content-Length: {b.Length}\r\n{(close ? "Connection: close\r\n" : "")}\r\n");
+                    if (method != "HEAD") s.Write(b, 0, b.Length);
+                    s.Flush();
+                    if (close) return;
                 }
-                else if (target.StartsWith("http://", StringComparison.OrdinalIgnoreCase))
-                {
-                    var u = new Uri(target);
-                    host = u.Host.ToLowerInvariant();
-                    pathQuery = u.PathAndQuery;
-                }
-                else
-                {
-                    host = (headers.GetValueOrDefault("host") ?? "").Split(':')[0].ToLowerInvariant();
-                    pathQuery = target;
-                }
-                Console.WriteLine($"{method} {(https ? "https" : "http")}://{host}{pathQuery}");
-                var (status, type, body) = sites.Answer(host, pathQuery);
-                byte[] b = Encoding.UTF8.GetBytes(body);
-                Write(s, $"HTTP/1.1 {status} {(status == 200 ? "OK" : "Not Found")}\r\nContent-Type: {type}; charset=utf-8\r\n" +
-                         $"Content-Length: {b.Length}\r\nConnection: close\r\n\r\n");
-                if (method != "HEAD") s.Write(b, 0, b.Length);
-                s.Flush();
+            }
+            catch (Exception e) when (e is IOException || e is System.Security.Authentication.AuthenticationException || e is ObjectDisposedException)
+            {
             }
             catch (Exception e)
             {
-                Console.WriteLine("error: " + e.Message);
+                Console.WriteLine("error: " + e);
             }
         }
     }

@@ -72,6 +72,7 @@ namespace EvteRio.Windows.iGridLib
             if (list.Count == 0) return;
             grid.OnColsRemoving(0, list.Count);
             list.Clear();
+            grid.GroupObject.keys.Clear();
             grid.ColsChanged();
         }
         private void RemoveAt(int index)
@@ -99,7 +100,6 @@ namespace EvteRio.Windows.iGridLib
         internal bool isGroup;
         internal object groupValue;
         internal iGCol groupCol;
-        internal string key;
         private int level, height = -1;
         private bool expanded = true, visible = true;
         internal iGRow(iGrid g) { grid = g; Cells = new iGRowCellCollection(this); }
@@ -149,7 +149,8 @@ namespace EvteRio.Windows.iGridLib
         {
             if (grid == null) return;
             int h = grid.DefaultRow.Height;
-            using (Graphics g = grid.CreateGraphics())
+            using (Bitmap bmp = new Bitmap(1, 1))
+            using (Graphics g = Graphics.FromImage(bmp))
                 foreach (iGCol c in grid.Cols.list)
                 {
                     iGCell cell = new iGCell(this, c);
@@ -179,14 +180,8 @@ namespace EvteRio.Windows.iGridLib
         internal iGRowCollection(iGrid g) { grid = g; }
 
         public iGRow this[int index] { get { return list[index]; } }
-        public iGRow this[string key]
-        {
-            get
-            {
-                foreach (iGRow r in list) if (r.key == key) return r;
-                throw new ArgumentException("No row with the key '" + key + "'.");
-            }
-        }
+        // Nothing in the program gives rows keys, so no row matches one.
+        public iGRow this[string key] { get { throw new ArgumentException("No row with the key '" + key + "'."); } }
         public int Count { get { return list.Count; } }
         public iGRow Add() { return Insert(list.Count); }
         public iGRow Insert(int index)

@@ -17,6 +17,8 @@ namespace EvteRio.Windows.iGridLib
         {
             Graphics g = pe.Graphics;
             g.TextRenderingHint = TextRenderingHint;
+            paintPending = false;
+            EnsureLayout();
             Rectangle client = ClientRectangle, area = CellsAreaBounds;
             using (var bg = new SolidBrush(BackColor)) g.FillRectangle(bg, client);
             if (DrawCustomBackground && CustomDrawBackground != null) CustomDrawBackground(this, new iGCustomDrawControlEventArgs(g, area));
@@ -34,7 +36,7 @@ namespace EvteRio.Windows.iGridLib
                 y = FirstY; n = 0;
                 foreach (iGRow r in rows)
                 {
-                    if (y + r.Height >= area.Top && y < area.Bottom) PaintRow(g, r, n, y, vis, xs, treeCol, pass == 0 ? vis.Count : frozen);
+                    if (y + r.Height >= area.Top && y < area.Bottom) PaintRow(g, r, n, y, vis, xs, treeCol, pass == 0 ? vis.Count : frozen, n == rows.Count - 1);
                     y += r.Height; n++;
                 }
             }
@@ -109,7 +111,7 @@ namespace EvteRio.Windows.iGridLib
             base.OnPaint(pe);
         }
 
-        private void PaintRow(Graphics g, iGRow r, int n, int y, List<iGCol> vis, Dictionary<iGCol, int> xs, iGCol treeCol, int colCount)
+        private void PaintRow(Graphics g, iGRow r, int n, int y, List<iGCol> vis, Dictionary<iGCol, int> xs, iGCol treeCol, int colCount, bool lastRow)
         {
             bool focused = Focused || (editor != null && editor.Focused);
             Color selBack = focused ? SelCellsBackColor : SelCellsBackColorNoFocus, selFore = focused ? SelCellsForeColor : SelCellsForeColorNoFocus;
@@ -177,7 +179,7 @@ namespace EvteRio.Windows.iGridLib
                         TextRenderer.DrawText(g, text, cell.Font, content, fore, AlignFlags(cell.TextAlign) | TextFormatFlags.EndEllipsis | TextFormatFlags.NoPrefix | TextFormatFlags.SingleLine);
                 }
                 if (GridLines.Mode == iGGridLinesMode.Both) using (var p = MakePen(GridLines.Vertical)) g.DrawLine(p, rc.Right - 1, rc.Top, rc.Right - 1, rc.Bottom - 1);
-                if (GridLines.Mode != iGGridLinesMode.None) using (var p = MakePen(GridLines.Horizontal)) g.DrawLine(p, rc.Left, rc.Bottom - 1, rc.Right - 1, rc.Bottom - 1);
+                if (GridLines.Mode != iGGridLinesMode.None) using (var p = MakePen(lastRow ? GridLines.HorizontalLastRow : GridLines.Horizontal)) g.DrawLine(p, rc.Left, rc.Bottom - 1, rc.Right - 1, rc.Bottom - 1);
             }
         }
 
@@ -437,7 +439,7 @@ namespace EvteRio.Windows.iGridLib
                 foreach (object o in dd.Items) cb.Items.Add(o);
                 int idx = dd.Items.FindIndex(o => CompareValues(o, cell.Value) == 0);
                 if (idx >= 0) cb.SelectedIndex = idx;
-                cb.SelectionChangeCommitted += delegate { CommitEdit(); };
+                cb.SelectionChangeCommitted += delegate { BeginInvoke(new MethodInvoker(CommitEdit)); };
                 editor = cb;
             }
             else
@@ -455,7 +457,8 @@ namespace EvteRio.Windows.iGridLib
             editor.Bounds = new Rectangle(rc.X + 1, rc.Y + (dd != null ? 0 : Math.Max(0, (rc.Height - editor.Height) / 2)), Math.Max(10, rc.Width - 2), dd != null ? rc.Height : editor.Height);
             Controls.Add(editor);
             editor.Focus();
-            if (editor is TextBox) ((TextBox)editor).SelectionStart = ((TextBox)editor).TextLength;
+            if (editor is TextBox && keyChar != '\0') ((TextBox)editor).SelectionStart = ((TextBox)editor).TextLength;
+            else if (editor is TextBox) ((TextBox)editor).SelectAll();
             if (editor is ComboBox && dd.Items.Count > 0) ((ComboBox)editor).DroppedDown = true;
             Invalidate();
         }

@@ -38,7 +38,7 @@ namespace EvteRio.Windows.iGridLib
 
         public iGrid()
         {
-            SetStyle(ControlStyles.AllPaintingInWmPaint | ControlStyles.OptimizedDoubleBuffer | ControlStyles.UserPaint | ControlStyles.ResizeRedraw | ControlStyles.Selectable, true);
+            SetStyle(ControlStyles.AllPaintingInWmPaint | ControlStyles.OptimizedDoubleBuffer | ControlStyles.UserPaint | ControlStyles.ResizeRedraw | ControlStyles.Selectable | ControlStyles.SupportsTransparentBackColor, true);
             Cols = new iGColCollection(this);
             Rows = new iGRowCollection(this);
             Cells = new iGCellCollection(this);
@@ -96,7 +96,7 @@ namespace EvteRio.Windows.iGridLib
         // ---- Appearance
         public iGControlPaintAppearance Appearance { get; set; }
         private iGBorderStyle borderStyle = iGBorderStyle.Single;
-        public new iGBorderStyle BorderStyle { get { return borderStyle; } set { borderStyle = value; Touch(); } }
+        public iGBorderStyle BorderStyle { get { return borderStyle; } set { borderStyle = value; Touch(); } }
         public Color BorderColor { get; set; } = Color.Gray;
         public int BorderWidth { get; set; } = 1;
         public Color BackColorEvenRows { get; set; }
@@ -173,7 +173,10 @@ namespace EvteRio.Windows.iGridLib
         private int RowHdrW { get { return RowHeader.Visible ? RowHdrWidth : 0; } }
 
         // ---- Internal notifications from the model
-        internal void Touch() { if (updateCount == 0 && IsHandleCreated) { UpdateScrollBars(); Invalidate(); } }
+        private bool layoutDirty = true;
+        private bool paintPending;
+        internal void Touch() { layoutDirty = true; if (updateCount == 0 && IsHandleCreated && !paintPending) { paintPending = true; Invalidate(); } }
+        private void EnsureLayout() { if (layoutDirty) { layoutDirty = false; UpdateScrollBars(); } }
         internal void OnColsAdded(int first, int count)
         {
             if (ColsAdded != null) ColsAdded(this, new iGColSetChangeEventArgs(first, count));
@@ -256,7 +259,8 @@ namespace EvteRio.Windows.iGridLib
                 return 0;
             };
             int pos = 0;
-            List<iGRow> result = SortLevel(Rows.list, ref pos, -1, cmp);
+            List<iGRow> result = SortByLevels || Rows.list.Any(r => r.isGroup) ? SortLevel(Rows.list, ref pos, -1, cmp)
+                : SortSiblings(Rows.list.Select(r => new KeyValuePair<iGRow, List<iGRow>>(r, new List<iGRow> { r })).ToList(), cmp);
             Rows.list.Clear();
             Rows.list.AddRange(result);
             Touch();
@@ -273,7 +277,12 @@ namespace EvteRio.Windows.iGridLib
                 sub.Insert(0, r);
                 items.Add(new KeyValuePair<iGRow, List<iGRow>>(r, sub));
             }
-            // Rows that are not sortable keep their places; the others are sorted among the remaining places.
+            return SortSiblings(items, cmp);
+        }
+
+        // Rows that are not sortable keep their places; the others are sorted among the remaining places.
+        private static List<iGRow> SortSiblings(List<KeyValuePair<iGRow, List<iGRow>>> items, Comparison<iGRow> cmp)
+        {
             var movable = items.Where(x => x.Key.Sortable).ToList();
             List<KeyValuePair<iGRow, List<iGRow>>> sorted = StableSort(movable, (a, b) => cmp(a.Key, b.Key));
             int m = 0;
@@ -340,6 +349,7 @@ namespace EvteRio.Windows.iGridLib
 
         internal Rectangle CellBounds(iGRow row, iGCol col)
         {
+            EnsureLayout();
             List<iGCol> vis = VisibleCols();
             int y = FirstY;
             foreach (iGRow r in VisibleRows())
@@ -358,6 +368,7 @@ namespace EvteRio.Windows.iGridLib
         // The cell under a point: a span's first cell; null outside the cells.
         internal iGCell CellAt(Point p)
         {
+            EnsureLayout();
             if (!CellsAreaBounds.Contains(p)) return null;
             List<iGCol> vis = VisibleCols();
             Dictionary<iGCol, int> xs = ColXs(vis);
@@ -388,6 +399,7 @@ namespace EvteRio.Windows.iGridLib
 
         private void ScrollIntoView(iGRow row)
         {
+            EnsureLayout();
             if (!vScroll.Visible) return;
             int y = 0;
             foreach (iGRow r in VisibleRows())
@@ -410,7 +422,8 @@ namespace EvteRio.Windows.iGridLib
             {
                 List<iGCol> sizable = VisibleCols().Where(c => c.AllowSizing).ToList();
                 int extra = ClientSize.Width - 2 * GetEffectiveBorderWidth() - RowHdrW - (vScroll.Visible ? vScroll.Width : 0) - VisibleCols().Sum(c => c.Width);
-                if (sizable.Count > 0 && extra != 0) foreach (iGCol c in sizable) c.Width = Math.Max(10, c.Width + extra / sizable.Count);
+                if (sizable.Count > 0) foreach (iGCol c in sizable) { int w = Math.Max(10, c.Width + extra / sizable.Count); if (w != c.Width) c.Width = w; }
+                layoutDirty = false;
             }
             int b = GetEffectiveBorderWidth();
             int contentH = VisibleRows().Sum(r => r.Height), contentW = VisibleCols().Sum(c => c.Width);
@@ -428,8 +441,7 @@ namespace EvteRio.Windows.iGridLib
             if (!h) hScroll.Value = 0; else if (hScroll.Value > Math.Max(0, hScroll.Maximum - hScroll.LargeChange + 1)) hScroll.Value = Math.Max(0, hScroll.Maximum - hScroll.LargeChange + 1);
         }
 
-        protected override void OnHandleCreated(EventArgs e) { base.OnHandleCreated(e); UpdateScrollBars(); }
-        protected override void OnResize(EventArgs e) { base.OnResize(e); if (IsHandleCreated) UpdateScrollBars(); }
+        protected override void OnResize(EventArgs e) { base.OnResize(e); Touch(); }
         protected override void OnGotFocus(EventArgs e) { base.OnGotFocus(e); Invalidate(); }
         protected override void OnLostFocus(EventArgs e) { base.OnLostFocus(e); Invalidate(); }
     }

@@ -7,7 +7,7 @@ Public Class ChartTests
 
     Private Shared Function NewChart(type As SeriesChartType, ParamArray values As Double()) As Chart
         Dim ch As New Chart With {.Size = New Size(300, 240)}
-        ch.ChartAreas.Add(New ChartArea("ChartArea1"))
+        ch.ChartAreas.Add(New ChartArea With {.Name = "ChartArea1"})
         With ch.Series.Add("S")
             .ChartType = type
             For i As Integer = 0 To values.Length - 1

@@ -76,14 +76,20 @@ Public Class DataTests
         Assert.Equal("Very low", GetMarketRisk("MM01", "EUR").Risk)
         Assert.Equal("Medium", GetMarketRisk("MM02", "EUR").Risk)
         Assert.Equal("High", GetMarketRisk("AzU05", "EUR").Risk)
-        Assert.Equal("IE00GT0000016", GetPrefInstr("AzE04", "Preferred")(0).InstrIsin)
+        Assert.Equal({"LU0002345678", "LU0234567891"}, GetPrefInstr("AzE04", "Preferred").Select(Function(p) p.InstrIsin))
     End Sub
 
     <Fact>
     Public Sub FxRatesAndQuestionnaires_AreReadWhereTheyAreSaved()
+        ' Customers and the FX file path moved to another folder (GLOBAL SETTINGS allows it).
         TestData.UseTempDataFolder()
+        Dim sett = GetSavedUserSettings()
+        sett.CldbPath = Path.Combine(sett.DfltFolder, "clients")
+        sett.FxdbPath = sett.CldbPath
+        TestData.AnswerDialogs(Sub() SaveUserSettings(sett))
         SaveFxRates({New FxRates With {.Fx1 = "EUR", .Fx2 = "USD", .FxRate = 1.25, .FxDate = Today}})
-        Dim rates = GetSavedFxList(True)
+        Dim rates As FxRates() = Nothing
+        TestData.AnswerDialogs(Sub() rates = GetSavedFxList(True)) ' a missing file is reported in a message box
         Assert.Equal({"USD", CStr(1.25), CStr(Today)}, {rates(0).Fx2, CStr(rates(0).FxRate), CStr(rates(0).FxDate)})
 
         Dim q As New QuestionnaireResults With {.UniqueID = "Q-1", .FinalRiskProfile = 3}
@@ -93,6 +99,33 @@ Public Class DataTests
         TestData.AnswerDialogs(Sub() SaveQuestionnaire(q))
         Assert.Equal({"Q-1"}, LoadClientSavedQuestionnairesIds(5))
         Assert.Equal(3, GetSavedQuestionnaireByID("Q-1").FinalRiskProfile)
+    End Sub
+
+End Class
+
+' frmMain's start-up checks against the web stand-in: forecasts older than the vendor's ask for an update.
+<Collection("WebStandIn")>
+Public Class StartupChecksTests
+
+    Private Shared Function Alerts(main As frmMain) As String()
+        main.CheckRetVolUpdate()
+        main.CheckRhoUpdate()
+        Return main.GridAlerts.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub StartupChecks_AlertStaleThenUpToDateForecasts()
+        Dim dir = TestData.UseTempDataFolder()
+        Using main As New frmMain
+            Assert.Equal({"Detected available Internet connection", "Yuo need to update expected returns and volatilities",
+                          "Yuo need to update expected correlation coefficients"}, Alerts(main))
+        End Using
+        File.WriteAllLines(Path.Combine(dir, "Parameters.efrv"), {EncodeRetsAndVols(New SavedRetsAndVols With {.Code = "MM01", .LastUpdate = Today})})
+        File.WriteAllLines(Path.Combine(dir, "Correlations.rfct"), {EncodeCorrelation(New SavedCorrelations With {.Mkt1 = "MM01", .Mkt2 = "MM01", .LastUpdate = Today, .Rho = 1})})
+        Using main As New frmMain
+            Assert.Equal({"Detected available Internet connection", "Expected returns and volatilities are up to date",
+                          "Expected correlation coefficients are up to date"}, Alerts(main))
+        End Using
     End Sub
 
 End Class

@@ -1,9 +1,6 @@
 Imports System.Reflection
 Imports System.Runtime.CompilerServices
 
-' settings.stgs next to the program is one file for the whole test run, so tests run one at a time.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ' Shared helpers: a temp data folder made the program's own way, and answers to the dialogs the jobs open.
 Public Module TestData
 

@@ -26,6 +26,9 @@ Public Class WebStandInFixture
         End Using
         Dim port = If(Environment.GetEnvironmentVariable("WEB_PORT"), "8877")
         WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & port)
+        ' GetHtmlCodeBis never closes its responses; Mono only frees a connection on Close, so the
+        ' default two connections per proxy would run out (the program's config needs the same).
+        ServicePointManager.DefaultConnectionLimit = 64
         DataDir = Path.Combine(Path.GetDirectoryName(script), "data")
     End Sub
 
@@ -183,6 +186,10 @@ Public Class WebTests
             Assert.Equal(pct("Japon"), fund.GEO_ALLOCATION.JAPAN_WGH, 6)
             Assert.Equal(Num(W.Rows("instrprices.csv").Last(Function(r) r("ISIN") = "IE0345678912")("Price")), fund.PRICE_VAL, 6)
             Assert.Equal("no data", WebFunctions.SicavOnlineURL("LU9999999999"))
+            Dim nav = WebFunctions.SicavOnlinePriceInfo("IE0345678912", "USD")
+            Assert.Equal({"IE0345678912", f("Name"), "USD"}, {nav.MktCode, nav.MktName, nav.MktCrncy})
+            Assert.Equal(fund.PRICE_VAL, nav.PriceVal, 6)
+            Assert.Equal(Dmy(W.Rows("instrprices.csv").Last(Function(r) r("ISIN") = "IE0345678912")("Date")), nav.PriceDt)
 
             Dim figures = WebFunctions.SicavOnlineFundFigures("IE0345678912", "USD")
             Assert.Equal(Num(f("Perf1yAgo")) / 100, figures.Perf1yAgo, 6)
