@@ -7,6 +7,7 @@ dotnet build 001_GALTELIN0/src/GALTELIN0.vbproj -nologo -v q
 stubs/WebStandIn/serve.sh /tmp/webstandin.env >/dev/null
 . /tmp/webstandin.env
 export MONO_IOMAP=all LANG=it_IT.UTF-8
+stubs/Printer/serve.sh
 exe=001_GALTELIN0/src/bin/Debug/net48/GALTELIN0.exe
 if [ -n "${DISPLAY:-}" ]; then exec mono "$exe"; fi
 exec xvfb-run -a -s "-screen 0 1600x1000x24" mono "$exe"

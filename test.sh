@@ -3,6 +3,7 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all LANG=it_IT.UTF-8
+stubs/Printer/serve.sh
 dotnet build GALTELIN.sln -nologo -v q
 out=tests/GALTELIN0.Tests/bin/Debug/net48
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)

@@ -626,7 +626,7 @@ Partial Class RiskProfiles
         Me.Priority7.BackColor = System.Drawing.Color.WhiteSmoke
         Me.Priority7.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Priority7.FormattingEnabled = True
-        Me.Priority7.Items.AddRange(New Object() {"Most conservative", "Less conservative"})
+        Me.Priority7.Items.AddRange(New Object() {"Most Conservative", "Less conservative"})
         Me.Priority7.Location = New System.Drawing.Point(416, 223)
         Me.Priority7.Name = "Priority7"
         Me.Priority7.Size = New System.Drawing.Size(109, 21)
@@ -638,7 +638,7 @@ Partial Class RiskProfiles
         Me.Priority6.BackColor = System.Drawing.Color.WhiteSmoke
         Me.Priority6.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Priority6.FormattingEnabled = True
-        Me.Priority6.Items.AddRange(New Object() {"Most conservative", "Less conservative"})
+        Me.Priority6.Items.AddRange(New Object() {"Most Conservative", "Less conservative"})
         Me.Priority6.Location = New System.Drawing.Point(416, 197)
         Me.Priority6.Name = "Priority6"
         Me.Priority6.Size = New System.Drawing.Size(109, 21)
@@ -650,7 +650,7 @@ Partial Class RiskProfiles
         Me.Priority5.BackColor = System.Drawing.Color.WhiteSmoke
         Me.Priority5.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Priority5.FormattingEnabled = True
-        Me.Priority5.Items.AddRange(New Object() {"Most conservative", "Less conservative"})
+        Me.Priority5.Items.AddRange(New Object() {"Most Conservative", "Less conservative"})
         Me.Priority5.Location = New System.Drawing.Point(416, 171)
         Me.Priority5.Name = "Priority5"
         Me.Priority5.Size = New System.Drawing.Size(109, 21)
@@ -769,7 +769,7 @@ Partial Class RiskProfiles
         Me.Priority4.BackColor = System.Drawing.Color.WhiteSmoke
         Me.Priority4.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Priority4.FormattingEnabled = True
-        Me.Priority4.Items.AddRange(New Object() {"Most conservative", "Less conservative"})
+        Me.Priority4.Items.AddRange(New Object() {"Most Conservative", "Less conservative"})
         Me.Priority4.Location = New System.Drawing.Point(417, 145)
         Me.Priority4.Name = "Priority4"
         Me.Priority4.Size = New System.Drawing.Size(109, 21)
@@ -781,7 +781,7 @@ Partial Class RiskProfiles
         Me.Priority3.BackColor = System.Drawing.Color.WhiteSmoke
         Me.Priority3.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Priority3.FormattingEnabled = True
-        Me.Priority3.Items.AddRange(New Object() {"Most conservative", "Less conservative"})
+        Me.Priority3.Items.AddRange(New Object() {"Most Conservative", "Less conservative"})
         Me.Priority3.Location = New System.Drawing.Point(417, 119)
         Me.Priority3.Name = "Priority3"
         Me.Priority3.Size = New System.Drawing.Size(109, 21)
@@ -793,7 +793,7 @@ Partial Class RiskProfiles
         Me.Priority2.BackColor = System.Drawing.Color.WhiteSmoke
         Me.Priority2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Priority2.FormattingEnabled = True
-        Me.Priority2.Items.AddRange(New Object() {"Most conservative", "Less conservative"})
+        Me.Priority2.Items.AddRange(New Object() {"Most Conservative", "Less conservative"})
         Me.Priority2.Location = New System.Drawing.Point(417, 93)
         Me.Priority2.Name = "Priority2"
         Me.Priority2.Size = New System.Drawing.Size(109, 21)
@@ -997,7 +997,7 @@ Partial Class RiskProfiles
         Me.Priority1.BackColor = System.Drawing.Color.WhiteSmoke
         Me.Priority1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.Priority1.FormattingEnabled = True
-        Me.Priority1.Items.AddRange(New Object() {"Most conservative", "Less conservative"})
+        Me.Priority1.Items.AddRange(New Object() {"Most Conservative", "Less conservative"})
         Me.Priority1.Location = New System.Drawing.Point(417, 67)
         Me.Priority1.Name = "Priority1"
         Me.Priority1.Size = New System.Drawing.Size(109, 21)

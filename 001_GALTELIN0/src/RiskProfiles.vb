@@ -25,7 +25,7 @@ Partial Public Class RiskProfiles
     Private Sub LoadCustomMarketRisks()
         Dim UserSettings As UserSettings = DataBaseFunctions.GetSavedUserSettings()
 
-        OpenFileMkts.InitialDirectory = UserSettings.MkdbPath
+        OpenFileMkts.InitialDirectory = UserSettings.MkrpPath
         OpenFileMkts.FileName = OpenFileMkts.InitialDirectory & "\" & UserSettings.MkrpFile
 
         ' Yes opens the file browser and No skips loading. Cancel falls through to the existence

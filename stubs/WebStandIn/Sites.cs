@@ -238,8 +238,19 @@ class Sites
             $"<tr><td class=\"line heading\">NAV<span class=\"heading\"><br />{p["Date"]}</span></td>" +
             $"<td class=\"line text\">{f["Crncy"]} {Comma(p.Num("Price"))}</td></tr>\r\n" +
             $"<tr><td class=\"line heading\">Categoria Assogestioni</td><td class=\"line text\">{f["Assogestioni"]}</td></tr>\r\n" +
+            $"<tr><td class=\"line heading\">Categoria Morningstar</td><td class=\"line text\">{f["MornCat"]}</td></tr>\r\n" +
+            string.Concat(d.FundAlloc.Where(a => a["ISIN"] == isin && MorningstarLabels.ContainsKey(a["Label"])).Select(a =>
+                $"<tr><td class=\"line heading\">{MorningstarLabels[a["Label"]]}</td><td class=\"line text\">{Comma(a["Pct"])}</td></tr>\r\n")) +
             "</table></body></html>");
     }
+
+    // The fund page's Italian labels for the breakdowns that fundalloc.csv keeps under the analysis page's labels.
+    static readonly Dictionary<string, string> MorningstarLabels = new Dictionary<string, string> {
+        ["Actions"] = "Azioni", ["Obligations"] = "Obbligazioni", ["Liquidités"] = "Liquidità", ["Autres"] = "Altro",
+        ["AAA"] = "AAA", ["AA"] = "AA", ["A"] = "A", ["BBB"] = "BBB", ["BB"] = "BB", ["B"] = "B",
+        ["1 à 3 ans"] = "Da 1 a 3 anni", ["3 à 5 ans"] = "Da 3 a 5 anni", ["5 à 7 ans"] = "Da 5 a 7 anni",
+        ["7 à 10 ans"] = "Da 7 a 10 anni", ["10 à 15 ans"] = "Da 10 a 15 anni", ["15 à 20 ans"] = "Da 15 a 20 anni",
+        ["20 à 30 ans"] = "Da 20 a 30 anni", ["30 ans et plus"] = "Oltre 30 anni" };
 
     static string Signed(string pct) => (pct.StartsWith("-") ? "" : "+") + Comma(pct);
 
