@@ -89,6 +89,9 @@ Partial Public Class ManageCustomers
         ' guarantee a code, name and surname are present.
         UpdateNewClientData()
         Dim frmQuestionnaire As New Questionnaire
+        ' The questionnaire is handed this client as btnClient would choose it.
+        frmQuestionnaire.lblCode.Text = CustCode.Text
+        frmQuestionnaire.lblName.Text = CustName.Text & " " & CustSurname.Text
         ' The questionnaire opens as an MDI child of frmMain and is not modal, so this method
         ' returns at once.
         frmQuestionnaire.MdiParent = frmMain

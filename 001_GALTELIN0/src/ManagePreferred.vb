@@ -29,10 +29,8 @@ Public Class ManagePreferred
         Dim o As UserSettings, path As String, myfiles() As String, TxtFileName As String
 
         o = GetSavedUserSettings()
-        path = o.CldbPath
+        path = o.DfltFolder
         CbPrefFile.Items.Clear()
-        ' Only this folder is listed, while saving writes to DfltFolder, so a saved list appears
-        ' here only when both settings point to the same place.
         myfiles = Directory.GetFiles(path)
         For Each myfile In myfiles
             TxtFileName = Replace(myfile, path, "")

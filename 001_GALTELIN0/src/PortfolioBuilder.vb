@@ -30,10 +30,10 @@ Partial Public Class PortfolioBuilder
             AAVF.ShowDialog()
         End If
 
-        cLdbPath = CUS.CldbPath
+        cLdbPath = CUS.DfltFolder
         'Carico la lista dei files preferiti già scremati
         CbPrefFile.Items.Clear()
-        ' Directory.GetFiles throws if CldbPath is empty or the folder does not exist.
+        ' Directory.GetFiles throws if DfltFolder is empty or the folder does not exist.
         Dim fileEntries As String() = Directory.GetFiles(cLdbPath)
         For Each fileName In fileEntries
             ' Removing the folder part leaves a leading "\", which is stripped when the name is

@@ -90,10 +90,10 @@ Partial Public Class RiskProfiles
         Risk4P1max.Text = RiskProfilesList(1).Risk4Max
         Risk5P1max.Text = RiskProfilesList(1).Risk5Max
         MaxSigmaP1.Text = RiskProfilesList(1).SigmaMax
-        ' SelectedText writes into the combo's edit text at the current selection; it does not
-        ' pick a list item. The same applies to every VarConf and VarTime combo below.
-        VarConfP1.SelectedText = RiskProfilesList(1).VarConf
-        VarTimeP1.SelectedText = RiskProfilesList(1).VarTime
+        ' SelectedItem picks the list item equal to the stored text, the value the save reads back.
+        ' The same applies to every VarConf and VarTime combo below.
+        VarConfP1.SelectedItem = RiskProfilesList(1).VarConf
+        VarTimeP1.SelectedItem = RiskProfilesList(1).VarTime
         VarMaxP1.Text = RiskProfilesList(1).VarMax
         ' Only a stored value of exactly "Y" checks the box. Anything else, including an empty
         ' field, leaves it unchecked, so the box always reflects the file rather than its earlier
@@ -126,8 +126,8 @@ Partial Public Class RiskProfiles
         Risk4P2max.Text = RiskProfilesList(2).Risk4Max
         Risk5P2max.Text = RiskProfilesList(2).Risk5Max
         MaxSigmaP2.Text = RiskProfilesList(2).SigmaMax
-        VarConfP2.SelectedText = RiskProfilesList(2).VarConf
-        VarTimeP2.SelectedText = RiskProfilesList(2).VarTime
+        VarConfP2.SelectedItem = RiskProfilesList(2).VarConf
+        VarTimeP2.SelectedItem = RiskProfilesList(2).VarTime
         VarMaxP2.Text = RiskProfilesList(2).VarMax
         If RiskProfilesList(2).Rule1ON = "Y" Then A2.Checked = True Else A2.Checked = False
         If RiskProfilesList(2).Rule2ON = "Y" Then B2.Checked = True Else B2.Checked = False
@@ -153,8 +153,8 @@ Partial Public Class RiskProfiles
         Risk4P3max.Text = RiskProfilesList(3).Risk4Max
         Risk5P3max.Text = RiskProfilesList(3).Risk5Max
         MaxSigmaP3.Text = RiskProfilesList(3).SigmaMax
-        VarConfP3.SelectedText = RiskProfilesList(3).VarConf
-        VarTimeP3.SelectedText = RiskProfilesList(3).VarTime
+        VarConfP3.SelectedItem = RiskProfilesList(3).VarConf
+        VarTimeP3.SelectedItem = RiskProfilesList(3).VarTime
         VarMaxP3.Text = RiskProfilesList(3).VarMax
         If RiskProfilesList(3).Rule1ON = "Y" Then A3.Checked = True Else A3.Checked = False
         If RiskProfilesList(3).Rule2ON = "Y" Then B3.Checked = True Else B3.Checked = False
@@ -180,8 +180,8 @@ Partial Public Class RiskProfiles
         Risk4P4max.Text = RiskProfilesList(4).Risk4Max
         Risk5P4max.Text = RiskProfilesList(4).Risk5Max
         MaxSigmaP4.Text = RiskProfilesList(4).SigmaMax
-        VarConfP4.SelectedText = RiskProfilesList(4).VarConf
-        VarTimeP4.SelectedText = RiskProfilesList(4).VarTime
+        VarConfP4.SelectedItem = RiskProfilesList(4).VarConf
+        VarTimeP4.SelectedItem = RiskProfilesList(4).VarTime
         VarMaxP4.Text = RiskProfilesList(4).VarMax
 
         If RiskProfilesList(4).Rule1ON = "Y" Then A4.Checked = True Else A4.Checked = False
@@ -208,8 +208,8 @@ Partial Public Class RiskProfiles
         Risk4P5max.Text = RiskProfilesList(5).Risk4Max
         Risk5P5max.Text = RiskProfilesList(5).Risk5Max
         MaxSigmaP5.Text = RiskProfilesList(5).SigmaMax
-        VarConfP5.SelectedText = RiskProfilesList(5).VarConf
-        VarTimeP5.SelectedText = RiskProfilesList(5).VarTime
+        VarConfP5.SelectedItem = RiskProfilesList(5).VarConf
+        VarTimeP5.SelectedItem = RiskProfilesList(5).VarTime
         VarMaxP5.Text = RiskProfilesList(5).VarMax
 
         If RiskProfilesList(5).Rule1ON = "Y" Then A5.Checked = True Else A5.Checked = False
@@ -236,8 +236,8 @@ Partial Public Class RiskProfiles
         Risk4P6max.Text = RiskProfilesList(6).Risk4Max
         Risk5P6max.Text = RiskProfilesList(6).Risk5Max
         MaxSigmaP6.Text = RiskProfilesList(6).SigmaMax
-        VarConfP6.SelectedText = RiskProfilesList(6).VarConf
-        VarTimeP6.SelectedText = RiskProfilesList(6).VarTime
+        VarConfP6.SelectedItem = RiskProfilesList(6).VarConf
+        VarTimeP6.SelectedItem = RiskProfilesList(6).VarTime
         VarMaxP6.Text = RiskProfilesList(6).VarMax
 
         If RiskProfilesList(6).Rule1ON = "Y" Then A6.Checked = True Else A6.Checked = False
@@ -263,8 +263,8 @@ Partial Public Class RiskProfiles
         Risk4P7max.Text = RiskProfilesList(7).Risk4Max
         Risk5P7max.Text = RiskProfilesList(7).Risk5Max
         MaxSigmaP7.Text = RiskProfilesList(7).SigmaMax
-        VarConfP7.SelectedText = RiskProfilesList(7).VarConf
-        VarTimeP7.SelectedText = RiskProfilesList(7).VarTime
+        VarConfP7.SelectedItem = RiskProfilesList(7).VarConf
+        VarTimeP7.SelectedItem = RiskProfilesList(7).VarTime
         VarMaxP7.Text = RiskProfilesList(7).VarMax
         If RiskProfilesList(7).Rule1ON = "Y" Then A7.Checked = True Else A7.Checked = False
         If RiskProfilesList(7).Rule2ON = "Y" Then B7.Checked = True Else B7.Checked = False

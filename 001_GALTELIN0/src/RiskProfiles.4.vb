@@ -382,7 +382,7 @@ Partial Public Class RiskProfiles
         If Risk4P1min.Enabled = True Then sumMinP1 += CType(Risk4P1min.Text, Double)
         If Risk5P1min.Enabled = True Then sumMinP1 += CType(Risk5P1min.Text, Double)
 
-        If sumMinP1 <= 100 Then
+        If sumMinP1 <= 100 And sumMaxP1 >= 100 Then
             ChkSumP1.ForeColor = Color.Green
             ChkSumP1.Text = "ok"
         End If
@@ -474,7 +474,7 @@ Partial Public Class RiskProfiles
         If Risk4P2min.Enabled = True Then sumMinP2 += CType(Risk4P2min.Text, Double)
         If Risk5P2min.Enabled = True Then sumMinP2 += CType(Risk5P2min.Text, Double)
 
-        If sumMinP2 <= 100 Then
+        If sumMinP2 <= 100 And sumMaxP2 >= 100 Then
             ChkSumP2.ForeColor = Color.Green
             ChkSumP2.Text = "ok"
         End If
@@ -564,7 +564,7 @@ Partial Public Class RiskProfiles
         If Risk4P3min.Enabled = True Then sumMinP3 += CType(Risk4P3min.Text, Double)
         If Risk5P3min.Enabled = True Then sumMinP3 += CType(Risk5P3min.Text, Double)
 
-        If sumMinP3 <= 100 Then
+        If sumMinP3 <= 100 And sumMaxP3 >= 100 Then
             ChkSumP3.ForeColor = Color.Green
             ChkSumP3.Text = "ok"
         End If

@@ -27,19 +27,19 @@ Public Class ClientsTests
             Assert.DoesNotContain("Rossi", stored)
             Assert.Equal("P4 - Medium risk", ClientDataByCode("1").RiskProfile)
 
-            f.CodeToFind.Text = "1"
-            Run(f, "BtnCode_Click")
-            Assert.Equal("Rossi", f.SrcSurname.Text)
-            f.TextToFind.Text = "ross"
-            Run(f, "BtnText_Click")
-            Assert.Equal(1, f.GridResults.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
-
             ' "Avvia" opens the questionnaire for this client.
             Run(f, "BtnQuestionnaire_Click")
             Dim q = GALTELIN._0.My.MyProject.Forms.frmMain.MdiChildren.OfType(Of GALTELIN._0.Questionnaire).Last()
             Assert.Equal("1", q.lblCode.Text)
             Assert.True(q.Quiz.Enabled)
             q.Close()
+
+            f.TextToFind.Text = "ross"
+            Run(f, "BtnText_Click")
+            Assert.Equal(1, f.GridResults.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+            f.CodeToFind.Text = "1"
+            Run(f, "BtnCode_Click")
+            Assert.Equal("Rossi", f.SrcSurname.Text)
 
             Run(f, "btnDeleteClient_Click")
             Assert.Null(ClientDataByCode("1").CustName)
@@ -73,7 +73,7 @@ Public Class ClientsTests
     End Sub
 
     <Fact>
-    Public Sub RiskProfiles_LoadsTheMarketRisksAndTheClrp_AndSavesTheClrpBack()
+    Public Sub RiskProfiles_LoadsTheMarketRisksAndTheClrp_AndSavesThemBack()
         Dim dir = UseTempDataFolder()
         ' The market database may live elsewhere: the .mkrp is found through MkrpPath.
         Dim s = GetSavedUserSettings()
@@ -88,8 +88,15 @@ Public Class ClientsTests
             Assert.Equal("95%", f.VarConfP1.SelectedItem)
             f.VarTimeP1.SelectedItem = "3 months"
             f.Risk3P2max.Text = "33"
-            f.SaveFileClrp.FileName = clrp
+            f.SaveFileClrp.FileName = clrp : f.SaveFileClrp.OverwritePrompt = False
             Run(f, "BtnSaveCrp_Click")
+            ' Both market-risk grids are written back as they were read.
+            f.SaveFileMkrp.FileName = Path.Combine(dir, "copy.mkrp")
+            Run(f, "BtnSaveFile_Click")
+            f.SaveFileAuto.FileName = Path.Combine(dir, "copy.amrp")
+            Run(f, "BtnSaveAuto_Click")
+            Assert.Equal(File.ReadAllLines(Path.Combine(dir, "MarketRisk.mkrp")), File.ReadAllLines(Path.Combine(dir, "copy.mkrp")))
+            Assert.Equal(File.ReadAllLines(Path.Combine(dir, "AutoMarketRisk.amrp")), File.ReadAllLines(Path.Combine(dir, "copy.amrp")))
         End Using
         Dim saved = File.ReadAllLines(clrp).Select(Function(l) ParseClientRiskProfile(l)).ToArray()
         Assert.Equal(Enumerable.Range(1, 7), saved.Select(Function(p) CInt(p.ProfileNum)))
