@@ -100,8 +100,11 @@ Public Class AnalyserTests
 
     <Fact>
     Public Sub Open_ListsClients_Profiles_AndAsksForAMissingAlphaVantageKey()
+        ' The class's own answerer would race AnswerDialogs for the key dialog.
+        answerer.Stop()
         Dim f As New Portfolio_analyser
         Dim dialogs = TestData.AnswerDialogs(Sub() f.Show())
+        answerer.Start()
         Assert.Contains("Alpha Vantage", dialogs)
         Assert.Equal("1001", CStr(f.DataGridClients(0, 0).Value))
         Assert.Equal(7, f.ComboCRP.Items.Count)

@@ -74,7 +74,7 @@ Public Class OptimizationTests
         DataWithMarkets()
         Dim opt = OpenWithThreeMarkets()
         ' Saved 9-month return 6% scaled to 12 months; weekly volatility as saved; 3 + 2 + 1 pairs.
-        Assert.Equal({"8.00%", "2.50%", "2.00%", "0.50%"}, {opt.Ret1.Text, opt.Vol1.Text, opt.Ret2.Text, opt.Vol2.Text})
+        Assert.Equal({0.08, 0.025, 0.02, 0.005}, {opt.Ret1.Text, opt.Vol1.Text, opt.Ret2.Text, opt.Vol2.Text}.Select(Function(t) Pct(t)))
         Assert.Equal(6, opt.DataGridRho.Rows.Count)
         Assert.Equal(FormatRho(Rho(0, 1)), CStr(opt.DataGridRho(4, 1).Value))
         Assert.Equal(5151, CDbl(opt.LblTtlSim.Text))
@@ -316,10 +316,11 @@ Public Class OptimizationTests
 
             ' A valid matrix pasted from the clipboard into a 2x2 grid.
             p.TxtNumOfAssets.Text = "2"
-            Clipboard.SetText("1" & vbTab & "0.5" & vbCrLf & "0.5" & vbTab & "1" & vbCrLf)
+            ' Copied from a spreadsheet in the program's culture (it-IT: "0,5").
+            Clipboard.SetText("1" & vbTab & CStr(0.5) & vbCrLf & CStr(0.5) & vbTab & "1" & vbCrLf)
             Handler(p, "BtnPaste_Click")
             Handler(p, "BtnRunPca_Click")
-            Assert.Equal("0.5", CStr(p.GridCorrel(1, 0).Value))
+            Assert.Equal(0.5, CDbl(p.GridCorrel(1, 0).Value))
             Assert.Equal("This is a valid correlation matrix", p.TxtEsito.Text)
         End Using
     End Sub

@@ -30,15 +30,22 @@ Public Module TestData
     ''' <summary>
     ''' Runs action while a timer answers each modal dialog it opens (folder browser, message box):
     ''' presses its default button, or closes it when it has none. Returns the dialogs' titles.
+    ''' The answer is posted, not run in the tick: Mono fires no tick while one runs, so a dialog
+    ''' that an answer opens in turn (a message box from an OK handler) is answered too.
     ''' </summary>
     Public Function AnswerDialogs(action As Action) As List(Of String)
         Dim seen As New List(Of String)
+        Dim answered As New HashSet(Of Form)
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
-                                   If f.Modal Then
+                                   If f.Modal AndAlso answered.Add(f) Then
                                        seen.Add(f.Text)
-                                       If f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() Else f.Close()
+                                       Dim d = f
+                                       f.BeginInvoke(Sub()
+                                                         If d.AcceptButton IsNot Nothing Then d.AcceptButton.PerformClick() Else d.Close()
+                                                         answered.Remove(d)
+                                                     End Sub)
                                        Exit For
                                    End If
                                Next
