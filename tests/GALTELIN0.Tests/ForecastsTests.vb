@@ -83,6 +83,9 @@ Public Class ForecastsTests
     <Fact>
     Public Sub Hand_edited_forecasts_and_correlations_survive_save_and_load()
         Dim dir = TestData.UseTempDataFolder()
+        ' Twelve markets, 78 pairs: Mono's grid takes longer for each row it adds, so 137 would take minutes.
+        Dim mkdb = Path.Combine(dir, "Markets.mkdb")
+        File.WriteAllLines(mkdb, File.ReadAllLines(mkdb).Take(12))
         Using fm = OpenManager()
             ' Modifica previsioni on AzE05's return marks the row manual; the edits are then typed in.
             fm.MarketsGrid.CurrentCell = fm.MarketsGrid(3, 1)
@@ -100,7 +103,7 @@ Public Class ForecastsTests
             fm.GridLocalMkts(3, 1).Value = "11/12/2026"
             Assert.Contains("File salvato", TestData.AnswerDialogs(Sub() Run(fm, "BtnSaveRho_Click", Nothing, EventArgs.Empty)))
         End Using
-        Assert.Equal(137, File.ReadAllLines(Path.Combine(dir, "Parameters.efrv")).Length)
+        Assert.Equal(12, File.ReadAllLines(Path.Combine(dir, "Parameters.efrv")).Length)
 
         Using fm = OpenManager()
             Dim saved = CType(Run(fm, "RowContent", 1), SavedRetsAndVols)
@@ -113,7 +116,7 @@ Public Class ForecastsTests
             Assert.Equal("7,25%", fm.MarketsGrid(3, 1).Value)
 
             Run(fm, "BtnLoadRhos_Click", Nothing, EventArgs.Empty)
-            Assert.Equal(137 * 138 / 2, fm.GridLocalMkts.Rows.Count)
+            Assert.Equal(12 * 13 / 2, fm.GridLocalMkts.Rows.Count)
             Assert.Equal({"AzE04", "AzE05", "0,5259000", "11/12/2026"}, Enumerable.Range(0, 4).Select(Function(c) fm.GridLocalMkts(c, 1).Value))
             Assert.Equal("0,0000000", fm.GridLocalMkts(2, 2).Value)
         End Using
