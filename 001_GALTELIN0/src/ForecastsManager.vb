@@ -295,7 +295,8 @@ Public Class ForecastsManager
             If myVal <> percString Then MarketsGrid.CurrentCell.Value = percString
         End If
         If myCol = 2 Then
-            If myVal <> FormatDateTime(CDate(myVal), DateFormat.ShortDate) Then MarketsGrid.CurrentCell.Value = FormatDateTime(CDate(myVal), DateFormat.ShortDate)
+            Dim dateString As String = FormatDateTime(CDate(myVal), DateFormat.ShortDate)
+            If myVal <> dateString Then MarketsGrid.CurrentCell.Value = dateString
         End If
     End Sub
 

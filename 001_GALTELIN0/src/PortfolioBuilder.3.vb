@@ -545,7 +545,7 @@ Partial Public Class PortfolioBuilder
         ' new holdings are written after them.
         Do Until sr.EndOfStream
             Dim oldLine As String = sr.ReadLine()
-            If Not (WriteToDisk And ParseSavedPortfolioData(oldLine).PtfName = CliPtf.PtfName) Then sw.WriteLine(oldLine)
+            If Not (WriteToDisk AndAlso ParseSavedPortfolioData(oldLine).PtfName = CliPtf.PtfName) Then sw.WriteLine(oldLine)
         Loop
         sr.Close()
         sr.Dispose()
