@@ -38,14 +38,6 @@ Public Class AnalyserTests
         answerer.Dispose()
     End Sub
 
-    Private Shared Function Invoke(target As Object, method As String, ParamArray args As Object()) As Object
-        Return target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
-    End Function
-
-    Private Shared Function Click(target As Object, handler As String) As List(Of String)
-        Return TestData.AnswerDialogs(Sub() Invoke(target, handler, Nothing, EventArgs.Empty))
-    End Function
-
     Private Shared Function Grid(f As Portfolio_analyser, name As String) As iGrid
         Return CType(GetType(Portfolio_analyser).GetField("_" & name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), iGrid)
     End Function
@@ -92,7 +84,7 @@ Public Class AnalyserTests
         f.DataGridClients.CurrentCell = f.DataGridClients(0, 0)
         Invoke(f, "DataGridClients_CellClick", Nothing, New DataGridViewCellEventArgs(0, 0))
         f.ListOfPtfByCode.SelectedIndex = 0
-        Click(f, "btnLoad_Click")
+        ClickAnswering(f, "btnLoad_Click")
         Return f
     End Function
 
@@ -135,7 +127,7 @@ Public Class AnalyserTests
         Dim f = Open()
         Assert.Equal("Mix", CStr(f.GridPtfNames(0, 0).Value))
         f.GridPtfNames.CurrentCell = f.GridPtfNames(0, 0)
-        Click(f, "btnLoad2_Click")
+        ClickAnswering(f, "btnLoad2_Click")
         Assert.Equal({"Single stock", "Bond", "ETP"}, Enumerable.Range(0, f.iGholdings.Rows.Count).Select(Function(r) CStr(f.iGholdings.Cells(r, "Type").Value)))
         f.Close()
     End Sub
@@ -147,7 +139,7 @@ Public Class AnalyserTests
         Dim f = LoadMix()
         f.BoxNew.Checked = True
         f.TxtPtfName.Text = "Copy" : f.SavedPtfCrncy.Text = "EUR" : f.txtClientCode.Text = "1001" : f.ComboCRP.SelectedIndex = 3
-        Click(f, "BtnSavePortfolio_Click")
+        ClickAnswering(f, "BtnSavePortfolio_Click")
         Dim saved = LoadPortfolioComposition(dir, "PortfolioDB.cptf", "Copy", True)
         Assert.Equal(3, saved.Length)
         Assert.Equal({"LEN.MIL", "IT0004444444", "IE0001234567"}, saved.Select(Function(h) h.AssetID))
@@ -156,7 +148,7 @@ Public Class AnalyserTests
         ' Updating "Copy" with one holding fewer rewrites only its rows.
         f.iGholdings.Rows.RemoveAt(2)
         f.BoxUpdate.Checked = True : f.ComboPtf.Text = "Copy"
-        Click(f, "BtnSavePortfolio_Click")
+        ClickAnswering(f, "BtnSavePortfolio_Click")
         Assert.Equal(2, LoadPortfolioComposition(dir, "PortfolioDB.cptf", "Copy", True).Length)
         Assert.Equal(3, LoadPortfolioComposition(dir, "PortfolioDB.cptf", "Mix", True).Length)
         f.Close()
@@ -168,22 +160,22 @@ Public Class AnalyserTests
     Public Sub StockFoundAndBenchmarked_IsAddedWithBetaAdjustedExposure()
         Dim f = Open()
         f.txtKeyword.Text = "Lario"
-        Click(f, "btnAVsearch_Click")
+        ClickAnswering(f, "btnAVsearch_Click")
         f.gridResults.SetCurCell(0, 0)
-        Click(f, "gridResults_Click")
+        ClickAnswering(f, "gridResults_Click")
         Assert.Equal("LEN.MIL", f.AVsymbol.Text)
         Assert.Equal(8.43, Num(f.lblLastPrice.Text))
-        Click(f, "btnCompanyProfile_Click")
+        ClickAnswering(f, "btnCompanyProfile_Click")
         Assert.Equal("Lario Energia SpA", f.lblNome.Text)
-        Click(f, "btnBenchmarking_Click")
+        ClickAnswering(f, "btnBenchmarking_Click")
         Assert.True(f.GridEqtyMkts.Rows.Count > 1)
         ' Best correlated market first.
         Assert.True(CDbl(f.GridEqtyMkts(2, 0).Value) >= CDbl(f.GridEqtyMkts(2, 1).Value))
         f.GridEqtyMkts.CurrentCell = f.GridEqtyMkts(1, 0)
-        Click(f, "btnSelect1_Click")
+        ClickAnswering(f, "btnSelect1_Click")
         Dim beta = Num(f.txtStockBeta.Text)
         f.NumOfShares.Text = "100"
-        Click(f, "BtnAddStock_Click")
+        ClickAnswering(f, "BtnAddStock_Click")
         Assert.Equal(1, f.iGholdings.Rows.Count)
         Assert.Equal(f.txtMktStock.Text, "") ' inputs reset after the add
         Assert.Equal(100 * 8.43 * beta, Num(f.iGholdings.Cells(0, "Exposure").Value), 2)
@@ -194,9 +186,9 @@ Public Class AnalyserTests
     Public Sub ItalianStock_IsFoundOnBorsaItalianaAndPricedThere()
         Dim f = Open()
         f.txtKeywordBorsaItaliana.Text = "Lario"
-        Click(f, "btnBorsaItaliana_Click")
+        ClickAnswering(f, "btnBorsaItaliana_Click")
         f.iGridBorsaItaliana.SetCurCell(0, 0)
-        Click(f, "iGridBorsaItaliana_Click")
+        ClickAnswering(f, "iGridBorsaItaliana_Click")
         Assert.Equal("IT0001111111", f.AVsymbol.Text)
         Assert.Equal(8.43, Num(f.lblLastPrice.Text))
         Assert.Equal("Equity EU - Italy", f.txtMktStock.Text)
@@ -212,7 +204,7 @@ Public Class AnalyserTests
         f.GridAllMkts1.CurrentCell = f.GridAllMkts1(0, 0)
         TestData.AnswerDialogs(Sub() Invoke(f, "GridAllMkts1_CellClick", Nothing, New DataGridViewCellEventArgs(0, 0)))
         Assert.Equal(CStr(f.GridAllMkts1(0, 0).Value), f.txtMkt1.Text)
-        Click(f, "btnForceBench1_Click")
+        ClickAnswering(f, "btnForceBench1_Click")
         Assert.Equal(f.txtMkt1.Text, f.txtMktStock.Text)
         Assert.Equal(f.txtBeta1.Text, f.txtStockBeta.Text)
         f.Close()
@@ -222,22 +214,22 @@ Public Class AnalyserTests
     Public Sub BondAndEtp_ArePricedFromTheWebAndAdded()
         Dim f = Open()
         f.txtBondIsin.Text = "IT0004444444"
-        Click(f, "btnGetPrice_Click")
+        ClickAnswering(f, "btnGetPrice_Click")
         Assert.Equal(97.84, Num(f.txtBondPrice.Text))
         f.txtBondDur.SelectedIndex = 0 : f.txtBondRtg.SelectedIndex = 0 : f.txtBondType.SelectedIndex = 0 : f.txtBondCrncy.SelectedIndex = 0
         f.txtNotional.Text = "10000" : f.txtBondBeta.Text = "1"
-        Click(f, "btnAddBond_Click")
+        ClickAnswering(f, "btnAddBond_Click")
         Assert.Equal(9784.0, Num(f.iGholdings.Cells(0, "Exposure").Value), 2)
 
         f.txtEtpIsin.Text = "IE0001234567" : f.txtEtpCrncy.Text = "EUR"
-        Click(f, "btnGetEtpData_Click")
+        ClickAnswering(f, "btnGetEtpData_Click")
         Assert.Equal("Delta MSCI World UCITS ETF", f.txtEtpName.Text)
         Assert.Equal("Equity Global World Index", f.lblEtpMktName.Text)
         f.EtpUnits.Text = "50"
         Dim price = Num(f.txtEtpPrice.Text)
         Assert.Equal(50 * price, Num(f.lblEtpAmt1.Text), 2)
         f.txtManualBeta2.Text = "1" : f.ManualMkt2.SelectedItem = "Equity Global World Index"
-        Click(f, "BtnAddEtp_Click")
+        ClickAnswering(f, "BtnAddEtp_Click")
         Assert.Equal(2, f.iGholdings.Rows.Count)
         Assert.Equal(50 * price, Num(f.iGholdings.Cells(1, "Exposure").Value), 2)
         f.Close()
@@ -249,20 +241,20 @@ Public Class AnalyserTests
     Public Sub Fund_WithAReplicaBenchmark_IsAddedAndItsHistoryListed()
         Dim f = Open()
         f.txtFndName.Text = "a"
-        Click(f, "btnSearchFnd_Click")
+        ClickAnswering(f, "btnSearchFnd_Click")
         Assert.Equal(3, f.gridFunds.Rows.Count) ' every fund the stand-in finds, the last one too
         f.gridFunds.CurrentCell = f.gridFunds(1, 1)
         Invoke(f, "gridFunds_CellContentClick", Nothing, New DataGridViewCellEventArgs(1, 1))
-        Click(f, "btnFndToMatch_Click")
+        ClickAnswering(f, "btnFndToMatch_Click")
         Assert.Equal("LU0234567891", f.lblFndIsin.Text)
-        Click(f, "btnAddMarket_Click")
+        ClickAnswering(f, "btnAddMarket_Click")
         With f.GrigliaBenchmark.Rows(0)
             .Cells("Weight").Value = "100%" : .Cells("MktName").Value = "Equity EU - Large cap" : .Cells("MktCode").Value = "AzE04"
         End With
-        Click(f, "btnSaveFndBench_Click")
+        ClickAnswering(f, "btnSaveFndBench_Click")
         f.fndUnits.Text = "10"
         Assert.Equal(10 * Num(f.txtFndPrice.Text), Num(f.lblFndAmount.Text), 2)
-        Click(f, "BtnAddFnd_Click")
+        ClickAnswering(f, "BtnAddFnd_Click")
         Assert.Equal("Fund", CStr(f.iGholdings.Cells(0, "Type").Value))
         Assert.Equal("Equity EU - Large cap", CStr(f.iGholdings.Cells(0, "RefMkt").Value))
 
@@ -315,8 +307,8 @@ Public Class AnalyserTests
         Assert.NotEqual("", f.lblPtfRet.Text)
 
         ' 11: the frontier, a point picked on it, and that point's allocation saved.
-        Click(f, "Button2_Click")
-        Click(f, "Button1_Click")
+        ClickAnswering(f, "Button2_Click")
+        ClickAnswering(f, "Button1_Click")
         Dim hit = (From x In Enumerable.Range(0, f.EFChart.Width) From y In Enumerable.Range(0, f.EFChart.Height)
                    Let h = f.EFChart.HitTest(x, y)
                    Where h.ChartElementType = DataVisualization.Charting.ChartElementType.DataPoint AndAlso h.Series.Name = "BaseEF"
@@ -332,26 +324,14 @@ Public Class AnalyserTests
 
         ' 12: the backtest of the picked allocation over the stand-in's market prices.
         f.BackTime.Text = "1Y"
-        Click(f, "btnBackTest_Click")
+        ClickAnswering(f, "btnBackTest_Click")
         Assert.True(Grid(f, "iGridHP").Rows.Count > 0)
         Assert.True(f.BTChart.Series.Count > 0)
 
         ' 13: the report: holdings page(s), then three more.
-        Assert.Equal(4, PrintReport(f))
+        Assert.Equal(4, PrintPages(f))
         f.Close()
     End Sub
-
-    Private Shared Function PrintReport(f As Portfolio_analyser, Optional pages As List(Of Bitmap) = Nothing) As Integer
-        Dim n = 0
-        Do
-            Dim bmp As New Bitmap(850, 1100)
-            Dim pe As New Printing.PrintPageEventArgs(Graphics.FromImage(bmp), New Rectangle(50, 50, 750, 1000), New Rectangle(0, 0, 850, 1100), New Printing.PageSettings())
-            Invoke(f, "document_PrintPage", Nothing, pe)
-            pages?.Add(bmp)
-            n += 1
-            If Not pe.HasMorePages OrElse n > 20 Then Return n
-        Loop
-    End Function
 
     Private Shared Sub Answering(action As Action, text As String)
         Dim t As New Windows.Forms.Timer With {.Interval = 100}
@@ -380,9 +360,9 @@ Public Class AnalyserTests
         For i = 1 To 45
             Invoke(f, "AddStockEtp", New PortfolioHolding With {.AssetType = "Single stock", .AssetName = "Stock " & i, .AssetID = "S" & i, .AssetCrncy = "EUR", .FxCrossRate = 1, .Qty = 1, .LastPrice = 1, .LastPriceAdj = 1, .Beta = 1, .RefMarket = "Equity EU - Large cap", .PtfCrncy = "EUR", .RefMktAdjExposure = 1, .HoldingID = CStr(i)})
         Next
-        Click(f, "BtnRefresh_Click")
+        ClickAnswering(f, "BtnRefresh_Click")
         Dim pages As New List(Of Bitmap)
-        Assert.Equal(5, PrintReport(f, pages))
+        Assert.Equal(5, PrintPages(f, pages))
         ' Page 2 carries holdings 41-45, so it is not blank.
         Dim ink = Enumerable.Range(0, 850 \ 5).Sum(Function(x) Enumerable.Range(0, 1100 \ 5).Count(Function(y) pages(1).GetPixel(x * 5, y * 5).A <> 0))
         Assert.True(ink > 0)
@@ -393,12 +373,12 @@ Public Class AnalyserTests
     Public Sub NorthAmericaArea_TestsNorthAmericanMarkets()
         Dim f = Open()
         f.txtKeyword.Text = "Lario"
-        Click(f, "btnAVsearch_Click")
+        ClickAnswering(f, "btnAVsearch_Click")
         f.gridResults.SetCurCell(0, 0)
-        Click(f, "gridResults_Click")
+        ClickAnswering(f, "gridResults_Click")
         f.ChkCustom.Checked = True
         f.ChkAreas.SetItemChecked(0, True)
-        Click(f, "btnBenchmarking_Click")
+        ClickAnswering(f, "btnBenchmarking_Click")
         Dim names = f.GridEqtyMkts.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToList()
         Assert.NotEmpty(names)
         Assert.All(names, Sub(n) Assert.True(n.Contains("USA") OrElse n.Contains("Canada"), n))

@@ -28,15 +28,6 @@ Public Class BuilderTests
         Return DataBaseFunctions.EncodeRetsAndVols(New SavedRetsAndVols With {.Code = code, .Des = name, .LastUpdate = Today, .ExpRet9m = ret9m, .ExpVol1w = vol1w})
     End Function
 
-    Private Shared Function Invoke(target As Object, method As String, ParamArray args As Object()) As Object
-        Return target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
-    End Function
-
-    ''' <summary>A number from the web stand-in's data files (written with a decimal point).</summary>
-    Private Shared Function Num(text As String) As Double
-        Return Double.Parse(text, Globalization.CultureInfo.InvariantCulture)
-    End Function
-
     Private Shared Sub Click(target As Object, handler As String)
         Invoke(target, handler, Nothing, EventArgs.Empty)
     End Sub
@@ -159,7 +150,7 @@ Public Class BuilderTests
             Dim g = f.iGridStrumenti
             Assert.Equal({"LU0002345678|ETP", "LU0234567891|FUND"}, Enumerable.Range(0, g.Rows.Count).Select(Function(r) CStr(g.Cells(r, "AssetId").Value & "|" & g.Cells(r, "AssetType").Value)))
             Dim fund = web.Rows("funds.csv").Single(Function(x) x("ISIN") = "LU0234567891")
-            Assert.Equal(Num(fund("Sigma1y")) / 100, CDbl(g.Cells(1, "Sigma1Y").Value), 6)
+            Assert.Equal(StandInNumber(fund("Sigma1y")) / 100, CDbl(g.Cells(1, "Sigma1Y").Value), 6)
             Assert.Equal({"All", "EUR"}, f.CbCrncy.Items.Cast(Of String))
             f.cbType.SelectedItem = "show only Funds"
             Assert.Equal({False, True}, Enumerable.Range(0, g.Rows.Count).Select(Function(r) g.Rows(r).Visible))
@@ -171,7 +162,7 @@ Public Class BuilderTests
             Assert.Empty(AnswerDialogs(Sub() Invoke(f, "AddCurrentInstrument")))
             Dim w = f.iGridWeights
             Dim px = CDbl(w.Cells(0, "AdjPrice").Value)
-            Assert.Equal(Num(web.Rows("instrprices.csv").Last(Function(x) x("ISIN") = "LU0234567891")("Price")), px, 6)
+            Assert.Equal(StandInNumber(web.Rows("instrprices.csv").Last(Function(x) x("ISIN") = "LU0234567891")("Price")), px, 6)
             w.Cells(0, "Weight").Value = "5"
             w.Cells(0, "Weight").Selected = True
             Invoke(f, "iGridWeights_AfterCommitEdit", Nothing, Nothing)
@@ -302,7 +293,7 @@ Public Class BuilderTests
             f.OpenPortfolio.FileName = book
             Answering(Sub() Click(f, "Button1_Click"), file:=book)
             AnswerDialogs(Sub() Click(f, "btnAnalizza_Click"))
-            Dim nav = Function(isin As String) Num(web.Rows("instrprices.csv").Last(Function(x) x("ISIN") = isin)("Price"))
+            Dim nav = Function(isin As String) StandInNumber(web.Rows("instrprices.csv").Last(Function(x) x("ISIN") = isin)("Price"))
             Dim analysed = 100 * nav(isins(0)) + 40 * nav(isins(1))
             Assert.Equal(FormatNumber(analysed + 500, 0), f.lblM2M_totale.Text)
             Assert.Equal(FormatNumber(analysed, 0), f.lblM2M_analizzato.Text)

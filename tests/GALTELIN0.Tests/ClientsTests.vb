@@ -5,11 +5,6 @@ Imports GALTELIN._0.PublicStructures
 ' ManagePreferred through the forms' own handlers, then the rules they rest on.
 Public Class ClientsTests
 
-    ''' <summary>Calls a form's (private) event handler as a click would, answering its dialogs.</summary>
-    Private Shared Function Run(f As Object, handler As String) As List(Of String)
-        Return AnswerDialogs(Sub() f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, {Nothing, EventArgs.Empty}))
-    End Function
-
     Private Shared Function Ctl(Of T As Control)(f As Form, name As String) As T
         Return DirectCast(f.Controls.Find(name, True)(0), T)
     End Function
@@ -18,30 +13,30 @@ Public Class ClientsTests
     Public Sub Client_IsCreatedFoundHandedToTheQuestionnaireAndDeleted_ThroughTheEncodedClientFile()
         Dim dir = UseTempDataFolder()
         Using f As New ManageCustomers
-            Run(f, "ManageCustomers_Load")
-            Run(f, "btnCreateCode_Click")
+            ClickAnswering(f, "ManageCustomers_Load")
+            ClickAnswering(f, "btnCreateCode_Click")
             Assert.Equal("1", f.CustCode.Text)
             f.CustName.Text = "Mario" : f.CustSurname.Text = "Rossi" : f.ComboCRP.SelectedIndex = 3
-            Run(f, "btnUpdateClient_Click")
+            ClickAnswering(f, "btnUpdateClient_Click")
             Dim stored = File.ReadAllText(Path.Combine(dir, "Customers.cldb"))
             Assert.DoesNotContain("Rossi", stored)
             Assert.Equal("P4 - Medium risk", ClientDataByCode("1").RiskProfile)
 
             ' "Avvia" opens the questionnaire for this client.
-            Run(f, "BtnQuestionnaire_Click")
+            ClickAnswering(f, "BtnQuestionnaire_Click")
             Dim q = GALTELIN._0.My.MyProject.Forms.frmMain.MdiChildren.OfType(Of GALTELIN._0.Questionnaire).Last()
             Assert.Equal("1", q.lblCode.Text)
             Assert.True(q.Quiz.Enabled)
             q.Close()
 
             f.TextToFind.Text = "ross"
-            Run(f, "BtnText_Click")
+            ClickAnswering(f, "BtnText_Click")
             Assert.Equal(1, f.GridResults.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
             f.CodeToFind.Text = "1"
-            Run(f, "BtnCode_Click")
+            ClickAnswering(f, "BtnCode_Click")
             Assert.Equal("Rossi", f.SrcSurname.Text)
 
-            Run(f, "btnDeleteClient_Click")
+            ClickAnswering(f, "btnDeleteClient_Click")
             Assert.Null(ClientDataByCode("1").CustName)
             Assert.Equal(0, File.ReadAllLines(Path.Combine(dir, "Customers.cldb")).Length)
         End Using
@@ -58,12 +53,12 @@ Public Class ClientsTests
                 Ctl(Of RadioButton)(q, "A" & n & "_1").Checked = True
             Next
             Assert.Equal(25, q.ProgressTtl.Value)
-            Run(q, "btnEvaluate_Click")
+            ClickAnswering(q, "btnEvaluate_Click")
             ' RT 6+6+0+6+6+0+0+0+6+0+0+6+6+0 = 42 (P4), CO 6+6+6+0+6+6 = 30 (P6), RC 6+6+6+0 = 18 (P6);
             ' weights 45/35/20: Int(4*0.45 + 6*0.35 + 6*0.2) = 5.
             Assert.Equal({"42", "30", "18"}, {q.lblRTscore.Text, q.lblCOscore.Text, q.lblRCscore.Text})
             Assert.Equal("P5 - medium/high risk", q.lblProfile.Text)
-            Run(q, "btnSave_Click")
+            ClickAnswering(q, "btnSave_Click")
         End Using
         Dim ids = LoadClientSavedQuestionnairesIds(7)
         Dim saved = GetSavedQuestionnaireByID(ids.Single())
@@ -81,7 +76,7 @@ Public Class ClientsTests
         AnswerDialogs(Sub() SaveUserSettings(s))
         Dim clrp = Path.Combine(dir, "CrpSettings.clrp")
         Using f As New RiskProfiles
-            Run(f, "RiskProfiles_Load")
+            ClickAnswering(f, "RiskProfiles_Load")
             Assert.Equal(File.ReadAllLines(Path.Combine(dir, "MarketRisk.mkrp")).Length, f.DataGridRisk.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
             Assert.True(f.DataGridAuto.Rows.Count > 1)
             Assert.Equal("30", f.Risk2P1max.Text)
@@ -89,12 +84,12 @@ Public Class ClientsTests
             f.VarTimeP1.SelectedItem = "3 months"
             f.Risk3P2max.Text = "33"
             f.SaveFileClrp.FileName = clrp : f.SaveFileClrp.OverwritePrompt = False
-            Run(f, "BtnSaveCrp_Click")
+            ClickAnswering(f, "BtnSaveCrp_Click")
             ' Both market-risk grids are written back as they were read.
             f.SaveFileMkrp.FileName = Path.Combine(dir, "copy.mkrp")
-            Run(f, "BtnSaveFile_Click")
+            ClickAnswering(f, "BtnSaveFile_Click")
             f.SaveFileAuto.FileName = Path.Combine(dir, "copy.amrp")
-            Run(f, "BtnSaveAuto_Click")
+            ClickAnswering(f, "BtnSaveAuto_Click")
             Assert.Equal(File.ReadAllLines(Path.Combine(dir, "MarketRisk.mkrp")), File.ReadAllLines(Path.Combine(dir, "copy.mkrp")))
             Assert.Equal(File.ReadAllLines(Path.Combine(dir, "AutoMarketRisk.amrp")), File.ReadAllLines(Path.Combine(dir, "copy.amrp")))
         End Using
@@ -104,7 +99,7 @@ Public Class ClientsTests
         Assert.Equal("1 month", saved(1).VarTime)
         Assert.Equal(33.0, CDbl(saved(1).Risk3Max))
         Using f As New RiskProfiles
-            Run(f, "RiskProfiles_Load")
+            ClickAnswering(f, "RiskProfiles_Load")
             Assert.Equal("3 months", f.VarTimeP1.SelectedItem)
             Assert.Equal("33", f.Risk3P2max.Text)
         End Using
@@ -115,7 +110,7 @@ Public Class ClientsTests
         Dim dir = UseTempDataFolder()
         Dim isins = GetPrefInstrList("Preferred").Select(Function(p) p.InstrIsin).ToArray()
         Using f As New ManagePreferred
-            Run(f, "ManagePreferred_Load")
+            ClickAnswering(f, "ManagePreferred_Load")
             f.CbPrefFile.SelectedIndex = f.CbPrefFile.Items.Cast(Of String).ToList().FindIndex(Function(i) i.EndsWith("Preferred.pref"))
             Dim shown = Enumerable.Range(0, f.iGridItems.Rows.Count).Select(Function(r) f.iGridItems.Cells(r, "InstrIsin").Text).Where(Function(t) t <> "")
             Assert.Equal(isins.OrderBy(Function(i) i), shown.OrderBy(Function(i) i))
@@ -127,7 +122,7 @@ Public Class ClientsTests
                                    Next
                                End Sub
             typer.Start()
-            Run(f, "btnSave_Click")
+            ClickAnswering(f, "btnSave_Click")
             typer.Dispose()
         End Using
         Assert.Equal(isins.OrderBy(Function(i) i), GetPrefInstrList("mylist").Select(Function(p) p.InstrIsin).OrderBy(Function(i) i))
@@ -171,7 +166,7 @@ Public Class ClientsTests
     Public Sub ConsistencyChecks_ReportMinAboveMax_AndBothSumRules_ForEveryProfile()
         UseTempDataFolder()
         Using f As New RiskProfiles
-            Run(f, "RiskProfiles_Load")
+            ClickAnswering(f, "RiskProfiles_Load")
             For p = 1 To 7
                 Dim check = Sub(mins As Integer(), maxs As Integer())
                                 For i = 1 To 5

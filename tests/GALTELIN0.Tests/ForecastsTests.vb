@@ -24,19 +24,11 @@ Public Class ForecastsTests
         Thread.CurrentThread.CurrentCulture = OldCulture
     End Sub
 
-    Private Shared Function Run(target As Object, name As String, ParamArray args() As Object) As Object
-        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
-    End Function
-
     ''' <summary>A ForecastsManager after its Load: markets, .efrt sets and saved .efrv values.</summary>
     Private Shared Function OpenManager() As ForecastsManager
         Dim fm As New ForecastsManager
-        Run(fm, "ForecastsManager_Load", fm, EventArgs.Empty)
+        Invoke(fm, "ForecastsManager_Load", fm, EventArgs.Empty)
         Return fm
-    End Function
-
-    Private Shared Function Num(v As String) As Double
-        Return Double.Parse(v, CultureInfo.InvariantCulture)
     End Function
 
     <Fact>
@@ -46,8 +38,8 @@ Public Class ForecastsTests
         Using fm = OpenManager()
             Assert.Equal("AzE04", fm.MarketsGrid(0, 0).Value)
             fm.MarketsGrid.CurrentCell = fm.MarketsGrid(6, 0)
-            Dim sync As Action = Sub() Run(fm, "MarketsGrid_CellContentClick", fm.MarketsGrid, New DataGridViewCellEventArgs(6, 0))
-            Dim rhos As Action = Sub() Run(fm, "BtnRho_Click", Nothing, EventArgs.Empty)
+            Dim sync As Action = Sub() Invoke(fm, "MarketsGrid_CellContentClick", fm.MarketsGrid, New DataGridViewCellEventArgs(6, 0))
+            Dim rhos As Action = Sub() Invoke(fm, "BtnRho_Click", Nothing, EventArgs.Empty)
             Assert.Equal({"Attenzione"}, TestData.AnswerDialogs(sync))
             Assert.Equal("", CStr(fm.MarketsGrid(3, 0).Value))
             Assert.Equal({"Non sei loggato"}, TestData.AnswerDialogs(rhos))
@@ -59,13 +51,13 @@ Public Class ForecastsTests
             status.Text = "Connected"
             Try
                 Assert.Empty(TestData.AnswerDialogs(sync))
-                Assert.Equal({m("ForecastDate"), Num(m("ExpRet9m")).ToString("0.00%", It), Num(m("ExpVol1w")).ToString("0.00%", It)},
+                Assert.Equal({m("ForecastDate"), StandInNumber(m("ExpRet9m")).ToString("0.00%", It), StandInNumber(m("ExpVol1w")).ToString("0.00%", It)},
                              {fm.MarketsGrid(2, 0).Value, fm.MarketsGrid(3, 0).Value, fm.MarketsGrid(4, 0).Value})
                 ' Scarica ultimi: every market, returns then rescaled linearly from [min, max] to [-10%, 15%].
-                Assert.Empty(TestData.AnswerDialogs(Sub() Run(fm, "BtnRetsVols_Click", Nothing, EventArgs.Empty)))
-                Dim rets = W.Rows("markets.csv").Select(Function(r) Num(r("ExpRet9m"))).ToList()
-                Dim scaled = -0.1 + (Num(m("ExpRet9m")) - rets.Min()) * 0.25 / (rets.Max() - rets.Min())
-                Assert.Equal({scaled.ToString("0.00%", It), Num(m("ExpVol1w")).ToString("0.00%", It)}, {fm.MarketsGrid(3, 0).Value, fm.MarketsGrid(4, 0).Value})
+                Assert.Empty(TestData.AnswerDialogs(Sub() Invoke(fm, "BtnRetsVols_Click", Nothing, EventArgs.Empty)))
+                Dim rets = W.Rows("markets.csv").Select(Function(r) StandInNumber(r("ExpRet9m"))).ToList()
+                Dim scaled = -0.1 + (StandInNumber(m("ExpRet9m")) - rets.Min()) * 0.25 / (rets.Max() - rets.Min())
+                Assert.Equal({scaled.ToString("0.00%", It), StandInNumber(m("ExpVol1w")).ToString("0.00%", It)}, {fm.MarketsGrid(3, 0).Value, fm.MarketsGrid(4, 0).Value})
                 Assert.Empty(TestData.AnswerDialogs(rhos))
             Finally
                 status.Text = before
@@ -74,7 +66,7 @@ Public Class ForecastsTests
             Dim expected = W.Rows("correlations.csv")
             For Each c In expected
                 Dim row = If(grid.ContainsKey(c("Mkt1") & "|" & c("Mkt2")), grid(c("Mkt1") & "|" & c("Mkt2")), grid(c("Mkt2") & "|" & c("Mkt1")))
-                Assert.Equal({Num(c("Rho")).ToString("N6", It), c("Date")}, {row.Cells(2).Value, row.Cells(3).Value})
+                Assert.Equal({StandInNumber(c("Rho")).ToString("N6", It), c("Date")}, {row.Cells(2).Value, row.Cells(3).Value})
             Next
             Assert.Equal(expected.Count, grid.Values.Where(Function(r) CStr(r.Cells(2).Value) <> "").Count())
         End Using
@@ -89,33 +81,33 @@ Public Class ForecastsTests
         Using fm = OpenManager()
             ' Modifica previsioni on AzE05's return marks the row manual; the edits are then typed in.
             fm.MarketsGrid.CurrentCell = fm.MarketsGrid(3, 1)
-            Run(fm, "Button1_Click", Nothing, EventArgs.Empty)
+            Invoke(fm, "Button1_Click", Nothing, EventArgs.Empty)
             fm.MarketsGrid.EndEdit()
             fm.MarketsGrid(3, 1).Value = "7,25"
             fm.MarketsGrid.CurrentCell = fm.MarketsGrid(4, 1)
             fm.MarketsGrid(4, 1).Value = "3,4"
             fm.MarketsGrid.CurrentCell = fm.MarketsGrid(2, 1)
             fm.MarketsGrid(2, 1).Value = "11/12/2026"
-            Assert.Contains("File salvato", TestData.AnswerDialogs(Sub() Run(fm, "BtnSaveRetsAndVols_Click", Nothing, EventArgs.Empty)))
+            Assert.Contains("File salvato", TestData.AnswerDialogs(Sub() Invoke(fm, "BtnSaveRetsAndVols_Click", Nothing, EventArgs.Empty)))
 
-            Run(fm, "ManageCorrelations")
+            Invoke(fm, "ManageCorrelations")
             fm.GridLocalMkts(2, 1).Value = "0,5259"
             fm.GridLocalMkts(3, 1).Value = "11/12/2026"
-            Assert.Contains("File salvato", TestData.AnswerDialogs(Sub() Run(fm, "BtnSaveRho_Click", Nothing, EventArgs.Empty)))
+            Assert.Contains("File salvato", TestData.AnswerDialogs(Sub() Invoke(fm, "BtnSaveRho_Click", Nothing, EventArgs.Empty)))
         End Using
         Assert.Equal(12, File.ReadAllLines(Path.Combine(dir, "Parameters.efrv")).Length)
 
         Using fm = OpenManager()
-            Dim saved = CType(Run(fm, "RowContent", 1), SavedRetsAndVols)
+            Dim saved = CType(Invoke(fm, "RowContent", 1), SavedRetsAndVols)
             Assert.Equal({"AzE05", "7,25%", "3,40%", "11/12/2026"}, {saved.Code, fm.MarketsGrid(3, 1).Value, fm.MarketsGrid(4, 1).Value, fm.MarketsGrid(2, 1).Value})
             Assert.True(saved.isManual)
-            Assert.False(CType(Run(fm, "RowContent", 0), SavedRetsAndVols).isManual)
+            Assert.False(CType(Invoke(fm, "RowContent", 0), SavedRetsAndVols).isManual)
             ' Carica da file reads the file picked in the dialog back into the grid.
             fm.MarketsGrid(3, 1).Value = "1"
-            TestData.AnswerDialogs(Sub() Run(fm, "btnQuantalys_Click", Nothing, EventArgs.Empty))
+            TestData.AnswerDialogs(Sub() Invoke(fm, "btnQuantalys_Click", Nothing, EventArgs.Empty))
             Assert.Equal("7,25%", fm.MarketsGrid(3, 1).Value)
 
-            Run(fm, "BtnLoadRhos_Click", Nothing, EventArgs.Empty)
+            Invoke(fm, "BtnLoadRhos_Click", Nothing, EventArgs.Empty)
             Assert.Equal(12 * 13 / 2, fm.GridLocalMkts.Rows.Count)
             Assert.Equal({"AzE04", "AzE05", "0,5259000", "11/12/2026"}, Enumerable.Range(0, 4).Select(Function(c) fm.GridLocalMkts(c, 1).Value))
             Assert.Equal("0,0000000", fm.GridLocalMkts(2, 2).Value)
@@ -128,7 +120,7 @@ Public Class ForecastsTests
         Dim rv As New SavedRetsAndVols With {.Code = "AzE04", .Des = "Equity EU - Large cap", .LastUpdate = #12/11/2026#, .ExpRet9m = 5.4, .ExpVol1w = 2}
         File.WriteAllText(Path.Combine(dir, "Parameters.efrv"), DataBaseFunctions.EncodeRetsAndVols(rv) & vbCrLf)
         Using fb As New ForecastBrowser
-            Assert.Empty(TestData.AnswerDialogs(Sub() Run(fb, "ForecastBrowser_Load", Nothing, EventArgs.Empty)))
+            Assert.Empty(TestData.AnswerDialogs(Sub() Invoke(fb, "ForecastBrowser_Load", Nothing, EventArgs.Empty)))
             Assert.Equal(1, fb.iGridMkts.Rows.Count)
             ' 5.4% over 9 months is 7.2% over 12; 2% a week is 2% * sqrt(52) = 14.42% a year.
             Assert.Equal({"Equity EU - Large cap", "7,2%", "14,4%"}, {"MktName", "ExpRet", "ExpVol"}.Select(Function(k) fb.iGridMkts.Cells(0, k).Text))
@@ -142,12 +134,12 @@ Public Class ForecastsTests
         TestData.UseTempDataFolder()
         Dim f = W.Rows("funds.csv").First(Function(r) r("ISIN") = "LU0123456789")
         Dim nav = W.Rows("instrprices.csv").Last(Function(r) r("ISIN") = "LU0123456789")
-        Dim pct = W.Rows("fundalloc.csv").Where(Function(r) r("ISIN") = "LU0123456789").ToDictionary(Function(r) r("Label"), Function(r) Math.Round(Num(r("Pct")) / 100, 10))
+        Dim pct = W.Rows("fundalloc.csv").Where(Function(r) r("ISIN") = "LU0123456789").ToDictionary(Function(r) r("Label"), Function(r) Math.Round(StandInNumber(r("Pct")) / 100, 10))
         Using s As New SicavOnline
             s.txtISIN.Text = "LU0123456789"
             s.txtCrncy.Text = "EUR"
-            Run(s, "btnGetData_Click", Nothing, EventArgs.Empty)
-            Assert.Equal({f("Name"), "EUR", f("Assogestioni"), Num(nav("Price")).ToString("N2", It), nav("Date"), "AVVIA ANALISI"},
+            Invoke(s, "btnGetData_Click", Nothing, EventArgs.Empty)
+            Assert.Equal({f("Name"), "EUR", f("Assogestioni"), StandInNumber(nav("Price")).ToString("N2", It), nav("Date"), "AVVIA ANALISI"},
                          {s.txtFndName.Text, s.txtFndCrncy.Text, s.txtAssogestioni.Text, s.txtNavValue.Text, s.txtNavDate.Text, s.btnGetData.Text})
             Dim points = Function(c As DataVisualization.Charting.Chart) c.Series(0).Points.Select(Function(p) Math.Round(p.YValues(0), 10)).ToArray()
             Assert.Equal({pct("Obligations"), pct("Liquidités")}, points(s.AssetsChart))

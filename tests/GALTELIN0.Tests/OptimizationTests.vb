@@ -55,18 +55,13 @@ Public Class OptimizationTests
                                       End Sub)
     End Function
 
-    Private Shared Function Handler(o As Object, name As String) As List(Of String)
-        Dim m = o.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public)
-        Return TestData.AnswerDialogs(Sub() m.Invoke(o, If(m.GetParameters().Length = 0, Nothing, {Nothing, EventArgs.Empty})))
-    End Function
-
     Private Shared Function Pct(cell As Object) As Double
         Return CDbl(CStr(cell).Replace("[", "").Replace("]", "").Replace("%", "")) / 100
     End Function
 
     Private Shared Sub ClickPortfolio(opt As Optimization, row As Integer)
         opt.GridPortfolios.CurrentCell = opt.GridPortfolios(0, row)
-        Handler(opt, "GridPortfolios_Click")
+        ClickAnswering(opt, "GridPortfolios_Click")
     End Sub
 
     <Fact>
@@ -128,7 +123,7 @@ Public Class OptimizationTests
         Dim var = GetVar(ReturnBaseChanged(ret, "1y", "1m"), SigmaBasedChangedIID(SigmaBasedChangedIID(vol, "1y", "1w"), "1w", "1m"), 0.99, 1)
         Assert.Equal(FormatPercent(var, 1), opt.PortVAR.Text)
         opt.MinRet.Text = "2"
-        Handler(opt, "MinRet_Leave")
+        ClickAnswering(opt, "MinRet_Leave")
         Assert.Equal(FormatPercent(SFprob(0.02, Pct(opt.SFexpRet.Text), vol, 1, "years"), 2), opt.ShortfallProb.Text)
 
         ' A target 0.01 off that is not matched at once is found on the second retry.
@@ -144,9 +139,9 @@ Public Class OptimizationTests
         Dim opt = OpenWithThreeMarkets()
         RunFrontier(opt)
         ClickPortfolio(opt, 4)
-        Handler(opt, "AddToAvg_Click")
+        ClickAnswering(opt, "AddToAvg_Click")
         ClickPortfolio(opt, 12)
-        Handler(opt, "AddToAvg_Click")
+        ClickAnswering(opt, "AddToAvg_Click")
         Assert.Equal(2, opt.GridAverage.Rows.Count)
         Dim eq = (Pct(opt.GridPortfolios(0, 4).Value) + Pct(opt.GridPortfolios(0, 12).Value)) / 2
         Assert.Equal(FormatPercent(eq, 2) & " - Equity EU - Large cap", opt.TreeAvgWghts.Nodes(0).Text)
@@ -154,7 +149,7 @@ Public Class OptimizationTests
         Assert.Equal(avgRet, Pct(opt.TxtAvgRet.Text), 3)
 
         opt.GridAverage.Rows(0).Selected = True
-        Handler(opt, "RemoveFromAvg_Click")
+        ClickAnswering(opt, "RemoveFromAvg_Click")
         Assert.Equal(FormatPercent(Pct(opt.GridPortfolios(0, 12).Value), 2) & " - Equity EU - Large cap", opt.TreeAvgWghts.Nodes(0).Text)
         opt.Close()
     End Sub
@@ -166,13 +161,13 @@ Public Class OptimizationTests
         RunFrontier(opt)
         Dim file = Path.Combine(dir, "saved.optp")
         opt.SaveFileOptp.FileName = file
-        Handler(opt, "BtnSaveFrontier_Click")
+        ClickAnswering(opt, "BtnSaveFrontier_Click")
         Assert.Equal(opt.GridPortfolios.Rows.Count, IO.File.ReadAllLines(file).Length)
 
         Dim opt2 As New Optimization
         TestData.AnswerDialogs(Sub() opt2.Show())
         opt2.OpenFileOptp.FileName = file
-        Handler(opt2, "BtnLoadFrontier_Click")
+        ClickAnswering(opt2, "BtnLoadFrontier_Click")
         Assert.Equal(Names(0), opt2.ComboAsset1.Text)
         Dim rowsText = Function(o As Optimization) o.GridPortfolios.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Take(5).Select(Function(c) Pct(c.Value)))).ToArray()
         Assert.Equal(rowsText(opt), rowsText(opt2))
@@ -184,11 +179,11 @@ Public Class OptimizationTests
     Public Sub AlternativeMarkets_NoneLocked_Nothing_OneLocked_ListedWithClasses()
         DataWithMarkets()
         Dim opt = OpenWithThreeMarkets()
-        Assert.Single(Handler(opt, "Button1_Click"))
+        Assert.Single(ClickAnswering(opt, "Button1_Click"))
         Assert.Equal(0, opt.GridAlternatives.Rows.Count)
 
         opt.UserSelectedMkts.SetItemChecked(0, True)
-        Handler(opt, "Button1_Click")
+        ClickAnswering(opt, "Button1_Click")
         Dim classOf = opt.GridAlternatives.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) CStr(r.Cells(1).Value), Function(r) CStr(r.Cells(6).Value))
         Assert.Equal("Debt", classOf(Names(1)))
         Assert.Equal("Commodities", classOf(Names(2)))
@@ -204,23 +199,23 @@ Public Class OptimizationTests
         RunFrontier(opt)
         ClickPortfolio(opt, 10)
         opt.ComboMainPtf.SelectedIndex = 0
-        Handler(opt, "SubAllocation_Click")
+        ClickAnswering(opt, "SubAllocation_Click")
         Dim ch As OptimChild = GetType(Optimization).GetField("EFChildForm", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(opt)
         ' frmMain, its MDI parent, is not shown here, so its Load and AfterSelect are raised by hand.
-        Handler(ch, "OptimChild_Load")
+        ClickAnswering(ch, "OptimChild_Load")
         Dim equity = Pct(opt.GridPortfolios(0, 10).Value)
         Assert.Equal(FormatPercent(equity, 2) & " -> " & Names(0), ch.TreeMain.Nodes(0).Text)
         ch.TreeMain.SelectedNode = ch.TreeMain.Nodes(0)
-        Handler(ch, "PopulateSubMktsList")
+        ClickAnswering(ch, "PopulateSubMktsList")
         Assert.Equal({Names(0), Names(3), Names(4)}, ch.SubAssetList.Items.Cast(Of String).OrderBy(Function(x) Array.IndexOf(Names, x)))
         For i = 0 To 2
             ch.SubAssetList.SetItemChecked(i, True)
         Next
-        Handler(ch, "SubAssetList_SelectedIndexChanged")
+        ClickAnswering(ch, "SubAssetList_SelectedIndexChanged")
         Assert.Equal("3", ch.lblSelected.Text)
 
         Assert.Empty(TestData.AnswerDialogs(Sub()
-                                                Handler(ch, "BtnSubAllocation_Click")
+                                                ClickAnswering(ch, "BtnSubAllocation_Click")
                                                 Dim t = Now
                                                 Do While Not ch.BtnSubAllocation.Enabled And Now < t.AddMinutes(2)
                                                     Application.DoEvents()
@@ -229,7 +224,7 @@ Public Class OptimizationTests
         Dim aa As AssetAllocation() = GetType(OptimChild).GetMethod("GetAAfromBothTrees", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ch, Nothing)
         Assert.Equal(1, aa.Sum(Function(a) a.WghValues), 2)
         Assert.Equal(equity, aa.Where(Function(a) a.AssetClass = "Equity").Sum(Function(a) a.WghValues), 2)
-        Handler(ch, "btnCalc_Click")
+        ClickAnswering(ch, "btnCalc_Click")
         Assert.NotEqual("", ch.lblNewExpVol.Text)
 
         ' Save asks a name (InputBox), then the allocation is in the .efaa file.
@@ -245,30 +240,15 @@ Public Class OptimizationTests
                                 Next
                             End Sub
         t2.Start()
-        Handler(ch, "BtnSave_Click")
+        ClickAnswering(ch, "BtnSave_Click")
         t2.Dispose()
         Dim saved = File.ReadAllLines(Path.Combine(dir, "EfficientAA.efaa")).Select(Function(l) ParseSavedAssetAllocationData(l)).ToArray()
         Assert.Equal(aa.Length, saved.Length)
         Assert.All(saved, Sub(s) Assert.Equal("Test AA", s.AA_name))
-        Handler(ch, "BtnClear_Click")
+        ClickAnswering(ch, "BtnClear_Click")
         Assert.Equal(0, ch.TreeCanditate.Nodes.Count)
         opt.Close()
     End Sub
-
-    ''' <summary>Runs a report's PrintPage handler page by page on a bitmap (no printer here); returns the page count.</summary>
-    Private Shared Function PrintPages(form As Form) As Integer
-        Dim pages = 0
-        Dim more = True
-        Do While more And pages < 20
-            Using bmp As New Bitmap(850, 1100), g = Graphics.FromImage(bmp)
-                Dim e As New Printing.PrintPageEventArgs(g, New Rectangle(50, 50, 750, 1000), New Rectangle(0, 0, 850, 1100), New Printing.PageSettings)
-                form.GetType().GetMethod("document_PrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {Nothing, e})
-                more = e.HasMorePages
-                pages += 1
-            End Using
-        Loop
-        Return pages
-    End Function
 
     <Fact>
     Public Sub Reports_PortfolioAndSubAllocation_PrintTheirPages()
@@ -278,10 +258,10 @@ Public Class OptimizationTests
         ClickPortfolio(opt, 10)
         Assert.Equal(1, PrintPages(opt))
         opt.ComboMainPtf.SelectedIndex = 0
-        Handler(opt, "SubAllocation_Click")
+        ClickAnswering(opt, "SubAllocation_Click")
         Dim ch As OptimChild = GetType(Optimization).GetField("EFChildForm", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(opt)
-        Handler(ch, "OptimChild_Load")
-        Handler(ch, "btnCalc_Click")
+        ClickAnswering(ch, "OptimChild_Load")
+        ClickAnswering(ch, "btnCalc_Click")
         Assert.True(PrintPages(ch) > 1)
         opt.Close()
     End Sub
@@ -297,7 +277,7 @@ Public Class OptimizationTests
                     p.GridCorrel(j, i).Value = m(i, j)
                 Next
             Next
-            Handler(p, "BtnRunPca_Click")
+            ClickAnswering(p, "BtnRunPca_Click")
             Assert.StartsWith("Non positive semi-definite", p.TxtEsito.Text)
             Assert.Contains(p.EigenList1.Items.Cast(Of Object), Function(v) CDbl(v) < 0)
             Dim f(2, 2) As Double
@@ -318,8 +298,8 @@ Public Class OptimizationTests
             p.TxtNumOfAssets.Text = "2"
             ' Copied from a spreadsheet in the program's culture (it-IT: "0,5").
             Clipboard.SetText("1" & vbTab & CStr(0.5) & vbCrLf & CStr(0.5) & vbTab & "1" & vbCrLf)
-            Handler(p, "BtnPaste_Click")
-            Handler(p, "BtnRunPca_Click")
+            ClickAnswering(p, "BtnPaste_Click")
+            ClickAnswering(p, "BtnRunPca_Click")
             Assert.Equal(0.5, CDbl(p.GridCorrel(1, 0).Value))
             Assert.Equal("This is a valid correlation matrix", p.TxtEsito.Text)
         End Using

@@ -59,4 +59,39 @@ Public Module TestData
         Return seen
     End Function
 
+    ''' <summary>Calls an object's method by name, private ones included (a form's handlers and helpers).</summary>
+    Public Function Invoke(target As Object, method As String, ParamArray args As Object()) As Object
+        Return target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
+    End Function
+
+    ''' <summary>
+    ''' Runs a form's handler as a click would (sender Nothing, EventArgs.Empty; a parameterless
+    ''' method without them), answering the dialogs it opens; returns their titles.
+    ''' </summary>
+    Public Function ClickAnswering(target As Object, handler As String) As List(Of String)
+        Dim m = target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
+        Return AnswerDialogs(Sub() m.Invoke(target, If(m.GetParameters().Length = 0, Nothing, {Nothing, EventArgs.Empty})))
+    End Function
+
+    ''' <summary>
+    ''' Runs a report's document_PrintPage handler page by page on bitmaps (no printer is needed),
+    ''' at most 20 pages; returns the page count and keeps the pages in pages when it is given.
+    ''' </summary>
+    Public Function PrintPages(form As Object, Optional pages As List(Of Bitmap) = Nothing) As Integer
+        Dim n = 0
+        Do
+            Dim bmp As New Bitmap(850, 1100)
+            Dim e As New Printing.PrintPageEventArgs(Graphics.FromImage(bmp), New Rectangle(50, 50, 750, 1000), New Rectangle(0, 0, 850, 1100), New Printing.PageSettings())
+            Invoke(form, "document_PrintPage", Nothing, e)
+            If pages Is Nothing Then bmp.Dispose() Else pages.Add(bmp)
+            n += 1
+            If Not e.HasMorePages OrElse n >= 20 Then Return n
+        Loop
+    End Function
+
+    ''' <summary>A number from the web stand-in's data files (written with a decimal point).</summary>
+    Public Function StandInNumber(text As String) As Double
+        Return Double.Parse(text, Globalization.CultureInfo.InvariantCulture)
+    End Function
+
 End Module

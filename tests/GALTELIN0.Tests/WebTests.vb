@@ -71,9 +71,6 @@ Public Class WebTests
         End Sub
     End Class
 
-    Private Shared Function Num(v As String) As Double
-        Return Double.Parse(v, CultureInfo.InvariantCulture)
-    End Function
     Private Shared Function Dmy(v As String) As Date
         Return Date.ParseExact(v, "dd/MM/yyyy", CultureInfo.InvariantCulture)
     End Function
@@ -88,8 +85,8 @@ Public Class WebTests
             Dim rv = WebFunctions.ParseRetsAndVols(WebFunctions.GetHtmlCode(WebFunctions.URLRetSigma("MM01")))
             Assert.Equal("MM01", rv.Code)
             Assert.Equal(m("Name"), rv.EngName)
-            Assert.Equal(Num(m("ExpRet9m")), rv.ExpRet9m, 10)
-            Assert.Equal(Num(m("ExpVol1w")), rv.ExpVol1w, 10)
+            Assert.Equal(StandInNumber(m("ExpRet9m")), rv.ExpRet9m, 10)
+            Assert.Equal(StandInNumber(m("ExpVol1w")), rv.ExpVol1w, 10)
             Assert.Equal(Dmy(m("ForecastDate")), rv.StartDate)
             Assert.Equal(Dmy(m("ForecastDate")), WebFunctions.LastDate("MM01"))
             Assert.Equal("invalid market code", WebFunctions.ParseRetsAndVols(WebFunctions.GetHtmlCode(WebFunctions.URLRetSigma("ZZ99"))).EngName)
@@ -97,7 +94,7 @@ Public Class WebTests
             Dim a = Find("markets.csv", "Code", "AzE17")
             Dim ac = WebFunctions.ParseAutoCorr(WebFunctions.GetHtmlCode(WebFunctions.URLAutoCorr("AzE17")))
             Assert.Equal("AzE17", ac.Code)
-            Assert.Equal(Num(a("AutoCorr")), ac.AutoCorr, 10)
+            Assert.Equal(StandInNumber(a("AutoCorr")), ac.AutoCorr, 10)
             Assert.Equal(Dmy(a("ForecastDate")), ac.StartDate)
 
             Assert.Equal(W.Rows("correlations.csv").Max(Function(r) Dmy(r("Date"))), WebFunctions.LastRhoDate())
@@ -113,12 +110,12 @@ Public Class WebTests
             Assert.Equal(expected.Count, prices.Length)
             For i = 0 To prices.Length - 1 Step 13
                 Assert.Equal(Dmy(expected(i)("Date")), prices(i).PriceDt)
-                Assert.Equal(Num(expected(i)("Price")), prices(i).PriceVal, 6)
+                Assert.Equal(StandInNumber(expected(i)("Price")), prices(i).PriceVal, 6)
             Next
             Assert.Equal(m("Name"), prices.Last().MktName)
             Assert.Equal(m("Crncy"), prices.Last().MktCrncy)
             Dim adj = WebFunctions.GetAdjMktPrices("AzU04", "EUR")
-            Assert.Equal(Num(expected.Last()("Price")), adj.Last().PriceVal, 6)
+            Assert.Equal(StandInNumber(expected.Last()("Price")), adj.Last().PriceVal, 6)
             Assert.Null(WebFunctions.GetMktPrices("ZZ99").Single().MktCode)
 
             Dim usd = W.Rows("fxrates.csv").Where(Function(r) r("Fx2") = "USD").ToList()
@@ -127,7 +124,7 @@ Public Class WebTests
             Assert.Equal("EUR", fx.Last().Fx1)
             Assert.Equal("USD", fx.Last().Fx2)
             Assert.Equal(Dmy(usd.Last()("Date")), fx.Last().FxDate)
-            Assert.Equal(Num(usd.Last()("Rate")), fx.Last().FxRate, 6)
+            Assert.Equal(StandInNumber(usd.Last()("Rate")), fx.Last().FxRate, 6)
         End Using
     End Sub
 
@@ -138,7 +135,7 @@ Public Class WebTests
             Dim rates = W.Rows("fxrates.csv")
             For Each ccy In "ARS AUD BRL CAD CHF CNY CZK DKK GBP HKD HRK HUF IDR ILS INR JPY KRW MXN MYR NOK NZD PHP PLN RON RUB SEK SGD THB TRY TWD USD ZAR".Split(" "c)
                 Dim c = ccy
-                Assert.Equal(Num(rates.Last(Function(r) r("Fx2") = c)("Rate")), WebFunctions.FxRateInvestingDotCom("EUR", ccy), 6)
+                Assert.Equal(StandInNumber(rates.Last(Function(r) r("Fx2") = c)("Rate")), WebFunctions.FxRateInvestingDotCom("EUR", ccy), 6)
             Next
         End Using
     End Sub
@@ -155,7 +152,7 @@ Public Class WebTests
 
             Dim prices = WebFunctions.GetFndEtpPrices("LU0234567891", "EUR")
             Assert.Equal(nav.Count, prices.Length)
-            Assert.Equal(Num(nav.Last()("Price")), prices.Last().PriceVal, 6)
+            Assert.Equal(StandInNumber(nav.Last()("Price")), prices.Last().PriceVal, 6)
             Assert.Equal(Dmy(nav.Last()("Date")), prices.Last().PriceDt)
             Assert.Equal(f("Name"), prices.Last().MktName)
             Assert.Null(WebFunctions.GetFndEtpPrices("LU9999999999", "EUR"))
@@ -167,7 +164,7 @@ Public Class WebTests
             Dim page = WebFunctions.MorningstarIT(url)
             Assert.Null(page.GenericError)
             Assert.Equal({f("Name"), "LU0234567891", "EUR", f("Assogestioni")}, {page.NAME, page.ISIN, page.CRNCY, page.ASSOGEST})
-            Assert.Equal(Num(nav.Last()("Price")), page.PRICE_VAL, 6)
+            Assert.Equal(StandInNumber(nav.Last()("Price")), page.PRICE_VAL, 6)
             Assert.Equal(Dmy(nav.Last()("Date")), page.PRICE_DT)
         End Using
     End Sub
@@ -176,7 +173,7 @@ Public Class WebTests
     Public Sub Fund_analysis_pages_read_back_breakdowns_and_figures()
         Using New Culture()
             Dim f = Find("funds.csv", "ISIN", "IE0345678912")
-            Dim pct = W.Rows("fundalloc.csv").Where(Function(r) r("ISIN") = "IE0345678912").ToDictionary(Function(r) r("Label"), Function(r) Num(r("Pct")) / 100)
+            Dim pct = W.Rows("fundalloc.csv").Where(Function(r) r("ISIN") = "IE0345678912").ToDictionary(Function(r) r("Label"), Function(r) StandInNumber(r("Pct")) / 100)
             Dim fund = WebFunctions.SicavOnlineFullInfo("IE0345678912", "USD", False)
             Assert.Equal({f("Name"), "IE0345678912", "USD"}, {fund.NAME, fund.ISIN, fund.CRNCY})
             Assert.Equal(pct("Actions"), fund.CLASS_ALLOCATION.EquityWgh, 6)
@@ -184,7 +181,7 @@ Public Class WebTests
             Assert.Equal(pct("Liquidités"), fund.CLASS_ALLOCATION.CashWgh, 6)
             Assert.Equal(pct("Etats-Unis"), fund.GEO_ALLOCATION.USA_WGH, 6)
             Assert.Equal(pct("Japon"), fund.GEO_ALLOCATION.JAPAN_WGH, 6)
-            Assert.Equal(Num(W.Rows("instrprices.csv").Last(Function(r) r("ISIN") = "IE0345678912")("Price")), fund.PRICE_VAL, 6)
+            Assert.Equal(StandInNumber(W.Rows("instrprices.csv").Last(Function(r) r("ISIN") = "IE0345678912")("Price")), fund.PRICE_VAL, 6)
             Assert.Equal("no data", WebFunctions.SicavOnlineURL("LU9999999999"))
             Dim nav = WebFunctions.SicavOnlinePriceInfo("IE0345678912", "USD")
             Assert.Equal({"IE0345678912", f("Name"), "USD"}, {nav.MktCode, nav.MktName, nav.MktCrncy})
@@ -192,9 +189,9 @@ Public Class WebTests
             Assert.Equal(Dmy(W.Rows("instrprices.csv").Last(Function(r) r("ISIN") = "IE0345678912")("Date")), nav.PriceDt)
 
             Dim figures = WebFunctions.SicavOnlineFundFigures("IE0345678912", "USD")
-            Assert.Equal(Num(f("Perf1yAgo")) / 100, figures.Perf1yAgo, 6)
-            Assert.Equal(Num(f("Cum5y")) / 100, figures.CumPerf5y, 6)
-            Assert.Equal(Num(f("Sigma3y")) / 100, figures.Sigma3y, 6)
+            Assert.Equal(StandInNumber(f("Perf1yAgo")) / 100, figures.Perf1yAgo, 6)
+            Assert.Equal(StandInNumber(f("Cum5y")) / 100, figures.CumPerf5y, 6)
+            Assert.Equal(StandInNumber(f("Sigma3y")) / 100, figures.Sigma3y, 6)
         End Using
     End Sub
 
@@ -207,7 +204,7 @@ Public Class WebTests
             Assert.Equal({e("ID"), e("Source"), "IE0003456789", "USD", e("Name"), e("RefMktCode")},
                          {etp(0).ID, etp(0).Source, etp(0).ISIN, etp(0).Crncy, etp(0).Name, etp(0).RefMktCode})
             Dim p = WebFunctions.EtpFromBorsaItaliana(etp(0))
-            Assert.Equal(Num(last("Price")), p.PriceVal, 6)
+            Assert.Equal(StandInNumber(last("Price")), p.PriceVal, 6)
             Assert.Equal(Dmy(last("Date")), p.PriceDt)
             Assert.Null(WebFunctions.ParseEtpData(WebFunctions.GetHtmlCode(WebFunctions.URL_EtpByIsinCrncy("IE0003456789", "EUR")))(0).ID)
 
@@ -216,8 +213,8 @@ Public Class WebTests
             Assert.Equal({"IT0002222222", s("Name")}, {shares(0).ISIN, shares(0).Name})
             Dim q = WebFunctions.GetBorsaItalianaStockPrice(shares(0))
             Assert.Equal(shares(0).URL, q.URL)
-            Assert.Equal(Num(s("PrezzoUfficiale")), q.PrezzoUfficiale, 6)
-            Assert.Equal(Num(s("PrezzoUltimo")), q.LastPrice, 6)
+            Assert.Equal(StandInNumber(s("PrezzoUfficiale")), q.PrezzoUfficiale, 6)
+            Assert.Equal(StandInNumber(s("PrezzoUltimo")), q.LastPrice, 6)
         End Using
     End Sub
 
@@ -229,13 +226,13 @@ Public Class WebTests
             Dim berlin = bonds.First(Function(b) b("Venue") = "BERLIN")
             Dim etlx = bonds.First(Function(b) b("Venue") = "ETLX")
             Dim r = WebFunctions.GetEuroMotPrice(mot("ISIN"))
-            Assert.Equal({mot("Name"), Num(mot("Price"))}, {r.BondNAme, r.LastPrice})
+            Assert.Equal({mot("Name"), StandInNumber(mot("Price"))}, {r.BondNAme, r.LastPrice})
             r = WebFunctions.GetBerlinPrice(berlin("ISIN"))
-            Assert.Equal({berlin("Name"), Num(berlin("Price"))}, {r.BondNAme, r.LastPrice})
+            Assert.Equal({berlin("Name"), StandInNumber(berlin("Price"))}, {r.BondNAme, r.LastPrice})
             r = WebFunctions.GetEtlxPrice(etlx("ISIN"))
-            Assert.Equal({etlx("Name"), Num(etlx("Price"))}, {r.BondNAme, r.LastPrice})
+            Assert.Equal({etlx("Name"), StandInNumber(etlx("Price"))}, {r.BondNAme, r.LastPrice})
             r = WebFunctions.GetEtlxPriceBis(etlx("ISIN"))
-            Assert.Equal({etlx("Name"), Num(etlx("Price"))}, {r.BondNAme, r.LastPrice})
+            Assert.Equal({etlx("Name"), StandInNumber(etlx("Price"))}, {r.BondNAme, r.LastPrice})
 
             Assert.Null(WebFunctions.GetEuroMotPrice(berlin("ISIN")).BondNAme)
             Assert.Equal({"", 0.0}, {WebFunctions.GetBerlinPrice(mot("ISIN")).BondNAme, WebFunctions.GetBerlinPrice(mot("ISIN")).LastPrice})
@@ -251,13 +248,13 @@ Public Class WebTests
             Dim cat = rows.Where(Function(b) b("Key") = "Azionari Europa Large Cap Blend").ToList()
             Dim got = WebFunctions.FromCategoryToBenchmark("Azionari Europa Large Cap Blend")
             Assert.Equal(cat.Select(Function(b) b("MktCode")), got.Select(Function(b) b.MktCode))
-            Assert.Equal(cat.Select(Function(b) Num(b("Weight"))), got.Select(Function(b) b.MktWgh))
+            Assert.Equal(cat.Select(Function(b) StandInNumber(b("Weight"))), got.Select(Function(b) b.MktWgh))
             Assert.Equal("no data", WebFunctions.FromCategoryToBenchmark("Nessuna categoria").Single().MktName)
 
             Dim area = rows.Where(Function(b) b("Key") = "Stati Uniti").ToList()
             Dim byArea = WebFunctions.FromAreaToBenchmark("Stati Uniti", 0.5)
             Assert.Equal(area.Select(Function(b) b("MktName")), byArea.Select(Function(b) b.MktName))
-            Assert.Equal(area.Select(Function(b) Math.Round(0.5 * Num(b("Weight")), 10)), byArea.Select(Function(b) Math.Round(b.MktWgh, 10)))
+            Assert.Equal(area.Select(Function(b) Math.Round(0.5 * StandInNumber(b("Weight")), 10)), byArea.Select(Function(b) Math.Round(b.MktWgh, 10)))
         End Using
     End Sub
 
@@ -278,17 +275,17 @@ Public Class WebTests
 
                 Dim o = YahooFunctions.GetAV_CompanyOverview("NWTC")
                 Assert.Equal({a("Name"), a("Exchange"), a("Country"), LCase(a("Sector"))}, {o.Name, o.Exchange, o.Country, o.Sector})
-                Assert.Equal(Num(a("PERatio")), o.PE_ratio, 6)
-                Assert.Equal(Num(a("AnalystTargetPrice")), o.ConsensusTargetPrice, 6)
+                Assert.Equal(StandInNumber(a("PERatio")), o.PE_ratio, 6)
+                Assert.Equal(StandInNumber(a("AnalystTargetPrice")), o.ConsensusTargetPrice, 6)
 
                 Dim days = W.Rows("avprices.csv").Where(Function(r) r("Symbol") = "NWTC").ToList()
                 Dim daily = YahooFunctions.GetStockDailyData("NWTC")
                 Assert.Equal(days.Count, daily.Length)
                 Assert.Equal(Date.ParseExact(days.Last()("Date"), "yyyy-MM-dd", CultureInfo.InvariantCulture), daily.Last().YDate)
-                Assert.Equal(Num(days.Last()("Close")), daily.Last().YClose, 6)
+                Assert.Equal(StandInNumber(days.Last()("Close")), daily.Last().YClose, 6)
                 Dim weekly = YahooFunctions.GetStockWeeklyData("NWTC", True)
-                Assert.Equal(Num(days.Last()("Close")), weekly.Last().YClose, 6)
-                Assert.Equal(days.Max(Function(r) Num(r("High"))), weekly.Max(Function(r) r.YHigh), 4)
+                Assert.Equal(StandInNumber(days.Last()("Close")), weekly.Last().YClose, 6)
+                Assert.Equal(days.Max(Function(r) StandInNumber(r("High"))), weekly.Max(Function(r) r.YHigh), 4)
                 Assert.True(YahooFunctions.AlphaVantageValidTicker("NWTC"))
                 Assert.False(YahooFunctions.AlphaVantageValidTicker("ZZZZ"))
             End Using
