@@ -171,6 +171,7 @@ Partial Public Class Portfolio_analyser
             iGholdings.Cells(e.RowIndex, "AdjPrice").Value = FormatNumber(PMprice, 4) & " " & PtfCrncy.Text
             ' Recalc the Exposure in PtfCrncy
             qty = iGholdings.Cells(e.RowIndex, "Qty").Value
+            If iGholdings.Cells(e.RowIndex, "Type").Value = "Bond" Then qty = qty / 100
             Beta = iGholdings.Cells(e.RowIndex, "Beta").Value
             iGholdings.Cells(e.RowIndex, "Exposure").Value = FormatNumber(qty * PMprice * Beta, 2) & " " & PtfCrncy.Text
         End If
@@ -192,6 +193,7 @@ Partial Public Class Portfolio_analyser
             iGholdings.Cells(e.RowIndex, "AdjPrice").Value = FormatNumber(PMprice, 4) & " " & PtfCrncy.Text
             ' Recalc the Exposure in PtfCrncy
             qty = iGholdings.Cells(e.RowIndex, "Qty").Value
+            If iGholdings.Cells(e.RowIndex, "Type").Value = "Bond" Then qty = qty / 100
             Beta = iGholdings.Cells(e.RowIndex, "Beta").Value
             iGholdings.Cells(e.RowIndex, "Exposure").Value = FormatNumber(qty * PMprice * Beta, 2) & " " & PtfCrncy.Text
         End If
@@ -202,6 +204,7 @@ Partial Public Class Portfolio_analyser
             Crncy = PublicFunctions.FixDecimalPoint(Crncy)
             LastPrice = CDbl(Crncy)
             qty = iGholdings.Cells(e.RowIndex, "Qty").Value
+            If iGholdings.Cells(e.RowIndex, "Type").Value = "Bond" Then qty = qty / 100
             ' Only the decimal mark is normalised here, so text that is not a plain number makes
             ' CDbl throw.
             Beta = CDbl(PublicFunctions.FixDecimalPoint(e.NewText))

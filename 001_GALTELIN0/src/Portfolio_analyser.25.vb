@@ -294,8 +294,8 @@ Partial Public Class Portfolio_analyser
         current = GrigliaBenchmark.CurRow.Index
         For iRow = 0 To GrigliaBenchmark.Rows.Count - 1
             If iRow = current Then Continue For
-            ' Each other row's market name is compared with the name in the row being edited.
-            If GrigliaBenchmark.Cells(current, "MktName").Text = GrigliaBenchmark.Cells(iRow, "MktName").Text Then
+            ' Each other row's market name is compared with the new name being committed.
+            If e.NewText = GrigliaBenchmark.Cells(iRow, "MktName").Text Then
                 MsgBox("Mercato già incluso nel benchmark", MsgBoxStyle.OkCancel, "Aggiornamento non riuscito")
             End If
         Next

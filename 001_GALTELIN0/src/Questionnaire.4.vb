@@ -305,12 +305,14 @@ Partial Public Class Questionnaire
         If A3_5.Checked Then SingleAnswers(2).GivenAnswer = 5
         If A3_6.Checked Then SingleAnswers(2).GivenAnswer = 6
         If A3_7.Checked Then SingleAnswers(2).GivenAnswer = 7
-        ' Q4 is scored on four options, not seven.
         SingleAnswers(3).QuestionId = "Q4" : SingleAnswers(3).QuestionCategory = "RiskTolerance"
         If A4_1.Checked Then SingleAnswers(3).GivenAnswer = 1
         If A4_2.Checked Then SingleAnswers(3).GivenAnswer = 2
         If A4_3.Checked Then SingleAnswers(3).GivenAnswer = 3
         If A4_4.Checked Then SingleAnswers(3).GivenAnswer = 4
+        If A4_5.Checked Then SingleAnswers(3).GivenAnswer = 5
+        If A4_6.Checked Then SingleAnswers(3).GivenAnswer = 6
+        If A4_7.Checked Then SingleAnswers(3).GivenAnswer = 7
         SingleAnswers(4).QuestionId = "Q5" : SingleAnswers(4).QuestionCategory = "RiskTolerance"
         If A5_1.Checked Then SingleAnswers(4).GivenAnswer = 1
         If A5_2.Checked Then SingleAnswers(4).GivenAnswer = 2

@@ -264,6 +264,11 @@ Public Class AnalyserTests
         Dim storico = CType(GetType(StoricoBenchmark).GetField("_iGridStorico", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(hist), iGrid)
         Assert.Contains(Enumerable.Range(0, storico.Rows.Count), Function(r) CStr(storico.Cells(r, "MktCode").Value) = "AzE04")
         hist.Close()
+        ' Choosing a market already in the replica benchmark is reported.
+        ClickAnswering(f, "btnAddMarket_Click")
+        f.GrigliaBenchmark.SetCurCell(1, 2)
+        Dim dup = Activator.CreateInstance(GetType(iGBeforeCommitEditEventArgs), BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {1, 2, "Equity EU - Large cap", "Equity EU - Large cap"}, Nothing)
+        Assert.Contains("Aggiornamento non riuscito", AnswerDialogs(Sub() Invoke(f, "GrigliaBenchmark_BeforeCommitEdit", f.GrigliaBenchmark, dup)))
         f.Close()
     End Sub
 
@@ -276,6 +281,10 @@ Public Class AnalyserTests
         Dim args = Activator.CreateInstance(GetType(iGBeforeCommitEditEventArgs), BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {0, 11, "0,5", Nothing}, Nothing)
         Invoke(f, "iGholdings_BeforeCommitEdit", f.iGholdings, args)
         Assert.Equal(100 * 8.43 * 0.5, Num(f.iGholdings.Cells(0, "Exposure").Value), 2)
+        ' A bond's price is per 100 of nominal.
+        args = Activator.CreateInstance(GetType(iGBeforeCommitEditEventArgs), BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {1, 11, "0,8", Nothing}, Nothing)
+        Invoke(f, "iGholdings_BeforeCommitEdit", f.iGholdings, args)
+        Assert.Equal(10000 * Num(f.iGholdings.Cells(1, "LastPrice").Value) / 100 * 0.8, Num(f.iGholdings.Cells(1, "Exposure").Value), 2)
         ' A USD base currency converts every EUR holding at the saved rate (EUR|USD 1.25 after setup).
         Dim rate = YahooFunctions.EUR_FX_CrossRate("USD", "EUR")
         f.PtfCrncy.SelectedItem = "USD"

@@ -59,6 +59,10 @@ Public Class ClientsTests
             Assert.Equal({"42", "30", "18"}, {q.lblRTscore.Text, q.lblCOscore.Text, q.lblRCscore.Text})
             Assert.Equal("P5 - medium/high risk", q.lblProfile.Text)
             ClickAnswering(q, "btnSave_Click")
+            ' Q4's seventh option is recorded and scores 6.
+            Ctl(Of RadioButton)(q, "A4_7").Checked = True
+            ClickAnswering(q, "btnEvaluate_Click")
+            Assert.Equal("48", q.lblRTscore.Text)
         End Using
         Dim ids = LoadClientSavedQuestionnairesIds(7)
         Dim saved = GetSavedQuestionnaireByID(ids.Single())
@@ -115,15 +119,7 @@ Public Class ClientsTests
             Dim shown = Enumerable.Range(0, f.iGridItems.Rows.Count).Select(Function(r) f.iGridItems.Cells(r, "InstrIsin").Text).Where(Function(t) t <> "")
             Assert.Equal(isins.OrderBy(Function(i) i), shown.OrderBy(Function(i) i))
             ' Save as: the name is typed into the input box.
-            Dim typer As New Timer With {.Interval = 200}
-            AddHandler typer.Tick, Sub()
-                                   For Each m As Form In Application.OpenForms
-                                       If m.Modal AndAlso m.Controls.OfType(Of TextBox).Any() Then m.Controls.OfType(Of TextBox).First().Text = "mylist" : Exit For
-                                   Next
-                               End Sub
-            typer.Start()
-            ClickAnswering(f, "btnSave_Click")
-            typer.Dispose()
+            ClickAnswering(f, "btnSave_Click", "mylist")
         End Using
         Assert.Equal(isins.OrderBy(Function(i) i), GetPrefInstrList("mylist").Select(Function(p) p.InstrIsin).OrderBy(Function(i) i))
     End Sub
