@@ -73,6 +73,21 @@ Public Class Morningstar
         GeoChart.Series("GeoAllocation")("PieLabelStyle") = "Outside"
         With GeoChart.Series("GeoAllocation")
             Dim totalWgh As Double = 0
+            ' Area weights arrive in percent: each point is divided by 100, and the total once they are summed.
+            If objFund.GEO_ALLOCATION.AFRICA_WGH > 0 Then .Points.AddXY("Africa", objFund.GEO_ALLOCATION.AFRICA_WGH / 100) : totalWgh += objFund.GEO_ALLOCATION.AFRICA_WGH
+            If objFund.GEO_ALLOCATION.ASIA_DM_WGH > 0 Then .Points.AddXY("Asia Sviluppata", objFund.GEO_ALLOCATION.ASIA_DM_WGH / 100) : totalWgh += objFund.GEO_ALLOCATION.ASIA_DM_WGH
+            If objFund.GEO_ALLOCATION.ASIA_EM_WGH > 0 Then .Points.AddXY("Asia Emergente", objFund.GEO_ALLOCATION.ASIA_EM_WGH / 100) : totalWgh += objFund.GEO_ALLOCATION.ASIA_EM_WGH
+            If objFund.GEO_ALLOCATION.AUSTRALASIA_WGH > 0 Then .Points.AddXY("Asia escl. Giappone", objFund.GEO_ALLOCATION.AUSTRALASIA_WGH / 100) : totalWgh += objFund.GEO_ALLOCATION.AUSTRALASIA_WGH
+            If objFund.GEO_ALLOCATION.CANADA_WGH > 0 Then .Points.AddXY("Canada", objFund.GEO_ALLOCATION.CANADA_WGH / 100) : totalWgh += objFund.GEO_ALLOCATION.CANADA_WGH
+            If objFund.GEO_ALLOCATION.EUROZONA_WGH > 0 Then .Points.AddXY("Eurozona", objFund.GEO_ALLOCATION.EUROZONA_WGH / 100) : totalWgh += objFund.GEO_ALLOCATION.EUROZONA_WGH
+            If objFund.GEO_ALLOCATION.EU_EM_WGH > 0 Then .Points.AddXY("Europa Emergente", objFund.GEO_ALLOCATION.EU_EM_WGH / 100) : totalWgh += objFund.GEO_ALLOCATION.EU_EM_WGH
+            If objFund.GEO_ALLOCATION.EU_ExEUR_WGH > 0 Then .Points.AddXY("Europa ex EUR", objFund.GEO_ALLOCATION.EU_ExEUR_WGH / 100) : totalWgh += objFund.GEO_ALLOCATION.EU_ExEUR_WGH
+            If objFund.GEO_ALLOCATION.JAPAN_WGH > 0 Then .Points.AddXY("Giappone", objFund.GEO_ALLOCATION.JAPAN_WGH / 100) : totalWgh += objFund.GEO_ALLOCATION.JAPAN_WGH
+            If objFund.GEO_ALLOCATION.LATAM_WGH > 0 Then .Points.AddXY("America Latina", objFund.GEO_ALLOCATION.LATAM_WGH / 100) : totalWgh += objFund.GEO_ALLOCATION.LATAM_WGH
+            If objFund.GEO_ALLOCATION.MIDDLE_EAST_WGH > 0 Then .Points.AddXY("Medio Oriente", objFund.GEO_ALLOCATION.MIDDLE_EAST_WGH / 100) : totalWgh += objFund.GEO_ALLOCATION.MIDDLE_EAST_WGH
+            If objFund.GEO_ALLOCATION.UK_WGH > 0 Then .Points.AddXY("Regno Unito", objFund.GEO_ALLOCATION.UK_WGH / 100) : totalWgh += objFund.GEO_ALLOCATION.UK_WGH
+            If objFund.GEO_ALLOCATION.USA_WGH > 0 Then .Points.AddXY("Stati Uniti", objFund.GEO_ALLOCATION.USA_WGH / 100) : totalWgh += objFund.GEO_ALLOCATION.USA_WGH
+            totalWgh /= 100
             If totalWgh < 1 Then .Points.AddXY("Altro", 1 - totalWgh)
             .Points(.Points.Count - 1).Color = Color.LightGray
             .Sort(DataVisualization.Charting.PointSortOrder.Ascending)

@@ -336,6 +336,7 @@ Partial Module WebFunctions
             Res.CLASS_ALLOCATION = MorningstarAstAlloc(URL)
             Res.RTG_ALLOCATION = MorningstarRatingAlloc(URL)
             Res.MATURITY_ALLOCATION = MorningstarMaturityAlloc(URL)
+            Res.GEO_ALLOCATION = MorningstarGeoAlloc(URL)
 
             ' Each maturity bucket is weighted by a representative term in years times 0.9, and
             ' the over-30 bucket by 30 times 0.95. Example with weights as fractions: 0.5 in 1-3
@@ -421,10 +422,26 @@ Partial Module WebFunctions
         End Try
         Return Res
     End Function
-    Public Function MorningstarGeoAlloc(url As String) As GeoAlloc()
-        Dim result As GeoAlloc()
-
-
+    ''' <summary>
+    ''' Area weights of the equity part, in percent as the page shows them: FromAreaToBenchmark
+    ''' scales its benchmark weights by them, and Morningstar keeps those on a 0–100 scale.
+    ''' </summary>
+    Public Function MorningstarGeoAlloc(url As String) As GeoAlloc
+        Dim result As GeoAlloc
+        Dim PageText As String = MorningstarGetHTTP(url)
+        result.AFRICA_WGH = MorningstarLineNumber(PageText, "Africa")
+        result.ASIA_DM_WGH = MorningstarLineNumber(PageText, "Asia Sviluppata")
+        result.ASIA_EM_WGH = MorningstarLineNumber(PageText, "Asia Emergente")
+        result.AUSTRALASIA_WGH = MorningstarLineNumber(PageText, "Australasia")
+        result.CANADA_WGH = MorningstarLineNumber(PageText, "Canada")
+        result.EUROZONA_WGH = MorningstarLineNumber(PageText, "Eurozona")
+        result.EU_EM_WGH = MorningstarLineNumber(PageText, "Europa Emergente")
+        result.EU_ExEUR_WGH = MorningstarLineNumber(PageText, "Europa ex Euro")
+        result.JAPAN_WGH = MorningstarLineNumber(PageText, "Giappone")
+        result.LATAM_WGH = MorningstarLineNumber(PageText, "America Latina")
+        result.MIDDLE_EAST_WGH = MorningstarLineNumber(PageText, "Medio Oriente")
+        result.UK_WGH = MorningstarLineNumber(PageText, "Regno Unito")
+        result.USA_WGH = MorningstarLineNumber(PageText, "Stati Uniti")
         Return result
     End Function
     ''' <summary>

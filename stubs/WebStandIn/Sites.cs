@@ -250,7 +250,11 @@ class Sites
         ["AAA"] = "AAA", ["AA"] = "AA", ["A"] = "A", ["BBB"] = "BBB", ["BB"] = "BB", ["B"] = "B",
         ["1 à 3 ans"] = "Da 1 a 3 anni", ["3 à 5 ans"] = "Da 3 a 5 anni", ["5 à 7 ans"] = "Da 5 a 7 anni",
         ["7 à 10 ans"] = "Da 7 a 10 anni", ["10 à 15 ans"] = "Da 10 a 15 anni", ["15 à 20 ans"] = "Da 15 a 20 anni",
-        ["20 à 30 ans"] = "Da 20 a 30 anni", ["30 ans et plus"] = "Oltre 30 anni" };
+        ["20 à 30 ans"] = "Da 20 a 30 anni", ["30 ans et plus"] = "Oltre 30 anni",
+        ["Afrique"] = "Africa", ["Asie - Pays dével."] = "Asia Sviluppata", ["Asie - Emergents"] = "Asia Emergente",
+        ["Autralasie"] = "Australasia", ["Canada"] = "Canada", ["Eurozone"] = "Eurozona", ["Europe - Emergents"] = "Europa Emergente",
+        ["Eur. hors zone Euro"] = "Europa ex Euro", ["Japon"] = "Giappone", ["Amérique latine"] = "America Latina",
+        ["Moyen Orient"] = "Medio Oriente", ["Royaume Uni"] = "Regno Unito", ["Etats-Unis"] = "Stati Uniti" };
 
     static string Signed(string pct) => (pct.StartsWith("-") ? "" : "+") + Comma(pct);
 

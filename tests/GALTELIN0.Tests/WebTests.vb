@@ -166,6 +166,15 @@ Public Class WebTests
             Assert.Equal({f("Name"), "LU0234567891", "EUR", f("Assogestioni")}, {page.NAME, page.ISIN, page.CRNCY, page.ASSOGEST})
             Assert.Equal(StandInNumber(nav.Last()("Price")), page.PRICE_VAL, 6)
             Assert.Equal(Dmy(nav.Last()("Date")), page.PRICE_DT)
+            Assert.Equal(StandInNumber(W.Rows("fundalloc.csv").First(Function(r) r("ISIN") = "LU0234567891" AndAlso r("Label") = "Eur. hors zone Euro")("Pct")), page.GEO_ALLOCATION.EU_ExEUR_WGH, 6)
+
+            ' The fund analysis form builds its benchmark grid on the fund's classes, areas and category.
+            TestData.UseTempDataFolder()
+            Using m As New Morningstar With {.FndISIN = "LU0234567891", .FndCRNCY = "EUR"}
+                m.txtISIN.Text = "LU0234567891" : m.txtCrncy.Text = "EUR"
+                Invoke(m, "BtnGetData_Click", Nothing, EventArgs.Empty)
+                Assert.Equal({"70,0% Equity EU - Large cap", "30,0% Equity EU - Mid cap"}, Enumerable.Range(0, m.iGridBenchmark.Rows.Count).Select(Function(r) m.iGridBenchmark.Cells(r, 0).Text & " " & m.iGridBenchmark.Cells(r, 1).Text))
+            End Using
         End Using
     End Sub
 
