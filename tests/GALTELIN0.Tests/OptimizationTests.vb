@@ -228,20 +228,7 @@ Public Class OptimizationTests
         Assert.NotEqual("", ch.lblNewExpVol.Text)
 
         ' Save asks a name (InputBox), then the allocation is in the .efaa file.
-        Dim t2 As New Windows.Forms.Timer With {.Interval = 200}
-        AddHandler t2.Tick, Sub()
-                                For Each f As Form In Application.OpenForms
-                                    If f.Modal Then
-                                        Dim tb = f.Controls.OfType(Of TextBox).FirstOrDefault()
-                                        If tb IsNot Nothing Then tb.Text = "Test AA"
-                                        If f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() Else f.Close()
-                                        Exit For
-                                    End If
-                                Next
-                            End Sub
-        t2.Start()
-        ClickAnswering(ch, "BtnSave_Click")
-        t2.Dispose()
+        ClickAnswering(ch, "BtnSave_Click", "Test AA")
         Dim saved = File.ReadAllLines(Path.Combine(dir, "EfficientAA.efaa")).Select(Function(l) ParseSavedAssetAllocationData(l)).ToArray()
         Assert.Equal(aa.Length, saved.Length)
         Assert.All(saved, Sub(s) Assert.Equal("Test AA", s.AA_name))

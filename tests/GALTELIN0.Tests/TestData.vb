@@ -31,9 +31,10 @@ Public Module TestData
     ''' Runs action while a timer answers each modal dialog it opens (folder browser, message box):
     ''' presses its default button, or closes it when it has none. Returns the dialogs' titles.
     ''' The answer is posted, not run in the tick: Mono fires no tick while one runs, so a dialog
-    ''' that an answer opens in turn (a message box from an OK handler) is answered too.
+    ''' that an answer opens in turn (a message box from an OK handler) is answered too. Text
+    ''' given as typed is entered in the dialog's text box first (an input box).
     ''' </summary>
-    Public Function AnswerDialogs(action As Action) As List(Of String)
+    Public Function AnswerDialogs(action As Action, Optional typed As String = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Dim answered As New HashSet(Of Form)
         Dim t As New Timer With {.Interval = 200}
@@ -43,6 +44,7 @@ Public Module TestData
                                        seen.Add(f.Text)
                                        Dim d = f
                                        f.BeginInvoke(Sub()
+                                                         If typed IsNot Nothing Then d.Controls.OfType(Of TextBox).ToList().ForEach(Sub(tb) tb.Text = typed)
                                                          If d.AcceptButton IsNot Nothing Then d.AcceptButton.PerformClick() Else d.Close()
                                                          answered.Remove(d)
                                                      End Sub)
@@ -68,9 +70,9 @@ Public Module TestData
     ''' Runs a form's handler as a click would (sender Nothing, EventArgs.Empty; a parameterless
     ''' method without them), answering the dialogs it opens; returns their titles.
     ''' </summary>
-    Public Function ClickAnswering(target As Object, handler As String) As List(Of String)
+    Public Function ClickAnswering(target As Object, handler As String, Optional typed As String = Nothing) As List(Of String)
         Dim m = target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
-        Return AnswerDialogs(Sub() m.Invoke(target, If(m.GetParameters().Length = 0, Nothing, {Nothing, EventArgs.Empty})))
+        Return AnswerDialogs(Sub() m.Invoke(target, If(m.GetParameters().Length = 0, Nothing, {Nothing, EventArgs.Empty})), typed)
     End Function
 
     ''' <summary>
