@@ -326,7 +326,7 @@ Public Class AnalyserTests
         Dim compo = Grid(f, "PtfCompo")
         Dim picked = Enumerable.Range(0, compo.Rows.Count).ToDictionary(Function(r) CStr(compo.Cells(r, 2).Value), Function(r) Num(compo.Cells(r, 1).Value) / 100)
         Assert.Equal(1.0, picked.Values.Sum(), 2)
-        TestData.AnswerDialogs(Sub() Answering(Sub() Invoke(f, "BtnSaveOptimalAllocation_Click", Nothing, EventArgs.Empty), "Efficient"))
+        ClickAnswering(f, "BtnSaveOptimalAllocation_Click", "Efficient")
         Dim saved = File.ReadAllLines(Path.Combine(dir, "EfficientAA.efaa")).Select(Function(l) DataBaseFunctions.ParseSavedAssetAllocationData(l)).ToList()
         Assert.Equal(picked.Count, saved.Count)
         Assert.All(saved, Sub(s) Assert.Equal(picked(s.MktName), s.WghValue, 3))
@@ -340,25 +340,6 @@ Public Class AnalyserTests
         ' 13: the report: holdings page(s), then three more.
         Assert.Equal(4, PrintPages(f))
         f.Close()
-    End Sub
-
-    Private Shared Sub Answering(action As Action, text As String)
-        Dim t As New Windows.Forms.Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each fm As Form In Application.OpenForms
-                                   If fm.Modal Then
-                                       For Each c In fm.Controls.OfType(Of TextBox)()
-                                           If c.Text = "" Then c.Text = text
-                                       Next
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            TestData.AnswerDialogs(action)
-        Finally
-            t.Dispose()
-        End Try
     End Sub
 
     ' Rules the jobs rest on ------------------------------------------------------------------

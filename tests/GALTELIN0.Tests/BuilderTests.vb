@@ -32,37 +32,6 @@ Public Class BuilderTests
         Invoke(target, handler, Nothing, EventArgs.Empty)
     End Sub
 
-    ''' <summary>Runs action answering dialogs: an input box gets text, a file dialog gets file.</summary>
-    Private Shared Function Answering(action As Action, Optional text As String = Nothing, Optional file As String = Nothing) As List(Of String)
-        Dim t As New Timer With {.Interval = 150}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If f.Modal Then
-                                       For Each c In AllControls(f)
-                                           If TypeOf c Is TextBox AndAlso text IsNot Nothing Then c.Text = text
-                                           If TypeOf c Is ComboBox AndAlso file IsNot Nothing Then c.Text = file
-                                       Next
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            Return AnswerDialogs(action)
-        Finally
-            t.Dispose()
-        End Try
-    End Function
-
-    Private Shared Iterator Function AllControls(c As Control) As IEnumerable(Of Control)
-        For Each k As Control In c.Controls
-            Yield k
-            For Each kk In AllControls(k)
-                Yield kk
-            Next
-        Next
-    End Function
-
     Private Shared Function NewCalculator() As PortfolioCalculator
         Dim f As New PortfolioCalculator
         Invoke(f, "PortfolioCalculator_Load", Nothing, EventArgs.Empty)
@@ -97,7 +66,7 @@ Public Class BuilderTests
         Using f = NewCalculator()
             AddRow(f, Mkt1, "70")
             AddRow(f, Mkt2, "30")
-            Answering(Sub() Click(f, "BtnSave_Click"), text:="Test AA")
+            AnswerDialogs(Sub() Click(f, "BtnSave_Click"), "Test AA")
             Assert.Contains("Test AA", f.ListOfAA.Items.Cast(Of String))
             Dim u = DataBaseFunctions.GetSavedUserSettings()
             Dim saved = AssetAllocationFunctions.GetSelectedAA("Test AA", u.EfaaPath, u.EfaaFile)
@@ -263,17 +232,17 @@ Public Class BuilderTests
             New Object() {"Cascade Global Balanced USD", "IE0345678912", "USD", 300}})
         Using f = NewSicav()
             f.OpenPortfolio.FileName = elmelia
-            Answering(Sub() Click(f, "Button1_Click"), file:=elmelia)
+            AnswerDialogs(Sub() Click(f, "Button1_Click"), elmelia)
             Assert.Equal({"LU0123456789|" & FormatNumber(120.5, 2) & "|EUR"}, SicavRows(f))
             Assert.Equal(1205.0, CDbl(f.iGridSicav.Cells(0, "Amount").Value))
 
             f.OpenPortfolio.FileName = darta
-            Answering(Sub() Click(f, "btnDarta_Click"), file:=darta) ' "append?" answered Yes
+            AnswerDialogs(Sub() Click(f, "btnDarta_Click"), darta) ' "append?" answered Yes
             Assert.Equal("LU0234567891|" & FormatNumber(50, 2) & "|EUR", SicavRows(f).Last())
             Assert.Equal(2, SicavRows(f).Count)
 
             f.OpenPortfolio.FileName = free
-            Answering(Sub() Click(f, "btnXlsFree_Click"), file:=free)
+            AnswerDialogs(Sub() Click(f, "btnXlsFree_Click"), free)
             Assert.Equal("IE0345678912|" & FormatNumber(300, 2) & "|USD", SicavRows(f).Last())
             Assert.Equal(3, SicavRows(f).Count)
         End Using
@@ -291,7 +260,7 @@ Public Class BuilderTests
             New Object() {Nothing, Nothing, Nothing, "Unknown", "LU9999999999", Nothing, Nothing, "EUR", 10, 50.0}})
         Using f = NewSicav()
             f.OpenPortfolio.FileName = book
-            Answering(Sub() Click(f, "Button1_Click"), file:=book)
+            AnswerDialogs(Sub() Click(f, "Button1_Click"), book)
             AnswerDialogs(Sub() Click(f, "btnAnalizza_Click"))
             Dim nav = Function(isin As String) StandInNumber(web.Rows("instrprices.csv").Last(Function(x) x("ISIN") = isin)("Price"))
             Dim analysed = 100 * nav(isins(0)) + 40 * nav(isins(1))

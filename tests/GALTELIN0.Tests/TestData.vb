@@ -32,7 +32,8 @@ Public Module TestData
     ''' presses its default button, or closes it when it has none. Returns the dialogs' titles.
     ''' The answer is posted, not run in the tick: Mono fires no tick while one runs, so a dialog
     ''' that an answer opens in turn (a message box from an OK handler) is answered too. Text
-    ''' given as typed is entered in the dialog's text box first (an input box).
+    ''' given as typed is entered first in the dialog's text and combo boxes (an input box's
+    ''' answer, a file dialog's file name).
     ''' </summary>
     Public Function AnswerDialogs(action As Action, Optional typed As String = Nothing) As List(Of String)
         Dim seen As New List(Of String)
@@ -44,7 +45,11 @@ Public Module TestData
                                        seen.Add(f.Text)
                                        Dim d = f
                                        f.BeginInvoke(Sub()
-                                                         If typed IsNot Nothing Then d.Controls.OfType(Of TextBox).ToList().ForEach(Sub(tb) tb.Text = typed)
+                                                         If typed IsNot Nothing Then
+                                                             For Each c In AllControls(d)
+                                                                 If TypeOf c Is TextBox OrElse TypeOf c Is ComboBox Then c.Text = typed
+                                                             Next
+                                                         End If
                                                          If d.AcceptButton IsNot Nothing Then d.AcceptButton.PerformClick() Else d.Close()
                                                          answered.Remove(d)
                                                      End Sub)
@@ -59,6 +64,15 @@ Public Module TestData
             t.Dispose()
         End Try
         Return seen
+    End Function
+
+    Private Iterator Function AllControls(c As Control) As IEnumerable(Of Control)
+        For Each k As Control In c.Controls
+            Yield k
+            For Each kk In AllControls(k)
+                Yield kk
+            Next
+        Next
     End Function
 
     ''' <summary>Calls an object's method by name, private ones included (a form's handlers and helpers).</summary>
