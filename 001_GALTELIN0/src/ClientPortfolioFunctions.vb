@@ -51,7 +51,7 @@ Module ClientPortfolioFunctions
         reader.Close()
         reader.Dispose()
         ' Number of distinct review dates found for the portfolio.
-        result.NumOfReviews = result.ListOfReviews.GetUpperBound(0) + 1
+        result.NumOfReviews = If(result.ListOfReviews Is Nothing, 0, result.ListOfReviews.GetUpperBound(0) + 1)
         GetPortfolioRevisions = result
     End Function
     Function GetListOfPortfolios(ByVal DBfilePath As String, ByVal DBfileName As String) As PublicStructures.SavedPortfolio()
