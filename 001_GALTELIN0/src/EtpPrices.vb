@@ -70,7 +70,7 @@ Module EtpPrices
             End If
 
 
-            If Math.Abs(DateDiff(DateInterval.Day, Today, Dt)) > 8 Then
+            If Dt <> Date.MinValue AndAlso Math.Abs(DateDiff(DateInterval.Day, Today, Dt)) > 8 Then
                 Res.Remark = "Price older than 8 days"
                 Res.IsValid = False
             End If
@@ -111,6 +111,9 @@ Module EtpPrices
 
             Price = PriceValidation(Content, ".")
             Res.PriceVal = Price
+            If Price > 0 Then
+                Res.IsValid = True
+            End If
 
         Catch ex As Exception
             If ex.Message <> "" Then
@@ -166,7 +169,7 @@ Module EtpPrices
 
         If DecimalSep = "," Then
             For k = 1 To Len(testo) - 1
-                If IsNumeric(Mid(testo, k, 1)) Or Mid(testo, k, k) = "," Then
+                If IsNumeric(Mid(testo, k, 1)) Or Mid(testo, k, 1) = "," Then
                     i = k
                     Exit For
                 End If
@@ -175,7 +178,7 @@ Module EtpPrices
 
         If DecimalSep = "." Then
             For k = 1 To Len(testo) - 1
-                If IsNumeric(Mid(testo, k, 1)) Or Mid(testo, k, k) = "." Then
+                If IsNumeric(Mid(testo, k, 1)) Or Mid(testo, k, 1) = "." Then
                     i = k
                     Exit For
                 End If
