@@ -688,7 +688,7 @@ Partial Class ForecastsManager
         '
         'OpenFileRfct
         '
-        Me.OpenFileRfct.DefaultExt = "efrv"
+        Me.OpenFileRfct.DefaultExt = "rfct"
         Me.OpenFileRfct.Filter = "Returns and vols file (*.rfct)|*.rfct"
         Me.OpenFileRfct.InitialDirectory = "c:\"
         Me.OpenFileRfct.Title = "Select a valid Correlations file"
