@@ -120,14 +120,18 @@ Partial Public Class ManageCustomers
         SaveListOfNewClients(NewClients)
     End Sub
     Private Sub btnUpdateClient_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUpdateClient.Click
+        If CustCode.Text = "" Then
+            MsgBox("Si prega di fare click sul pulsante 'Crea nuovo'", vbCritical, "Manca il codice cliente")
+            Exit Sub
+        End If
         UpdateNewClientData()
     End Sub
     Private Sub UpdateNewClientData()
         'take info from fields and update the row in the DB
         Dim Updated As Customer
         Updated.CustBaseCrncy = BaseCrncy.Text
-        ' CustCode must hold an integer. CInt throws on empty or non-numeric text, and
-        ' btnUpdateClient calls this method without checking first.
+        ' CustCode must hold an integer. CInt throws on empty or non-numeric text, so both
+        ' callers refuse an empty code first.
         Updated.CustCode = CInt(CustCode.Text.ToString)
         Updated.CustEmail = CustMail.Text.ToString
         Updated.CustMobile = CustMobile.Text.ToString
@@ -187,10 +191,12 @@ Partial Public Class ManageCustomers
         SrcSurname.Enabled = False
     End Sub
     Private Sub BtnSaveChanges_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnSaveChanges.Click
+        If SrcCode.Text = "" Then Exit Sub
         'take info from fields and update the row in the DB
         Dim Updated As Customer
         Updated.CustBaseCrncy = SrcFX.Text.ToString
-        ' The update is keyed on SrcCode, which must hold an integer or CInt throws.
+        ' The update is keyed on SrcCode, which must hold an integer. With no client loaded it
+        ' is empty, and the click is ignored above.
         Updated.CustCode = CInt(SrcCode.Text.ToString)
         Updated.CustEmail = SrcEmail.Text.ToString
         Updated.CustMobile = SrcMobile.Text.ToString
@@ -221,6 +227,7 @@ Partial Public Class ManageCustomers
         SrcSurname.Enabled = False
     End Sub
     Private Sub btnDeleteClient_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDeleteClient.Click
+        If SrcCode.Text = "" Then Exit Sub
         Dim ClientToDelete As Customer
         ClientToDelete.CustBaseCrncy = SrcFX.Text.ToString
         ' Only the code is needed to identify the row. The other fields are filled so the
@@ -368,11 +375,11 @@ Partial Public Class ManageCustomers
                 MyRow.Cells(3).Value = FormatDateTime(NextReviewDate, DateFormat.ShortDate)
                 Dim diff As Long = (DateDiff(DateInterval.Day, Today(), NextReviewDate))
                 ' The colour follows the days left until the review. Under 5 days, including
-                ' reviews already overdue, is red. 6 to 10 days is blue-violet. Over 10 days is
+                ' reviews already overdue, is red. 5 to 10 days is blue-violet. Over 10 days is
                 ' black.
                 If diff < 5 Then
                     MyRow.Cells(3).ForeColor = Color.Red
-                ElseIf 6 <= diff AndAlso diff <= 10 Then
+                ElseIf 5 <= diff AndAlso diff <= 10 Then
                     MyRow.Cells(3).ForeColor = Color.BlueViolet
                 ElseIf diff > 10 Then
                     MyRow.Cells(3).ForeColor = Color.Black
