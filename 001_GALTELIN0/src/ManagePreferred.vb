@@ -227,9 +227,9 @@ Public Class ManagePreferred
             If Not ListOfItems(counter).InstrName = "" Then row.Cells("InstrName").Value = ListOfItems(counter).InstrName
             If Not ListOfItems(counter).InstrCrncy = "" Then row.Cells("InstrCrncy").Value = ListOfItems(counter).InstrCrncy
             If Not ListOfItems(counter).InstrType = "" Then row.Cells("InstrType").Value = ListOfItems(counter).InstrType
-            ' A beta of 0 is indistinguishable from "not set" here and leaves the cell empty, so
-            ' saving the list writes it back as 1.
-            If Not ListOfItems(counter).InstrBeta = 0 Then row.Cells("InstrBeta").Value = ListOfItems(counter).InstrBeta
+            ' The beta cell is filled for every row that carries an instrument, so a stored beta
+            ' of 0 is kept; market-only rows leave it empty.
+            If Not ListOfItems(counter).InstrIsin = "" Then row.Cells("InstrBeta").Value = ListOfItems(counter).InstrBeta
             ' Image 2 is the expand icon and image 3 the remove icon in ImageList1; the click
             ' handler picks the action from the column key, not the image.
             row.Cells("AddNew").ImageIndex = 2
@@ -292,6 +292,7 @@ Public Class ManagePreferred
         ' StreamWriter creates the file or overwrites an existing list with the same name without
         ' asking.
         filewriter = New StreamWriter(myPath + "\" + PrefFileName + ".pref")
+        Try
         For counter = 0 To iGridItems.Rows.Count - 1
             ' Rows missing a market code, currency, ISIN or asset type are skipped without a
             ' message; the instrument name is not required.
@@ -311,7 +312,9 @@ Public Class ManagePreferred
                 filewriter.WriteLine(EncodePrefInstrument(line))
             End If
         Next counter
-        filewriter.Close()
+        Finally
+            filewriter.Close()
+        End Try
         MsgBox("File salvato con successo")
     End Sub
 
@@ -373,15 +376,20 @@ Public Class ManagePreferred
         dres = myNewMkt.ShowDialog(Me)
         'the modal form returns DialogResult
         If dres = DialogResult.OK Then
-            ' The new market row gets only name and code; asset class and market currency are left
-            ' empty, so it is grouped under a blank asset class until the list is reloaded.
+            ' The new market row gets name, code, market currency and asset class, so it is
+            ' grouped like the rows loaded from a list.
             NewMkt = iGridItems.Rows.Add()
             'the selected market is stored in MarketOfChoice property of the modal form
             NewMkt.Cells("MktName").Value = myNewMkt.MarketOfChoice
             NewMkt.Cells("AddNew").ImageIndex = 2
             NewMkt.Cells("Remove").ImageIndex = 3
             NewMkt.Cells("MktCode").Value = GetMktCode(myNewMkt.MarketOfChoice)
+            NewMkt.Cells("AssetClass").Value = GetMktClass(myNewMkt.MarketOfChoice)
+            For Each mkt As Market In GetMarketList()
+                If mkt.Des = myNewMkt.MarketOfChoice Then NewMkt.Cells("MktCrncy").Value = mkt.Crncy
+            Next
         End If
+        myNewMkt.Dispose()
         ' Runs even when the dialog is cancelled; regrouping an unchanged grid has no effect.
         iGridItems.Group()
 
