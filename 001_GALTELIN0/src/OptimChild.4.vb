@@ -97,7 +97,7 @@ Partial Public Class OptimChild
 
         Next
 
-        If TreeMain.SelectedNode Is Nothing Then Exit Sub
+        If TreeMain.SelectedNode Is Nothing OrElse TreeMain.SelectedNode.Parent IsNot Nothing Then Exit Sub
         ' Child 6 of a root node carries the availability flag. Only its exact text
         ' "Sub-allocazione: NO" blocks the run, for leveraged or short positions.
         Dim IsFieldAvailable As String = TreeMain.Nodes(TreeMain.SelectedNode.Index).Nodes(6).Text
@@ -322,7 +322,7 @@ Partial Public Class OptimChild
                 'assegna i rendimenti e le volatilita aL portafoglio
                 Dim RetVol As PublicStructures.SavedRetsAndVols = PublicFunctions.GetMktExpRetVol(ActiveAssetList(NumAsset).Name, GetSelectedRefReturn)
                 ActiveAssetList(NumAsset).Return1y = PortfolioFunctions.ReturnBaseChanged(RetVol.ExpRet9m / 100, "9m", "1y")
-                ActiveAssetList(NumAsset).Sigma1w = PortfolioFunctions.SigmaBasedChangedIID(RetVol.ExpVol1w / 100, "1w", "1y")
+                ActiveAssetList(NumAsset).Sigma1w = RetVol.ExpVol1w / 100
                 'asegna il peso minimo e massimo
                 ActiveAssetList(NumAsset).MinWgh = 0
                 ActiveAssetList(NumAsset).MaxWgh = 1
@@ -530,7 +530,7 @@ Partial Public Class OptimChild
     ''' exists when results are written.
     ''' </summary>
     Private Sub BtnSubAllocation_Click(sender As Object, e As System.EventArgs) Handles BtnSubAllocation.Click
-        Dim NumSelSub As Integer = lblSelected.Text
+        Dim NumSelSub As Integer = SubAssetList.CheckedItems.Count
         If NumSelSub < 2 Then Exit Sub
         CopyAllocationTree()
         Call SubAllocation_BG()
@@ -563,7 +563,7 @@ Partial Public Class OptimChild
     ''' </summary>
     Private Sub SubAllocation_BG()
         Dim MktName As String = Mid(lblCurrMkt.Text, 29)
-        Dim NumSelected As Integer = lblSelected.Text
+        Dim NumSelected As Integer = SubAssetList.CheckedItems.Count
         Dim Comb As Integer
         Dim NumAsset As Integer = 0
         Dim ActiveAssetList(NumSelected - 1) As PublicStructures.MarkowAssetClass
@@ -621,6 +621,7 @@ Partial Public Class OptimChild
 
         If AutoFrontierNotAvailable Then
             MsgBox("Impossibile eseguire la sub asset allocation" & vbCrLf & "Tutti i mercati scelti hanno attese di rendimento negativo", MsgBoxStyle.Critical)
+            LblWait.Visible = False
             Exit Sub
         End If
 
