@@ -24,7 +24,13 @@ Partial Public Class OptimChild
 
         Dim ValOut As MarkowOpt
 
-        PredoMet = CInt(PredoMet = CInt(lblSelected.Text))
+        If e.Error IsNot Nothing Then
+            LblWait.Text = e.Error.Message
+            BtnSubAllocation.Enabled = True
+            Exit Sub
+        End If
+
+        PredoMet = CInt(lblSelected.Text)
 
         MyOpt = CType(e.Result, MarkowOpt())
 
@@ -59,9 +65,8 @@ Partial Public Class OptimChild
         ' of exactly that length.
         Dim MktCurr As String = Mid$(lblCurrMkt.Text, 39)
 
-        ' lblSelected must hold an integer, because CInt throws otherwise. The loops at 118 and
-        ' 128 read that many entries of AssetList.
-        PredoMet = CInt(lblSelected.Text)
+        ' The two loops below read that many entries of AssetList.
+        PredoMet = ValOut.AssetList.Length
 
         'DEVO TROVARE IL CORRISPONDENTE MERCATO SELEZIONATO PER AVERE IL PESO
         'DA TENERE IN CONSIDERAZIONE
