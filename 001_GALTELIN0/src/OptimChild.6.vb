@@ -356,8 +356,8 @@ Partial Public Class OptimChild
         ' of 0.22, and a smallest of 0.05 gives a minimum of 0.045.
         ChartXY.ChartAreas.Item(0).AxisX.Maximum = Xmax * 1.1
         ChartXY.ChartAreas.Item(0).AxisX.Minimum = Xmin * 0.9
-        ChartXY.ChartAreas.Item(0).AxisY.Maximum = Ymax * 1.1
-        ChartXY.ChartAreas.Item(0).AxisY.Minimum = Ymin * 0.9
+        ChartXY.ChartAreas.Item(0).AxisY.Maximum = If(Ymax < 0, Ymax * 0.9, Ymax * 1.1)
+        ChartXY.ChartAreas.Item(0).AxisY.Minimum = If(Ymin < 0, Ymin * 1.1, Ymin * 0.9)
         ChartXY.ChartAreas.Item(0).AxisY.LabelStyle.IsEndLabelVisible = True
         ChartXY.ChartAreas.Item(0).AxisY.LabelStyle.Enabled = False
 
