@@ -91,6 +91,7 @@ Partial Public Class OptimChild
             ' to the right of it.
             Dim rect2 As Rectangle = New Rectangle(xCo - 5, yCo, 270, 202)
             e.Graphics.FillRectangle(bbc, rect2)
+            bbc.Dispose()
 
             ' cover image
             e.Graphics.DrawImage(ImgCover, xCo + 270, yCo + 8, 340, 190)
@@ -162,6 +163,7 @@ Partial Public Class OptimChild
                 Dim bbc As SolidBrush = New SolidBrush(colorTransparent)
                 Dim rect2 As Rectangle = New Rectangle(xCo - 5, yCo, 640, 45)
                 e.Graphics.FillRectangle(bbc, rect2)
+                bbc.Dispose()
                 e.Graphics.DrawString("Asset allocation - sintesi", MyFontTitle1, Brushes.DarkBlue, xCo + 10, yCo + 5)
 
                 yCo = yCo + 47
@@ -194,7 +196,7 @@ Partial Public Class OptimChild
                 yCo = yCo + 20
                 ' The return is scaled to nine months by 9/12 (8% gives 6%), and the volatility is
                 ' rescaled from "1y" to "9m".
-                e.Graphics.DrawString("9 months 99% VAR: " & FormatPercent(PortfolioFunctions.GetVar(PtfTest.Ptf12mExpRet / 12 * 9, PortfolioFunctions.SigmaBasedChangedIID(PtfTest.Ptf12mExpVol, "1y", "9m"), 0.95, 1), 2), MyFont, Brushes.Black, xCo, yCo)
+                e.Graphics.DrawString("9 months 99% VAR: " & FormatPercent(PortfolioFunctions.GetVar(PtfTest.Ptf12mExpRet / 12 * 9, PortfolioFunctions.SigmaBasedChangedIID(PtfTest.Ptf12mExpVol, "1y", "9m"), 0.99, 1), 2), MyFont, Brushes.Black, xCo, yCo)
 
                 yCo = yCo + 20
                 ' The review date is three months after today.
@@ -413,6 +415,8 @@ Partial Public Class OptimChild
             e.Graphics.DrawString("sizione per rischi di mercato dell'as-", MyFont, Brushes.Black, xCo + 10, yCo + 5)
             yCo = yCo + 18
             e.Graphics.DrawString("set allocation corrente.", MyFont, Brushes.Black, xCo + 10, yCo + 5)
+            bbc.Dispose()
+            bbcWhite.Dispose()
 
         End If
 
@@ -531,6 +535,8 @@ Partial Public Class OptimChild
             yCo = yCo + 120
             ' ComboConf.Text is printed exactly as shown in the combo.
             e.Graphics.DrawString("Nota: VaR e cono di volatilità sono calcolati con un livello di confidenza del " & ComboConf.Text, MyFont, Brushes.Black, xCo + 10, yCo + 5)
+            bbc.Dispose()
+            bbcWhite.Dispose()
 
         End If
 
@@ -626,6 +632,8 @@ Partial Public Class OptimChild
             e.Graphics.DrawString("rischio rimossa dalla diversificazione.", MyFont, Brushes.Black, xCo + 10, yCo + 5)
             yCo = yCo + 35
             e.Graphics.DrawString("* Ciò significa che il " & lblDivPower.Text & " del rischio potenziale è stato rimosso dall'effetto correlazione", MyFont, Brushes.Black, xCo + 10, yCo + 5)
+            bbc.Dispose()
+            bbcWhite.Dispose()
 
 
         End If
@@ -647,6 +655,8 @@ Partial Public Class OptimChild
             Dim rect2 As Rectangle = New Rectangle(xCo - 5, yCo, 640, 45)
             e.Graphics.FillRectangle(bbc, rect2)
             e.Graphics.DrawString("Appropriatezza", MyFontTitle1, Brushes.DarkBlue, xCo + 10, yCo + 5)
+            bbc.Dispose()
+            bbcWhite.Dispose()
 
             yCo = yCo + 47
             e.Graphics.DrawLine(MyPen, xCo - 5, yCo, 720, yCo)
@@ -899,6 +909,20 @@ Partial Public Class OptimChild
                 e.HasMorePages = True
             End If
         End If
+
+        MyFontTitle0.Dispose()
+        MyFontTitle1.Dispose()
+        MyFontHead.Dispose()
+        MyFont.Dispose()
+        MyFontUnderLine.Dispose()
+        MyFont2.Dispose()
+        MyFontFooter.Dispose()
+        MyFontIntro.Dispose()
+        MyFontTbl.Dispose()
+        MyPen.Dispose()
+        MyPenDashed.Dispose()
+        sf.Dispose()
+        sfc.Dispose()
 
     End Sub
 
