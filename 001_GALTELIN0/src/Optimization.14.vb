@@ -3,8 +3,8 @@ Partial Public Class Optimization
 
     ''' <summary>
     ''' Shows on LblTtlSim how many weight combinations the simulation would try, given the ticked
-    ''' assets, each row's min/max share and the step size. With fewer than two ticked assets the
-    ''' label is left unchanged.
+    ''' assets, each row's min/max share and the step size. With fewer than two ticked assets, or
+    ''' no number in the step box, the label is left unchanged.
     ''' </summary>
     Private Sub TtlSim()
         Dim NumbOfCombinations As Integer
@@ -16,11 +16,12 @@ Partial Public Class Optimization
         Dim MinCase(), MaxCase(), StepSize As Double
 
         '---1. Step size
+        If Not IsNumeric(Replace(TxtStepSize.Text, "%", "")) Then Exit Sub
         StepSize = CDbl(Replace(TxtStepSize.Text, "%", "")) / 100
 
         '---Number of draws
         NumbOfCombinations = 0
-        ' Only the count of ticked boxes is used from here on, not which boxes are ticked.
+        ' The count of ticked boxes sizes the arrays; the ticked rows themselves are read below.
         If Check1.Checked = True Then NumbOfCombinations += 1
         If Check2.Checked = True Then NumbOfCombinations += 1
         If Check3.Checked = True Then NumbOfCombinations += 1
@@ -64,9 +65,9 @@ Partial Public Class Optimization
 
         '---User input--
         Select Case NumbOfCombinations
-            ' Each case reads rows 1 to N in order. Slot D always takes its bounds from box
-            ' Max(D+1)/Min(D+1), whichever check boxes are ticked. A count above 12 matches no
-            ' case.
+            ' Each case reads rows 1 to N in order into slot D from box Max(D+1)/Min(D+1); the
+            ' loop after this block then refills the slots from the ticked rows. A count above 12
+            ' matches no case.
             Case Is = 12
                 ' The "%" is stripped before converting, so "25%" and "25" both give 0.25. CDbl
                 ' parses with the current culture and throws InvalidCastException on empty or
@@ -303,6 +304,18 @@ Partial Public Class Optimization
                 MaxCase(1) = CDbl(Replace(Max2.Text, "%", "")) / 100
                 MinCase(1) = CDbl(Replace(Min2.Text, "%", "")) / 100
         End Select
+        ' The ticked rows fill slots 0 to N-1 in turn.
+        Dim Ticked() As Boolean = {Check1.Checked, Check2.Checked, Check3.Checked, Check4.Checked, Check5.Checked, Check6.Checked, Check7.Checked, Check8.Checked, Check9.Checked, Check10.Checked, Check11.Checked, Check12.Checked}
+        Dim MaxTexts() As String = {Max1.Text, Max2.Text, Max3.Text, Max4.Text, Max5.Text, Max6.Text, Max7.Text, Max8.Text, Max9.Text, Max10.Text, Max11.Text, Max12.Text}
+        Dim MinTexts() As String = {Min1.Text, Min2.Text, Min3.Text, Min4.Text, Min5.Text, Min6.Text, Min7.Text, Min8.Text, Min9.Text, Min10.Text, Min11.Text, Min12.Text}
+        D = 0
+        For Row As Integer = 0 To 11
+            If Ticked(Row) Then
+                MaxCase(D) = CDbl(Replace(MaxTexts(Row), "%", "")) / 100
+                MinCase(D) = CDbl(Replace(MinTexts(Row), "%", "")) / 100
+                D += 1
+            End If
+        Next
         '****************************************************
 
         'For the next run i need the sum of the minimum possibilities
@@ -321,19 +334,32 @@ Partial Public Class Optimization
             ' This counts the step levels between that total and 1. Example: (1 - 0.8) / 0.1 = 2.
             ' A cap of 1 gives 0 for that asset.
             SubSetOfTotalCombinations(D) = (1 - ProportionOfSimplePool(D)) / StepSize
-            ' TotalSteps starts at 0 and collects these per-asset counts, which are subtracted
-            ' from the total below. In the example: 2 + 2 + 3 = 7, since asset 2 gives 0.2 + 0.5 =
-            ' 0.7, then 3.
-            TotalSteps += SubSetOfTotalCombinations(D)
+            ' In the example, asset 2 gives 0.2 + 0.5 = 0.7, then 3.
         Next
 
         '--Calculation--
         C = (1 - BaseCaseShorts) / StepSize
+        ' TotalSteps starts at 0 and counts, by inclusion-exclusion, the spreads that push any
+        ' group of assets past their maximums; an asset over its cap takes (C - its count) + 1
+        ' steps. In the example: 3 + 3 + 6 = 12, as no two assets can both exceed their caps.
+        For Mask As Integer = 1 To (1 << NumbOfCombinations) - 1
+            Dim StepsLeft As Integer = CInt(C)
+            Dim Sign As Double = -1
+            For D = 0 To NumbOfCombinations - 1
+                If (Mask And (1 << D)) <> 0 Then
+                    StepsLeft -= CInt(C - SubSetOfTotalCombinations(D)) + 1
+                    Sign = -Sign
+                End If
+            Next
+            If StepsLeft >= 0 Then
+                TotalSteps += Sign * PublicFunctions.Factorial(StepsLeft + NumbOfCombinations - 1) / (PublicFunctions.Factorial(StepsLeft) * PublicFunctions.Factorial(NumbOfCombinations - 1))
+            End If
+        Next
         ' C is the number of steps left after every minimum is met. The first term, (C+N-1)! / (C!
         ' (N-1)!), counts the ways to spread C steps over N assets. CInt is needed because the
         ' division rarely lands on a whole number in floating point: (1 - 0.4) / 0.1 may come out
-        ' as 5.999… and rounds to 6. Example: C = 6, N = 3 gives 8! / (6! 2!) = 28, and 28 - 7 =
-        ' 21. A zero step size makes C infinite, and CInt then throws OverflowException.
+        ' as 5.999… and rounds to 6. Example: C = 6, N = 3 gives 8! / (6! 2!) = 28, and 28 - 12 =
+        ' 16. A zero step size makes C infinite, and CInt then throws OverflowException.
         TotalNmbShorts = PublicFunctions.Factorial(CInt(C + NumbOfCombinations - 1)) / (PublicFunctions.Factorial(CInt(C)) * PublicFunctions.Factorial(NumbOfCombinations - 1)) - TotalSteps
 
         ' Zero decimals with digit grouping turned on (the fifth argument), so 12345 shows as
