@@ -21,7 +21,7 @@ Partial Public Class Optimization
     ''' </summary>
     Private Sub BtnLoadFrontier_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnLoadFrontier.Click
 
-        OpenFileOptp.ShowDialog()
+        If OpenFileOptp.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         Dim strfilenametoread As String = OpenFileOptp.FileName
 
         ' Nothing on the form changes until this check passes. If no file exists at the path, the
@@ -35,9 +35,10 @@ Partial Public Class Optimization
         Dim rRow As String
         Dim rFile As System.IO.StreamReader
 
-        ' The reader stays open through both passes below and is closed only after GridPortfolios
-        ' is filled.
+        ' The reader stays open through both passes below and is closed after GridPortfolios
+        ' is filled, or as soon as reading fails.
         rFile = New System.IO.StreamReader(strfilenametoread)
+        Try
 
         ' The first line is read on its own because it alone drives the asset selectors, the
         ' leverage values and the number of GridPortfolios columns.
@@ -715,8 +716,10 @@ Partial Public Class Optimization
 
         End With
 
-        ' This close is reached only after every record has been read and both grids are built.
-        rFile.Close()
+        ' This close runs once both grids are built, or earlier if reading or parsing fails.
+        Finally
+            rFile.Close()
+        End Try
 
         ' Plotting runs last, after both grids have been rebuilt for this file.
         PlotPortfolios()
