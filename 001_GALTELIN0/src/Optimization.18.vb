@@ -71,6 +71,8 @@ Partial Public Class Optimization
         Dim CFont10B = New System.Drawing.Font("Arial", 10, FontStyle.Bold)
         Dim PileFont8N = New System.Drawing.Font("Verdana", 8, FontStyle.Regular)
         Dim CIFont8N = New System.Drawing.Font("Arial", 8, FontStyle.Regular)
+        Dim SiIcon As Image = My.Resources.si16
+        Dim RemoveIcon As Image = My.Resources.remove
 
         ' Page units of the print Graphics are hundredths of an inch, so the frontier chart is 5
         ' by 3.13 inches. The risk chart is 2.25 by 1.23 inches, placed under the "Contribuzione
@@ -375,10 +377,10 @@ Partial Public Class Optimization
         ' the very same object as SuitableImg, UnsuitableImg or InactiveImg. An equal-looking
         ' copy, or any other image, falls through all three branches and leaves the cell blank.
         If ImgP1R1.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP1R1.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP1R1.Image Is InactiveImg Then
                     ' The "disabled" text starts 15 left of where the icon goes, so the wider text
@@ -392,10 +394,10 @@ Partial Public Class Optimization
         ' ImgP1R1, ImgP1R2 and ImgP1R3 feed the asset allocation, volatility and VAR columns in
         ' that order. The same pattern holds for P2 to P7.
         If ImgP1R2.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP1R2.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP1R2.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, VarPos + 25, x)
@@ -404,10 +406,10 @@ Partial Public Class Optimization
         End If
         Coord1.X = VolPos + 40 : R1.Location = Coord1
         If ImgP1R3.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP1R3.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP1R3.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, VolPos + 25, x)
@@ -420,10 +422,10 @@ Partial Public Class Optimization
         e.Graphics.DrawString("P2 - Low risk tolerance", PileFont8N, Brushes.Black, 80, x)
         Coord1.X = AstAllocPos + 40 : Coord1.Y = x : R1.Location = Coord1
         If ImgP2R1.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP2R1.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP2R1.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, AstAllocPos + 25, x)
@@ -432,10 +434,10 @@ Partial Public Class Optimization
         End If
         Coord1.X = VarPos + 40 : R1.Location = Coord1
         If ImgP2R2.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP2R2.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP2R2.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, VarPos + 25, x)
@@ -444,10 +446,10 @@ Partial Public Class Optimization
         End If
         Coord1.X = VolPos + 40 : R1.Location = Coord1
         If ImgP2R3.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP2R3.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP2R3.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, VolPos + 25, x)
@@ -460,10 +462,10 @@ Partial Public Class Optimization
         e.Graphics.DrawString("P3 - Low to medium risk tolerance", PileFont8N, Brushes.Black, 80, x)
         Coord1.X = AstAllocPos + 40 : Coord1.Y = x : R1.Location = Coord1
         If ImgP3R1.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP3R1.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP3R1.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, AstAllocPos + 25, x)
@@ -472,10 +474,10 @@ Partial Public Class Optimization
         End If
         Coord1.X = VarPos + 40 : R1.Location = Coord1
         If ImgP3R2.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP3R2.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP3R2.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, VarPos + 25, x)
@@ -484,10 +486,10 @@ Partial Public Class Optimization
         End If
         Coord1.X = VolPos + 40 : R1.Location = Coord1
         If ImgP3R3.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP3R3.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP3R3.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, VolPos + 25, x)
@@ -500,10 +502,10 @@ Partial Public Class Optimization
         e.Graphics.DrawString("P4 - Medium risk tolerance", PileFont8N, Brushes.Black, 80, x)
         Coord1.X = AstAllocPos + 40 : Coord1.Y = x : R1.Location = Coord1
         If ImgP4R1.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP4R1.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP4R1.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, AstAllocPos + 25, x)
@@ -512,10 +514,10 @@ Partial Public Class Optimization
         End If
         Coord1.X = VarPos + 40 : R1.Location = Coord1
         If ImgP4R2.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP4R2.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP4R2.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, VarPos + 25, x)
@@ -524,10 +526,10 @@ Partial Public Class Optimization
         End If
         Coord1.X = VolPos + 40 : R1.Location = Coord1
         If ImgP4R3.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP4R3.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP4R3.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, VolPos + 25, x)
@@ -540,10 +542,10 @@ Partial Public Class Optimization
         e.Graphics.DrawString("P5 - Medium to high risk tolerance", PileFont8N, Brushes.Black, 80, x)
         Coord1.X = AstAllocPos + 40 : Coord1.Y = x : R1.Location = Coord1
         If ImgP5R1.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP5R1.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP5R1.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, AstAllocPos + 25, x)
@@ -552,10 +554,10 @@ Partial Public Class Optimization
         End If
         Coord1.X = VarPos + 40 : R1.Location = Coord1
         If ImgP5R2.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP5R2.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP5R2.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, VarPos + 25, x)
@@ -564,10 +566,10 @@ Partial Public Class Optimization
         End If
         Coord1.X = VolPos + 40 : R1.Location = Coord1
         If ImgP5R3.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP5R3.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP5R3.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, VolPos + 25, x)
@@ -580,10 +582,10 @@ Partial Public Class Optimization
         e.Graphics.DrawString("P6 - High risk tolerance", PileFont8N, Brushes.Black, 80, x)
         Coord1.X = AstAllocPos + 40 : Coord1.Y = x : R1.Location = Coord1
         If ImgP6R1.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP6R1.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP6R1.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, AstAllocPos + 25, x)
@@ -592,10 +594,10 @@ Partial Public Class Optimization
         End If
         Coord1.X = VarPos + 40 : R1.Location = Coord1
         If ImgP6R2.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP6R2.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP6R2.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, VarPos + 25, x)
@@ -604,10 +606,10 @@ Partial Public Class Optimization
         End If
         Coord1.X = VolPos + 40 : R1.Location = Coord1
         If ImgP6R3.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP6R3.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP6R3.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, VolPos + 25, x)
@@ -620,10 +622,10 @@ Partial Public Class Optimization
         e.Graphics.DrawString("P7 - Very high risk tolerance", PileFont8N, Brushes.Black, 80, x)
         Coord1.X = AstAllocPos + 40 : Coord1.Y = x : R1.Location = Coord1
         If ImgP7R1.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP7R1.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP7R1.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, AstAllocPos + 25, x)
@@ -632,10 +634,10 @@ Partial Public Class Optimization
         End If
         Coord1.X = VarPos + 40 : R1.Location = Coord1
         If ImgP7R2.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP7R2.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP7R2.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, VarPos + 25, x)
@@ -644,10 +646,10 @@ Partial Public Class Optimization
         End If
         Coord1.X = VolPos + 40 : R1.Location = Coord1
         If ImgP7R3.Image Is SuitableImg Then
-            e.Graphics.DrawImageUnscaledAndClipped(My.Resources.si16, R1)
+            e.Graphics.DrawImageUnscaledAndClipped(SiIcon, R1)
         Else
             If ImgP7R3.Image Is UnsuitableImg Then
-                e.Graphics.DrawImageUnscaledAndClipped(My.Resources.remove, R1)
+                e.Graphics.DrawImageUnscaledAndClipped(RemoveIcon, R1)
             Else
                 If ImgP7R3.Image Is InactiveImg Then
                     e.Graphics.DrawString("disabled", PileFont8N, Brushes.Black, VolPos + 25, x)
@@ -691,9 +693,9 @@ Partial Public Class Optimization
         '*****************************************************************************************************
         '*****************************************************************************************************
 
-        y = 1060
-        ' The disclaimer starts at the fixed position 1060, whatever the height of the sections
-        ' above. With twelve allocation rows, the Company line above lands at 1051.
+        y = Max(1060, x + 20)
+        ' The disclaimer starts at 1060, or one row below the Company line when the sections
+        ' above reach further down. With twelve allocation rows, the Company line above lands at 1051.
         e.Graphics.DrawString("Disclaimer", Font10B, Brushes.DarkGray, 42, y)
         Lab1 = UsSettings.Row1
         Lab2 = UsSettings.Row2
@@ -745,6 +747,16 @@ Partial Public Class Optimization
             End If
             point.MarkerBorderWidth = 1
         Next
+        Font16Bold.Dispose()
+        Font12B.Dispose()
+        Font10B.Dispose()
+        Font10N.Dispose()
+        Font10Un.Dispose()
+        CFont10B.Dispose()
+        PileFont8N.Dispose()
+        CIFont8N.Dispose()
+        SiIcon.Dispose()
+        RemoveIcon.Dispose()
 
     End Sub
 
