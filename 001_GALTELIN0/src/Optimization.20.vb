@@ -130,10 +130,8 @@ Partial Public Class Optimization
                 ' sign flips.
                 D2 = Math.Min(BContextAssets(0).MaxWgh, D2)
                 '-------------
-                If BContextAssets(0).MinWgh >= 0 Then
-                    ' Reached only when asset 0's MinWgh >= 0. That test does not depend on the
-                    ' loop, so a negative MinWgh on asset 0 means no mix is ever evaluated and
-                    ' every bucket stays empty.
+                If D2 >= BContextAssets(0).MinWgh Then
+                    ' Asset 0 takes the residual D2 only where it meets asset 0's minimum.
                     CurrentMixPortfolio(0).WghValues = D2
                     CurrentMixPortfolio(0).WghSigns = 1
                     ' Only mixes that pass validation reach the cancel check, PortOpt and the
@@ -295,8 +293,7 @@ Partial Public Class Optimization
                     ' The argument is 2 here, since assets 2 and 1 are now fixed.
                     D2 = PesoResiduo(CurrentMixPortfolio, 2)
                     D2 = Math.Min(BContextAssets(0).MaxWgh, D2)
-                    If BContextAssets(0).MinWgh >= 0 Then
-                        ' Reached only when asset 0's MinWgh >= 0, as in the two-asset branch.
+                    If D2 >= BContextAssets(0).MinWgh Then
                         CurrentMixPortfolio(0).WghValues = D2
                         CurrentMixPortfolio(0).WghSigns = 1
                         If FullPortfolioValidation(CurrentMixPortfolio) Then
@@ -432,9 +429,7 @@ Partial Public Class Optimization
                         ' The argument is 3: assets 3, 2 and 1 are fixed.
                         D2 = PesoResiduo(CurrentMixPortfolio, 3)
                         D2 = Math.Min(BContextAssets(0).MaxWgh, D2)
-                        If BContextAssets(0).MinWgh >= 0 Then
-                            ' Skipped entirely if asset 0's MinWgh is negative, so no bucket would
-                            ' ever fill.
+                        If D2 >= BContextAssets(0).MinWgh Then
                             CurrentMixPortfolio(0).WghValues = D2
                             CurrentMixPortfolio(0).WghSigns = 1
                             If FullPortfolioValidation(CurrentMixPortfolio) Then
@@ -572,8 +567,7 @@ Partial Public Class Optimization
                             ' The argument is 4: assets 4 to 1 are fixed.
                             D2 = PesoResiduo(CurrentMixPortfolio, 4)
                             D2 = Math.Min(BContextAssets(0).MaxWgh, D2)
-                            If BContextAssets(0).MinWgh >= 0 Then
-                                ' Reached only when asset 0's MinWgh >= 0.
+                            If D2 >= BContextAssets(0).MinWgh Then
                                 CurrentMixPortfolio(0).WghValues = D2
                                 CurrentMixPortfolio(0).WghSigns = 1
                                 If FullPortfolioValidation(CurrentMixPortfolio) Then
@@ -725,8 +719,7 @@ Partial Public Class Optimization
                                 ' The argument is 5: assets 5 to 1 are fixed.
                                 D2 = PesoResiduo(CurrentMixPortfolio, 5)
                                 D2 = Math.Min(BContextAssets(0).MaxWgh, D2)
-                                If BContextAssets(0).MinWgh >= 0 Then
-                                    ' Reached only when asset 0's MinWgh >= 0.
+                                If D2 >= BContextAssets(0).MinWgh Then
                                     CurrentMixPortfolio(0).WghValues = D2
                                     CurrentMixPortfolio(0).WghSigns = 1
                                     If FullPortfolioValidation(CurrentMixPortfolio) Then
@@ -883,8 +876,7 @@ Partial Public Class Optimization
                                     D2 = PesoResiduo(CurrentMixPortfolio, 6)
                                     D2 = Math.Min(BContextAssets(0).MaxWgh, D2)
 
-                                    If BContextAssets(0).MinWgh >= 0 Then
-                                        ' Reached only when asset 0's MinWgh >= 0.
+                                    If D2 >= BContextAssets(0).MinWgh Then
                                         CurrentMixPortfolio(0).WghValues = D2
                                         CurrentMixPortfolio(0).WghSigns = 1
                                         If FullPortfolioValidation(CurrentMixPortfolio) Then
@@ -1050,8 +1042,7 @@ Partial Public Class Optimization
                                         D2 = PesoResiduo(CurrentMixPortfolio, 7)
                                         D2 = Math.Min(BContextAssets(0).MaxWgh, D2)
 
-                                        If BContextAssets(0).MinWgh >= 0 Then
-                                            ' Reached only when asset 0's MinWgh >= 0.
+                                        If D2 >= BContextAssets(0).MinWgh Then
                                             CurrentMixPortfolio(0).WghValues = D2
                                             CurrentMixPortfolio(0).WghSigns = 1
                                             If FullPortfolioValidation(CurrentMixPortfolio) Then
@@ -1225,14 +1216,17 @@ Partial Public Class Optimization
                                             D2 = PesoResiduo(CurrentMixPortfolio, 8)
                                             D2 = Math.Min(BContextAssets(0).MaxWgh, D2)
 
-                                            If BContextAssets(0).MinWgh >= 0 Then
-                                                ' Reached only when asset 0's MinWgh >= 0.
+                                            If D2 >= BContextAssets(0).MinWgh Then
                                                 CurrentMixPortfolio(0).WghValues = D2
                                                 CurrentMixPortfolio(0).WghSigns = 1
                                                 If FullPortfolioValidation(CurrentMixPortfolio) Then
 
-                                                    ' Valid mixes go straight to evaluation; this branch
-                                                    ' reads no CancellationPending.
+                                                    ' Polled per valid mix.
+                                                    If BG_Frontiera.CancellationPending = True Then
+                                                        e.Cancel = True
+                                                        Return
+                                                    End If
+
                                                     If BContextNumOfShorts = 0 Then
                                                         For r As Integer = 0 To BContextNumOfAssets - 1
                                                             FullReturnVector(r) = CurrentMixPortfolio(r).WghValues * CurrentMixPortfolio(r).WghSigns * CurrentMixPortfolio(r).Leverage
@@ -1407,13 +1401,16 @@ Partial Public Class Optimization
                                                 D2 = PesoResiduo(CurrentMixPortfolio, 9)
                                                 D2 = Math.Min(BContextAssets(0).MaxWgh, D2)
 
-                                                If BContextAssets(0).MinWgh >= 0 Then
-                                                    ' Reached only when asset 0's MinWgh >= 0.
+                                                If D2 >= BContextAssets(0).MinWgh Then
                                                     CurrentMixPortfolio(0).WghValues = D2
                                                     CurrentMixPortfolio(0).WghSigns = 1
                                                     If FullPortfolioValidation(CurrentMixPortfolio) Then
-                                                        ' Valid mixes go straight to evaluation; this branch
-                                                        ' reads no CancellationPending.
+                                                        ' Polled per valid mix.
+                                                        If BG_Frontiera.CancellationPending = True Then
+                                                            e.Cancel = True
+                                                            Return
+                                                        End If
+
                                                         If BContextNumOfShorts = 0 Then
                                                             For r As Integer = 0 To BContextNumOfAssets - 1
                                                                 FullReturnVector(r) = CurrentMixPortfolio(r).WghValues * CurrentMixPortfolio(r).WghSigns * CurrentMixPortfolio(r).Leverage
@@ -1596,13 +1593,16 @@ Partial Public Class Optimization
                                                     D2 = PesoResiduo(CurrentMixPortfolio, 10)
                                                     D2 = Math.Min(BContextAssets(0).MaxWgh, D2)
 
-                                                    If BContextAssets(0).MinWgh >= 0 Then
-                                                        ' Reached only when asset 0's MinWgh >= 0.
+                                                    If D2 >= BContextAssets(0).MinWgh Then
                                                         CurrentMixPortfolio(0).WghValues = D2
                                                         CurrentMixPortfolio(0).WghSigns = 1
                                                         If FullPortfolioValidation(CurrentMixPortfolio) Then
-                                                            ' Valid mixes go straight to evaluation; this branch
-                                                            ' reads no CancellationPending.
+                                                            ' Polled per valid mix.
+                                                            If BG_Frontiera.CancellationPending = True Then
+                                                                e.Cancel = True
+                                                                Return
+                                                            End If
+
                                                             If BContextNumOfShorts = 0 Then
                                                                 For r As Integer = 0 To BContextNumOfAssets - 1
                                                                     FullReturnVector(r) = CurrentMixPortfolio(r).WghValues * CurrentMixPortfolio(r).WghSigns * CurrentMixPortfolio(r).Leverage
@@ -1795,14 +1795,17 @@ Partial Public Class Optimization
                                                         D2 = PesoResiduo(CurrentMixPortfolio, 11)
                                                         D2 = Math.Min(BContextAssets(0).MaxWgh, D2)
 
-                                                        If BContextAssets(0).MinWgh >= 0 Then
-                                                            ' Reached only when asset 0's MinWgh >= 0.
+                                                        If D2 >= BContextAssets(0).MinWgh Then
                                                             CurrentMixPortfolio(0).WghValues = D2
                                                             CurrentMixPortfolio(0).WghSigns = 1
 
                                                             If FullPortfolioValidation(CurrentMixPortfolio) Then
-                                                                ' Valid mixes go straight to evaluation; this branch
-                                                                ' reads no CancellationPending.
+                                                                ' Polled per valid mix.
+                                                                If BG_Frontiera.CancellationPending = True Then
+                                                                    e.Cancel = True
+                                                                    Return
+                                                                End If
+
                                                                 If BContextNumOfShorts = 0 Then
                                                                     For r As Integer = 0 To BContextNumOfAssets - 1
                                                                         FullReturnVector(r) = CurrentMixPortfolio(r).WghValues * CurrentMixPortfolio(r).WghSigns * CurrentMixPortfolio(r).Leverage
