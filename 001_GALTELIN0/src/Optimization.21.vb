@@ -26,6 +26,8 @@ Partial Public Class Optimization
         btnBG.Text = "START"
         If e.Cancelled Then
             lblStatus.Text = "Canceled"
+        ElseIf e.Error IsNot Nothing Then
+            lblStatus.Text = e.Error.Message
         Else
             lblStatus.Text = ""
             Dim r As FromBackGroundOptim = e.Result
