@@ -218,21 +218,21 @@ Partial Public Class Optimization
         ' Rounding to four decimals can leave the weights a few ten-thousandths away from 1, so
         ' the residual 1 - SumMaxWgh is added to the largest weight to bring the total back to 1.
         ' Example: magnitudes 1, 1 and 4 give 0.1667, 0.1667 and 0.6667, total 1.0001, so the
-        ' largest becomes 0.6666. The test is exact equality with MaxWgh, so every slot tied for
-        ' the largest receives the whole residual. This step must run after the count and sum
+        ' largest becomes 0.6666. The test is exact equality with MaxWgh, and only the first slot
+        ' tied for the largest receives the residual. This step must run after the count and sum
         ' above and before AssetAlloc is filled.
-        If currentPtf.Wgh1 = MaxWgh Then currentPtf.Wgh1 = currentPtf.Wgh1 + (1 - SumMaxWgh)
-        If currentPtf.Wgh2 = MaxWgh Then currentPtf.Wgh2 = currentPtf.Wgh2 + (1 - SumMaxWgh)
-        If currentPtf.Wgh3 = MaxWgh Then currentPtf.Wgh3 = currentPtf.Wgh3 + (1 - SumMaxWgh)
-        If currentPtf.Wgh4 = MaxWgh Then currentPtf.Wgh4 = currentPtf.Wgh4 + (1 - SumMaxWgh)
-        If currentPtf.Wgh5 = MaxWgh Then currentPtf.Wgh5 = currentPtf.Wgh5 + (1 - SumMaxWgh)
-        If currentPtf.Wgh6 = MaxWgh Then currentPtf.Wgh6 = currentPtf.Wgh6 + (1 - SumMaxWgh)
-        If currentPtf.Wgh7 = MaxWgh Then currentPtf.Wgh7 = currentPtf.Wgh7 + (1 - SumMaxWgh)
-        If currentPtf.Wgh8 = MaxWgh Then currentPtf.Wgh8 = currentPtf.Wgh8 + (1 - SumMaxWgh)
-        If currentPtf.Wgh9 = MaxWgh Then currentPtf.Wgh9 = currentPtf.Wgh9 + (1 - SumMaxWgh)
-        If currentPtf.Wgh10 = MaxWgh Then currentPtf.Wgh10 = currentPtf.Wgh10 + (1 - SumMaxWgh)
-        If currentPtf.Wgh11 = MaxWgh Then currentPtf.Wgh11 = currentPtf.Wgh11 + (1 - SumMaxWgh)
-        If currentPtf.Wgh12 = MaxWgh Then currentPtf.Wgh12 = currentPtf.Wgh12 + (1 - SumMaxWgh)
+        If currentPtf.Wgh1 = MaxWgh Then currentPtf.Wgh1 = currentPtf.Wgh1 + (1 - SumMaxWgh) : SumMaxWgh = 1
+        If currentPtf.Wgh2 = MaxWgh Then currentPtf.Wgh2 = currentPtf.Wgh2 + (1 - SumMaxWgh) : SumMaxWgh = 1
+        If currentPtf.Wgh3 = MaxWgh Then currentPtf.Wgh3 = currentPtf.Wgh3 + (1 - SumMaxWgh) : SumMaxWgh = 1
+        If currentPtf.Wgh4 = MaxWgh Then currentPtf.Wgh4 = currentPtf.Wgh4 + (1 - SumMaxWgh) : SumMaxWgh = 1
+        If currentPtf.Wgh5 = MaxWgh Then currentPtf.Wgh5 = currentPtf.Wgh5 + (1 - SumMaxWgh) : SumMaxWgh = 1
+        If currentPtf.Wgh6 = MaxWgh Then currentPtf.Wgh6 = currentPtf.Wgh6 + (1 - SumMaxWgh) : SumMaxWgh = 1
+        If currentPtf.Wgh7 = MaxWgh Then currentPtf.Wgh7 = currentPtf.Wgh7 + (1 - SumMaxWgh) : SumMaxWgh = 1
+        If currentPtf.Wgh8 = MaxWgh Then currentPtf.Wgh8 = currentPtf.Wgh8 + (1 - SumMaxWgh) : SumMaxWgh = 1
+        If currentPtf.Wgh9 = MaxWgh Then currentPtf.Wgh9 = currentPtf.Wgh9 + (1 - SumMaxWgh) : SumMaxWgh = 1
+        If currentPtf.Wgh10 = MaxWgh Then currentPtf.Wgh10 = currentPtf.Wgh10 + (1 - SumMaxWgh) : SumMaxWgh = 1
+        If currentPtf.Wgh11 = MaxWgh Then currentPtf.Wgh11 = currentPtf.Wgh11 + (1 - SumMaxWgh) : SumMaxWgh = 1
+        If currentPtf.Wgh12 = MaxWgh Then currentPtf.Wgh12 = currentPtf.Wgh12 + (1 - SumMaxWgh) : SumMaxWgh = 1
 
         'RIEMPIE ARRAY ASSET
 
@@ -570,7 +570,7 @@ Partial Public Class Optimization
         If Not AvgOtherDistr = 0 Then
             TreeAvgContrib.Nodes.Add(FormatPercent(AvgOtherDistr, 2) & " " & "Other")
             For k = 0 To AssetNumb - 1
-                If AssetAlloc(k).AssetClass = "Other" Then TreeAvgContrib.Nodes(ind).Nodes.Add(FormatPercent(AssetAlloc(k).MarginalRisk * AssetAlloc(k).WghValues * AssetAlloc(k).Leverage, 2) & " " & PublicFunctions.GetMktName(AssetAlloc(k).MktCodes))
+                If Not AssetAlloc(k).AssetClass = "Equity" AndAlso Not AssetAlloc(k).AssetClass = "Debt" AndAlso Not AssetAlloc(k).AssetClass = "Liquidity" AndAlso Not AssetAlloc(k).AssetClass = "Commodities" AndAlso Not AssetAlloc(k).AssetClass = "Private Equity" AndAlso Not AssetAlloc(k).AssetClass = "Real Estate" Then TreeAvgContrib.Nodes(ind).Nodes.Add(FormatPercent(AssetAlloc(k).MarginalRisk * AssetAlloc(k).WghValues * AssetAlloc(k).Leverage, 2) & " " & PublicFunctions.GetMktName(AssetAlloc(k).MktCodes))
             Next
             ind = ind + 1
         End If
@@ -643,7 +643,7 @@ Partial Public Class Optimization
 
         Dim d As Integer
         ' variabile che indica la posizione col cursore del file di testo.
-        Dim outfile = New StreamReader(ClrpFile)
+        Using outfile As New StreamReader(ClrpFile)
         Dim contents As String
         Dim thisClrp As PublicStructures.ClientRiskProfile
         d = 0
@@ -657,8 +657,7 @@ Partial Public Class Optimization
             ClientRiskProfileArr(d) = thisClrp
             d = d + 1
         End While
-
-        outfile.Close()
+        End Using
 
         For k = 0 To 6
 
