@@ -39,7 +39,7 @@ Partial Public Class Optimization
         Dim h As Integer
 
         ' Both branches fill source with one row per market: 0 code, 1 weight, 2 sign, 3 leverage,
-        ' 4 portfolio volatility, 5 portfolio return. Columns 4 and 5 repeat the same portfolio
+        ' 4 portfolio return, 5 portfolio volatility. Columns 4 and 5 repeat the same portfolio
         ' figures on every row.
         Select Case PtfItemChosen
             Case 0 'Use portfolios calculated by the optimizer 
@@ -335,8 +335,9 @@ Partial Public Class Optimization
         mktAlternatives = SmartAssetAdvise()
 
         ' These two AltMktName values mean no alternatives were produced. The grid and filters are
-        ' then left as they were. Element 0 must exist for this check.
-        If mktAlternatives(0).AltMktName = "meno di 1" Or mktAlternatives(0).AltMktName = "più di 11" Then Exit Sub
+        ' then left as they were. An empty result, with no pairs stored for the first locked
+        ' market, clears the grid.
+        If mktAlternatives.Length > 0 AndAlso (mktAlternatives(0).AltMktName = "meno di 1" Or mktAlternatives(0).AltMktName = "più di 11") Then Exit Sub
 
         GridAlternatives.Rows.Clear()
         ' Set before rows are added so every new row takes the 18 pixel height.
@@ -424,13 +425,13 @@ Partial Public Class Optimization
     Private Sub UserSelectedMkts_ItemCheck(sender As Object, e As System.Windows.Forms.ItemCheckEventArgs) Handles UserSelectedMkts.ItemCheck
         '-------------
         CheckMktsState()
-        Dim indexItemChecked As Integer = UserSelectedMkts.SelectedIndex
-        ' A count above 11 shows the message and resets the item at SelectedIndex to unchecked.
-        If CInt(lblFixed.Text) > 11 Then
+        Dim fixedCount As Integer = CInt(lblFixed.Text) - If(e.CurrentValue = CheckState.Checked, 1, 0) + If(e.NewValue = CheckState.Checked, 1, 0)
+        ' A count above 11 shows the message and resets the item being checked to unchecked.
+        If fixedCount > 11 Then
             Dim msg As String = "Non si possono bloccare più di 11 mercati"
             Dim ans As DialogResult
             ans = MsgBox(msg, vbInformation, "")
-            UserSelectedMkts.SetItemCheckState(indexItemChecked, CheckState.Unchecked)
+            e.NewValue = CheckState.Unchecked
         Else
         End If
     End Sub
