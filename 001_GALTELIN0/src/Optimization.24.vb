@@ -56,6 +56,8 @@ Partial Public Class Optimization
             altMkt(0).AltMktName = "più di 11"
             Return altMkt
         End If
+        ' With no pairs stored for the first locked market there is no candidate.
+        If GetRhoPairsFullList(mktCodesArray(0)) Is Nothing Then Return New PublicStructures.AlternativeMkt() {}
         ' Both bounds are assigned only after the Select Case and the sort, from the first and
         ' last elements.
         Dim sumOfRhosAltMktVerySmall, sumOfRhosAltMktVeryBig As Double
