@@ -32,9 +32,9 @@ Partial Public Class Optimization
 
         ' Rows are added only after both existence checks pass; a No or a failed lookup leaves the
         ' grid holding whatever it showed before.
-        Dim signal As New System.IO.StreamReader(PathMkts)
         Dim StrMarket As String
         Dim Market As PublicStructures.Market
+        Using signal As New System.IO.StreamReader(PathMkts)
         DataGridMarkets.Rows.Clear()
         ' RowTemplate only affects rows added later, so the height must be set before the load
         ' loop.
@@ -46,7 +46,7 @@ Partial Public Class Optimization
             DataGridMarkets.Rows.Add(Market.MktCode, Market.AssetClass, CStr(Market.isGlobal), CStr(Market.Rank), _
                                      Market.Des, Market.Area, Market.Crncy)
         Loop
-        signal.Close()
+        End Using
 
         '-------------------------------------------------
         ' Load the .efrv file and write the informations inside the GridMkts
@@ -65,7 +65,7 @@ Partial Public Class Optimization
         If Not FileIO.FileSystem.FileExists(OpenFileEfrv.FileName) Then Exit Sub
 
         Dim EfrvInfo As PublicStructures.SavedRetsAndVols
-        Dim signal2 As New System.IO.StreamReader(PathMkts)
+        Using signal2 As New System.IO.StreamReader(PathMkts)
         Do While signal2.EndOfStream = False
             StrMarket = signal2.ReadLine
             EfrvInfo = DataBaseFunctions.ParseSavedRetsAndVols(StrMarket)
@@ -82,7 +82,7 @@ Partial Public Class Optimization
                 End If
             Next
         Loop
-        signal2.Close()
+        End Using
 
     End Sub
 
@@ -106,7 +106,7 @@ Partial Public Class Optimization
         PathMkts = OpenFileAuto.FileName
         If Not FileIO.FileSystem.FileExists(OpenFileAuto.FileName) Then Exit Sub
 
-        Dim signal As New System.IO.StreamReader(PathMkts)
+        Using signal As New System.IO.StreamReader(PathMkts)
         Dim StrAmr As String
         Dim Amr As PublicStructures.AutoMarketRisk
         DataGridAuto.Rows.Clear()
@@ -130,7 +130,7 @@ Partial Public Class Optimization
         cb.Items.Add("Medium")
         cb.Items.Add("High")
         cb.Items.Add("Very high")
-        signal.Close()
+        End Using
     End Sub
 
     Private Sub LoadCustomMarketRisks()
@@ -152,7 +152,7 @@ Partial Public Class Optimization
         PathMkts = OpenFileMkts.FileName
         If Not FileIO.FileSystem.FileExists(OpenFileMkts.FileName) Then Exit Sub
 
-        Dim signal As New System.IO.StreamReader(PathMkts)
+        Using signal As New System.IO.StreamReader(PathMkts)
         Dim StrMrk As String
         Dim Mrk As PublicStructures.MarketRisk
         DataGridRisk.Rows.Clear()
@@ -171,7 +171,7 @@ Partial Public Class Optimization
         cb.Items.Add("Medium")
         cb.Items.Add("High")
         cb.Items.Add("Very high")
-        signal.Close()
+        End Using
     End Sub
 
 End Class
