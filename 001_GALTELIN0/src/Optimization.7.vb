@@ -574,9 +574,10 @@ Partial Public Class Optimization
 
     Private Sub TxtStepSize_Leave(sender As Object, e As EventArgs) Handles TxtStepSize.Leave
         ' The percent sign is stripped before CDbl, so "5%" and "5" give the same number. CDbl
-        ' parses with the current culture's decimal separator and throws InvalidCastException on
-        ' empty or non-numeric text, which leaves the box unformatted and TtlSim not called.
+        ' parses with the current culture's decimal separator; empty or non-numeric text is left
+        ' in the box unformatted and TtlSim is not called.
         ' Unlike the Min and Max boxes, FormatPct receives a Double here, not the raw text.
+        If Not IsNumeric(Replace(TxtStepSize.Text, "%", "")) Then Exit Sub
         TxtStepSize.Text = FormatPct(CDbl(Replace(TxtStepSize.Text, "%", "")))
         ' Called after the box has been rewritten, so anything TtlSim reads from TxtStepSize sees
         ' the formatted value; swapping these two lines would let it see the text as typed.
