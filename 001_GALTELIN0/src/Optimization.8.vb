@@ -17,9 +17,9 @@ Partial Public Class Optimization
 #Region "Chart"
 
     ''' <summary>
-    ''' Plots one point per row of GridPortfolios, with annualized return on X and volatility on Y.
-    ''' The grid must keep those two as its third- and second-last columns, holding percent strings
-    ''' such as "12.5%".
+    ''' Plots one point per row of GridPortfolios, with volatility on X and annualized return on Y.
+    ''' The grid must keep return and volatility as its third- and second-last columns, holding
+    ''' percent strings such as "12.5%"; colAnnuVol and colAnnuRet are named the wrong way round.
     ''' </summary>
     Private Sub PlotPortfolios()
         Dim i As Integer
@@ -27,8 +27,8 @@ Partial Public Class Optimization
         Dim colAnnuVol As Integer = GridPortfolios.ColumnCount - 3
         Dim colAnnuRet As Integer = GridPortfolios.ColumnCount - 2
 
-        ' Only columns 0 and 1 of each row are read: column 0 holds the return and column 1 the
-        ' volatility.
+        ' Only columns 0 and 1 of each row are read: column 0 holds the volatility and column 1 the
+        ' return.
         Dim Frntr(NumOfRows, NumOfRows) As Double
 
         For i = 0 To NumOfRows - 1
@@ -330,6 +330,7 @@ Partial Public Class Optimization
         If SaveFileOptp.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             ' StreamWriter replaces any existing file at that path.
             Dim MyStreamWriter As New StreamWriter(SaveFileOptp.FileName)
+            Try
             Dim NumOfRows As Integer = GridAllocations.Rows.Count
             Dim i As Integer
             GridAllocations.RowHeadersWidth = 20
@@ -400,7 +401,9 @@ Partial Public Class Optimization
                 If OptPortfolio.Ret1y > 0 Then MyStreamWriter.WriteLine(DataBaseFunctions.EncodeAllocations(OptPortfolio))
 
             Next
+            Finally
             MyStreamWriter.Close()
+            End Try
         End If
 
 
