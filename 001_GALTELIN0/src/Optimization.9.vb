@@ -57,12 +57,12 @@ Partial Public Class Optimization
         ' - riporta tutti i punti al loro stato iniziale (rimuove l'evidenziazione della volta precedente)
         For Each punto In EFChart.Series("Frontiera").Points
             ' A white marker is how the previous click's highlighted point is recognised. It gets
-            ' SteelBlue and size 12 back, every other point gets size 7, and all borders return to
+            ' SteelBlue and size 7 back, every other point also gets size 7, and all borders return to
             ' width 1. This pass must run before the highlighting pass, or the new selection would
             ' be reset straight away.
             If punto.MarkerColor = Color.White Then
                 punto.MarkerColor = Color.SteelBlue
-                punto.MarkerSize = 12
+                punto.MarkerSize = 7
             Else
                 punto.MarkerSize = 7
             End If
@@ -682,10 +682,8 @@ Partial Public Class Optimization
 
             For i = 0 To (numasset - 1)
 
-                ' Only assets whose class text is exactly "Other" are listed here. other_risk also
-                ' sums every class not matched by the named cases, so this node can show fewer
-                ' children than its total covers.
-                If (OptPort_assetalloc(i).AssetClass = "Other") Then
+                ' Every asset outside the six named classes is listed here, as other_risk sums them.
+                If Not OptPort_assetalloc(i).AssetClass = "Equity" AndAlso Not OptPort_assetalloc(i).AssetClass = "Debt" AndAlso Not OptPort_assetalloc(i).AssetClass = "Liquidity" AndAlso Not OptPort_assetalloc(i).AssetClass = "Commodities" AndAlso Not OptPort_assetalloc(i).AssetClass = "Private Equity" AndAlso Not OptPort_assetalloc(i).AssetClass = "Real Estate" Then
                     TreeViewRisk.Nodes(asscl).Nodes.Add( _
                                     FormatPercent((OptPort_assetalloc(i).MarginalRisk * OptPort_assetalloc(i).WghValues _
                                     * OptPort_assetalloc(i).WghSigns _
