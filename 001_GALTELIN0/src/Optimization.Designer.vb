@@ -715,7 +715,7 @@ Partial Class Optimization
         '
         'OpenFileRfct
         '
-        Me.OpenFileRfct.DefaultExt = "efrv"
+        Me.OpenFileRfct.DefaultExt = "rfct"
         Me.OpenFileRfct.Filter = "Correlation file (*.rfct)|*.rfct"
         Me.OpenFileRfct.InitialDirectory = "c:\"
         Me.OpenFileRfct.Title = "Select a valid Correlations file"
