@@ -6,6 +6,7 @@ Public Class PCA
         ' Setting Text here raises TextChanged again, so the nested call rebuilds the grid for the
         ' corrected value before this call goes on.
         If Me.TxtNumOfAssets.Text = "" Then Me.TxtNumOfAssets.Text = 2
+        If Not IsNumeric(Me.TxtNumOfAssets.Text) Then Exit Sub
         ' The asset count is kept within 2 to 30.
         If CSng(Me.TxtNumOfAssets.Text) < 2 Then Me.TxtNumOfAssets.Text = 2
         If CSng(Me.TxtNumOfAssets.Text) > 30 Then Me.TxtNumOfAssets.Text = 30
@@ -161,8 +162,8 @@ Public Class PCA
 
     '===============================================================
     Public Sub RunPCA()
-        ' Any runtime error below jumps to L0 and leaves with no message. The lists and TxtEsito
-        ' keep whatever was written before the error.
+        ' Any runtime error below jumps to L0, which clears the lists and the fixed matrix and
+        ' reports the error in TxtEsito.
         On Error GoTo L0
         Dim rhoMatrix(,) As RhoPairs
         Dim dblMatrix(,) As Double
@@ -343,11 +344,17 @@ Public Class PCA
         End If
 
         If Not invalid Then
+            GridFixedCorrel.Rows.Clear()
             TxtEsito.Text = "This is a valid correlation matrix"
         End If
 
+        Exit Sub
 
 L0:
+        EigenList1.Items.Clear()
+        VectorList1.Items.Clear()
+        GridFixedCorrel.Rows.Clear()
+        TxtEsito.Text = "The analysis could not be completed: " & Err.Description
     End Sub
 
     '=============================================================================================
