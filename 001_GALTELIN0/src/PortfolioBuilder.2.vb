@@ -12,9 +12,9 @@ Partial Public Class PortfolioBuilder
         Dim setts As PublicStructures.UserSettings
         setts = GetSavedUserSettings()
         Dim baseCurr As String = CbPtfCrncy.SelectedItem
-        ' The text is converted implicitly, so the box must hold a number before the checks below
-        ' can run.
-        Dim ptfTotValue As Double = ptfVal.Text
+        ' Text that is not a number leaves the value at zero, so the check below reports it.
+        Dim ptfTotValue As Double
+        Double.TryParse(ptfVal.Text, ptfTotValue)
         Dim msg As String
 
         If IsNothing(baseCurr) Then
@@ -84,7 +84,7 @@ Partial Public Class PortfolioBuilder
         Dim sourceInstr As PublicStructures.PrefInstr() = GetPrefInstrList(CbPrefFile.Text)
         ' The array starts with one empty slot instead of being Nothing, so GetUpperBound(0)
         ' always points at the record being filled. If no instrument matches the market, this
-        ' single empty record is passed on and shown as one row.
+        ' single empty record is dropped and an empty grid is shown.
         Dim portfolio As PublicStructures.Instrument() = New PublicStructures.Instrument(0) {}
         Dim fundData As WebFunctions.FundFigures
 
@@ -153,6 +153,7 @@ Partial Public Class PortfolioBuilder
         Next
 
         lblGettingData.Visible = False
+        If portfolio(0).AssetID = "" Then portfolio = Nothing
         SendInstrumentsToGrid(portfolio)
         populateCombos()
 
