@@ -341,8 +341,8 @@ Partial Public Class PortfolioBuilder
                     iGridStrumenti.Cells(iGridStrumenti.CurCell.RowIndex(), "AssetId").Text & " - " &
                     iGridStrumenti.Cells(iGridStrumenti.CurCell.RowIndex(), "AssetName").Text
                 MsgBox(strUmessage, MsgBoxStyle.Critical, "Prezzo mancante")
-                ' The row was already added to iGridWeights above. Leaving here keeps it without
-                ' PxLast or AdjPrice.
+                ' The row was already added to iGridWeights above, so it is removed before leaving.
+                iGridWeights.Rows.RemoveAt(rowPtf.Index)
                 Exit Sub
             Else
                 rowPtf.Cells("PxLast").Value = Last_ETP.PriceVal
@@ -388,6 +388,7 @@ Partial Public Class PortfolioBuilder
                     iGridStrumenti.Cells(iGridStrumenti.CurCell.RowIndex(), "AssetId").Text & " - " &
                     iGridStrumenti.Cells(iGridStrumenti.CurCell.RowIndex(), "AssetName").Text
                 MsgBox(strUmessage, MsgBoxStyle.Critical, "Prezzo mancante")
+                iGridWeights.Rows.RemoveAt(rowPtf.Index)
                 Exit Sub
             End If
 
@@ -476,14 +477,16 @@ Partial Public Class PortfolioBuilder
             ' A quantity edit gives Weight = AdjPrice * Qty / portfolio value. For example 20 *
             ' 250 / 100000 = 5.00%.
             iGridWeights.Cells(iGridWeights.CurCell.RowIndex(), "Weight").Value = FormatPercent(CDbl(PublicFunctions.FixDecimalPoint(iGridWeights.Cells(iGridWeights.CurCell.RowIndex(), "AdjPrice").Text)) * CDbl(iGridWeights.Cells(iGridWeights.CurCell.RowIndex(), "Qty").Text) / CDbl(Pval), 2)
+            UpdateTtlWeight()
         End If
 
     End Sub
 
     Private Sub ptfVal_Leave(sender As Object, e As EventArgs) Handles ptfVal.Leave
 
-        ' Rounds to whole units and adds group separators. Non-numeric text makes FormatNumber
-        ' throw.
+        ' Rounds to whole units and adds group separators. Empty or non-numeric text becomes 0,
+        ' which the checks before building report as missing.
+        If Not IsNumeric(ptfVal.Text) Then ptfVal.Text = 0
         ptfVal.Text = FormatNumber(ptfVal.Text, 0)
 
     End Sub
@@ -530,15 +533,19 @@ Partial Public Class PortfolioBuilder
 
         If Not FileIO.FileSystem.FileExists(my_sCptfFile) Then
             rispo = MessageBox.Show("Do you want to browse your disk?", "Default .cptf file Not found", MessageBoxButtons.YesNoCancel)
-            If rispo = vbYes Then OpenFileCldb.ShowDialog()
+            If rispo = vbYes AndAlso OpenFileCldb.ShowDialog() = DialogResult.OK Then my_sCptfFile = OpenFileCldb.FileName
             If rispo = vbNo Then
+                sw.Close()
                 Exit Sub
             End If
         End If
 
-        ' Whatever the answer above, saving goes on only if the file exists at the configured
-        ' path.
-        If Not FileIO.FileSystem.FileExists(my_sCptfFile) Then Exit Sub
+        ' Whatever the answer above, saving goes on only if the configured or browsed file
+        ' exists.
+        If Not FileIO.FileSystem.FileExists(my_sCptfFile) Then
+            sw.Close()
+            Exit Sub
+        End If
 
         Dim sr As New StreamReader(my_sCptfFile)
         ' Existing lines are copied unchanged, except an overwritten portfolio's own lines, and the
@@ -594,7 +601,7 @@ Partial Public Class PortfolioBuilder
 
         ' Delete comes before rename because RenameFile fails if the target name exists. Between
         ' the two calls, only the "_temp" file holds the data.
-        My.Computer.FileSystem.DeleteFile(savedSettings.CptfPath & "\" & savedSettings.CptfFile)
+        If FileIO.FileSystem.FileExists(savedSettings.CptfPath & "\" & savedSettings.CptfFile) Then My.Computer.FileSystem.DeleteFile(savedSettings.CptfPath & "\" & savedSettings.CptfFile)
         My.Computer.FileSystem.RenameFile(savedSettings.CptfPath & "\" & savedSettings.CptfFile & "_temp", savedSettings.CptfFile)
 
         MsgBox("Portfolio succesfully saved", MsgBoxStyle.OkOnly, "OK")
