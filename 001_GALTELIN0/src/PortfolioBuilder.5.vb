@@ -194,6 +194,17 @@ Partial Public Class PortfolioBuilder
             currentPage = 0
         End If
 
+        newFont1.Dispose()
+        newFont2.Dispose()
+        newFont3.Dispose()
+        newFont4.Dispose()
+        newFont43.Dispose()
+        newFont5.Dispose()
+        newFont44.Dispose()
+        pn.Dispose()
+        pd.Dispose()
+        rightAligned.Dispose()
+        centerAligned.Dispose()
 
     End Sub
 #End Region
