@@ -652,9 +652,9 @@ Module PortfolioFunctions
                 ' lower slots from earlier passes do no harm.
                 ResWgh0 = PesoRes(ListOfAssetsAllocation, 1)
                 ResWgh0 = Math.Min(ListOfAssets(0).MaxWgh, ResWgh0)
-                ' This tests asset 0's configured minimum, not the residual it receives. A
-                ' negative residual is caught by PortfolioValidation instead.
-                If ListOfAssets(0).MinWgh >= 0 Then
+                ' This tests the residual asset 0 receives against its configured minimum. A
+                ' negative residual is also caught by PortfolioValidation.
+                If ResWgh0 >= ListOfAssets(0).MinWgh Then
                     ListOfAssetsAllocation(0).WghValues = ResWgh0
                     ListOfAssetsAllocation(0).WghSigns = 1
                     If PortfolioValidation(ListOfAssetsAllocation) Then
@@ -715,7 +715,7 @@ Module PortfolioFunctions
                     ListOfAssetsAllocation(1).WghSigns = 1
                     ResWgh0 = PesoRes(ListOfAssetsAllocation, 2)
                     ResWgh0 = Math.Min(ListOfAssets(0).MaxWgh, ResWgh0)
-                    If ListOfAssets(0).MinWgh >= 0 Then
+                    If ResWgh0 >= ListOfAssets(0).MinWgh Then
                         ListOfAssetsAllocation(0).WghValues = ResWgh0
                         ListOfAssetsAllocation(0).WghSigns = 1
                         If PortfolioValidation(ListOfAssetsAllocation) Then
@@ -770,7 +770,7 @@ Module PortfolioFunctions
                         ListOfAssetsAllocation(1).WghSigns = 1
                         ResWgh0 = PesoRes(ListOfAssetsAllocation, 3)
                         ResWgh0 = Math.Min(ListOfAssets(0).MaxWgh, ResWgh0)
-                        If ListOfAssets(0).MinWgh >= 0 Then
+                        If ResWgh0 >= ListOfAssets(0).MinWgh Then
                             ListOfAssetsAllocation(0).WghValues = ResWgh0
                             ListOfAssetsAllocation(0).WghSigns = 1
                             If PortfolioValidation(ListOfAssetsAllocation) Then
@@ -833,7 +833,7 @@ Module PortfolioFunctions
                             ListOfAssetsAllocation(1).WghSigns = 1
                             ResWgh0 = PesoRes(ListOfAssetsAllocation, 4)
                             ResWgh0 = Math.Min(ListOfAssets(0).MaxWgh, ResWgh0)
-                            If ListOfAssets(0).MinWgh >= 0 Then
+                            If ResWgh0 >= ListOfAssets(0).MinWgh Then
                                 ListOfAssetsAllocation(0).WghValues = ResWgh0
                                 ListOfAssetsAllocation(0).WghSigns = 1
                                 If PortfolioValidation(ListOfAssetsAllocation) Then
@@ -903,7 +903,7 @@ Module PortfolioFunctions
                                 ListOfAssetsAllocation(1).WghSigns = 1
                                 ResWgh0 = PesoRes(ListOfAssetsAllocation, 5)
                                 ResWgh0 = Math.Min(ListOfAssets(0).MaxWgh, ResWgh0)
-                                If ListOfAssets(0).MinWgh >= 0 Then
+                                If ResWgh0 >= ListOfAssets(0).MinWgh Then
                                     ListOfAssetsAllocation(0).WghValues = ResWgh0
                                     ListOfAssetsAllocation(0).WghSigns = 1
                                     If PortfolioValidation(ListOfAssetsAllocation) Then
@@ -981,7 +981,7 @@ Module PortfolioFunctions
                                     ListOfAssetsAllocation(1).WghSigns = 1
                                     ResWgh0 = PesoRes(ListOfAssetsAllocation, 6)
                                     ResWgh0 = Math.Min(ListOfAssets(0).MaxWgh, ResWgh0)
-                                    If ListOfAssets(0).MinWgh >= 0 Then
+                                    If ResWgh0 >= ListOfAssets(0).MinWgh Then
                                         ListOfAssetsAllocation(0).WghValues = ResWgh0
                                         ListOfAssetsAllocation(0).WghSigns = 1
                                         If PortfolioValidation(ListOfAssetsAllocation) Then
@@ -1067,7 +1067,7 @@ Module PortfolioFunctions
                                         ListOfAssetsAllocation(1).WghSigns = 1
                                         ResWgh0 = PesoRes(ListOfAssetsAllocation, 7)
                                         ResWgh0 = Math.Min(ListOfAssets(0).MaxWgh, ResWgh0)
-                                        If ListOfAssets(0).MinWgh >= 0 Then
+                                        If ResWgh0 >= ListOfAssets(0).MinWgh Then
                                             ListOfAssetsAllocation(0).WghValues = ResWgh0
                                             ListOfAssetsAllocation(0).WghSigns = 1
                                             If PortfolioValidation(ListOfAssetsAllocation) Then
@@ -1162,7 +1162,7 @@ Module PortfolioFunctions
                                             ListOfAssetsAllocation(1).WghSigns = 1
                                             ResWgh0 = PesoRes(ListOfAssetsAllocation, 8)
                                             ResWgh0 = Math.Min(ListOfAssets(0).MaxWgh, ResWgh0)
-                                            If ListOfAssets(0).MinWgh >= 0 Then
+                                            If ResWgh0 >= ListOfAssets(0).MinWgh Then
                                                 ListOfAssetsAllocation(0).WghValues = ResWgh0
                                                 ListOfAssetsAllocation(0).WghSigns = 1
                                                 If PortfolioValidation(ListOfAssetsAllocation) Then
@@ -1264,7 +1264,7 @@ Module PortfolioFunctions
                                                 ListOfAssetsAllocation(1).WghSigns = 1
                                                 ResWgh0 = PesoRes(ListOfAssetsAllocation, 9)
                                                 ResWgh0 = Math.Min(ListOfAssets(0).MaxWgh, ResWgh0)
-                                                If ListOfAssets(0).MinWgh >= 0 Then
+                                                If ResWgh0 >= ListOfAssets(0).MinWgh Then
                                                     ListOfAssetsAllocation(0).WghValues = ResWgh0
                                                     ListOfAssetsAllocation(0).WghSigns = 1
                                                     If PortfolioValidation(ListOfAssetsAllocation) Then
@@ -1374,7 +1374,7 @@ Module PortfolioFunctions
                                                     ListOfAssetsAllocation(1).WghSigns = 1
                                                     ResWgh0 = PesoRes(ListOfAssetsAllocation, 10)
                                                     ResWgh0 = Math.Min(ListOfAssets(0).MaxWgh, ResWgh0)
-                                                    If ListOfAssets(0).MinWgh >= 0 Then
+                                                    If ResWgh0 >= ListOfAssets(0).MinWgh Then
                                                         ListOfAssetsAllocation(0).WghValues = ResWgh0
                                                         ListOfAssetsAllocation(0).WghSigns = 1
                                                         If PortfolioValidation(ListOfAssetsAllocation) Then
@@ -1492,7 +1492,7 @@ Module PortfolioFunctions
                                                         ListOfAssetsAllocation(1).WghSigns = 1
                                                         ResWgh0 = PesoRes(ListOfAssetsAllocation, 11)
                                                         ResWgh0 = Math.Min(ListOfAssets(0).MaxWgh, ResWgh0)
-                                                        If ListOfAssets(0).MinWgh >= 0 Then
+                                                        If ResWgh0 >= ListOfAssets(0).MinWgh Then
                                                             ListOfAssetsAllocation(0).WghValues = ResWgh0
                                                             ListOfAssetsAllocation(0).WghSigns = 1
                                                             If PortfolioValidation(ListOfAssetsAllocation) Then
@@ -1874,7 +1874,7 @@ Module PortfolioFunctions
     Public Function MC_SinglePath(ByVal InitialValue As Double, ByVal Drift As Double, ByVal Sigma As Double, ByVal NumOfWeeks As Double) As Double()
 
         ' Drift and Sigma must be in the units for which one step equals this TimeStep.
-        Dim TimeStep As Double = 1 / 72
+        Dim TimeStep As Double = 1 / 52
         Dim Random_Z As Double
         ' The -0.5*sigma^2 term makes each step's expected growth factor exp(Drift * TimeStep).
         Dim A As Double = (Drift - 0.5 * Sigma ^ 2) * TimeStep
@@ -1929,6 +1929,7 @@ Module PortfolioFunctions
                     MyGetAutoMktRisk(MyGetAutoMktRisk.GetUpperBound(0)).Rating = TempStruct.Rating
                 End If
             Loop
+            SR.Close()
             GetAutoMktRisk = MyGetAutoMktRisk
         End If
 
@@ -1965,13 +1966,15 @@ Module PortfolioFunctions
                     Exit Do
                 End If
             Loop
+            SR.Close()
 
             ' If no auto row matches, Risk stays "Auto". That string matches no bucket in
             ' Suitability, so the market's weight is counted nowhere.
             If MyGetMarketRisk.Risk = "Auto" Then
                 ' If the .amrp file is missing, GetAutoMktRisk shows its message and returns
-                ' Nothing. The GetUpperBound call below then throws.
+                ' Nothing. An empty table is used then, so Risk stays "Auto".
                 Dim MyAutoMktRisk As AutoMarketRisk() = GetAutoMktRisk()
+                If MyAutoMktRisk Is Nothing Then MyAutoMktRisk = New AutoMarketRisk() {}
                 For i = 0 To MyAutoMktRisk.GetUpperBound(0)
                     If MyAutoMktRisk(i).AssetClass = MyGetMarketRisk.AssetClass Then
                         If MyAutoMktRisk(i).Duration = MyGetMarketRisk.Duration Then
@@ -2703,11 +2706,11 @@ Module PortfolioFunctions
         ' Mid is 1-based, so this takes the 2nd and 3rd characters. A non-numeric pair makes CInt
         ' throw.
         Dim RiskIndice As Integer = CInt(Mid(ClientCrp, 2, 2))
-        Dim CrpLevel As Integer = 7
+        Dim CrpLevel As Integer = Integer.MaxValue
 
         ' Tests run from P7 down to P1, so the last assignment wins and CrpLevel ends at the
-        ' lowest suitable profile. If no profile is suitable it stays 7, so a client at level 7 or
-        ' above still gets True.
+        ' lowest suitable profile. If no profile is suitable it stays above any client level, so
+        ' the result is False.
         If SuitTest.P7_IsSuitable Then CrpLevel = 7
         If SuitTest.P6_IsSuitable Then CrpLevel = 6
         If SuitTest.P5_IsSuitable Then CrpLevel = 5
