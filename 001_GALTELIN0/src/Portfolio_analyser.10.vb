@@ -61,8 +61,8 @@ Partial Public Class Portfolio_analyser
         If key = "0-3 yearsHi yield (below BBB-)SupranationalEUR" Then temp.Des = "Bond EUR - High Yield"
         If key = "0-3 yearsHi yield (below BBB-)SupranationalEUR" Then temp.MktCode = "OEU26"
 
-        If key = "0-3 yearsHi yield (below BBB-)SupranationalGBP" Then temp.Des = "Bond USD - High Yield"
-        If key = "0-3 yearsHi yield (below BBB-)SupranationalGBP" Then temp.MktCode = "OUS04"
+        If key = "0-3 yearsHi yield (below BBB-)SupranationalGBP" Then temp.Des = "na"
+        If key = "0-3 yearsHi yield (below BBB-)SupranationalGBP" Then temp.MktCode = "na"
 
         If key = "0-3 yearsInvestment gradeSupranationalOTHER" Then temp.Des = "na"
         If key = "0-3 yearsInvestment gradeSupranationalOTHER" Then temp.MktCode = "na"
@@ -143,8 +143,8 @@ Partial Public Class Portfolio_analyser
         If key = "3-5 yearsHi yield (below BBB-)SupranationalEUR" Then temp.Des = "Bond EUR - High Yield"
         If key = "3-5 yearsHi yield (below BBB-)SupranationalEUR" Then temp.MktCode = "OEU26"
 
-        If key = "3-5 yearsHi yield (below BBB-)SupranationalGBP" Then temp.Des = "Bond USD - High Yield"
-        If key = "3-5 yearsHi yield (below BBB-)SupranationalGBP" Then temp.MktCode = "OUS04"
+        If key = "3-5 yearsHi yield (below BBB-)SupranationalGBP" Then temp.Des = "na"
+        If key = "3-5 yearsHi yield (below BBB-)SupranationalGBP" Then temp.MktCode = "na"
 
         If key = "3-5 yearsInvestment gradeSupranationalOTHER" Then temp.Des = "na"
         If key = "3-5 yearsInvestment gradeSupranationalOTHER" Then temp.MktCode = "na"
@@ -220,8 +220,8 @@ Partial Public Class Portfolio_analyser
         If key = "5-7 yearsHi yield (below BBB-)SupranationalEUR" Then temp.Des = "Bond EUR - High Yield"
         If key = "5-7 yearsHi yield (below BBB-)SupranationalEUR" Then temp.MktCode = "OEU26"
 
-        If key = "5-7 yearsHi yield (below BBB-)SupranationalGBP" Then temp.Des = "Bond USD - High Yield"
-        If key = "5-7 yearsHi yield (below BBB-)SupranationalGBP" Then temp.MktCode = "OUS04"
+        If key = "5-7 yearsHi yield (below BBB-)SupranationalGBP" Then temp.Des = "na"
+        If key = "5-7 yearsHi yield (below BBB-)SupranationalGBP" Then temp.MktCode = "na"
 
         If key = "5-7 yearsInvestment gradeSupranationalOTHER" Then temp.Des = "na"
         If key = "5-7 yearsInvestment gradeSupranationalOTHER" Then temp.MktCode = "na"
@@ -297,8 +297,8 @@ Partial Public Class Portfolio_analyser
         If key = ">7 yearsHi yield (below BBB-)SupranationalEUR" Then temp.Des = "Bond EUR - High Yield"
         If key = ">7 yearsHi yield (below BBB-)SupranationalEUR" Then temp.MktCode = "OEU26"
 
-        If key = ">7 yearsHi yield (below BBB-)SupranationalGBP" Then temp.Des = "Bond USD - High Yield"
-        If key = ">7 yearsHi yield (below BBB-)SupranationalGBP" Then temp.MktCode = "OUS04"
+        If key = ">7 yearsHi yield (below BBB-)SupranationalGBP" Then temp.Des = "na"
+        If key = ">7 yearsHi yield (below BBB-)SupranationalGBP" Then temp.MktCode = "na"
 
         If key = ">7 yearsInvestment gradeSupranationalOTHER" Then temp.Des = "na"
         If key = ">7 yearsInvestment gradeSupranationalOTHER" Then temp.MktCode = "na"
