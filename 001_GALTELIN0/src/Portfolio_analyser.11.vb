@@ -100,6 +100,10 @@ Partial Public Class Portfolio_analyser
         If Not IsNumeric(txtBondPrice.Text) Then
             txtBondPrice.Text = InputBox("Please enter market price for" & Chr(13) & txtBondPrice.Text,
                                          "Missing price information")
+            If Not IsNumeric(txtBondPrice.Text) Then
+                MsgBox("Please, enter the bond market price", MsgBoxStyle.Information)
+                Exit Sub
+            End If
         End If
         ' OrElse keeps CDbl from running on non-numeric text.
         If Not IsNumeric(txtNotional.Text) OrElse CDbl(txtNotional.Text) = 0 Then
@@ -255,7 +259,7 @@ Partial Public Class Portfolio_analyser
                         GoTo NextStep
                     End If
                     If Currencies(i).Fx2 = myptf(hln).PtfCrncy And Currencies(i).Fx1 = myptf(hln).AssetCrncy Then
-                        MyHolding.FxCrossRate = 1 / Currencies(i).FxRate
+                        MyHolding.FxCrossRate = If(Currencies(i).FxRate = 0, 0, 1 / Currencies(i).FxRate)
                         GoTo NextStep
                     End If
                 Next
@@ -278,8 +282,13 @@ NextStep:
             If MyHolding.FxCrossRate = 0 Then
                 Dim msg As String = "Impossibile recuperare il cambio " & myptf(hln).PtfCrncy & "|" & myptf(hln).AssetCrncy & vbCrLf
                 msg &= "Si prega di inserire un valore manuale"
-                ' The prompt defaults to 1, and the entered text is converted to the rate.
-                MyHolding.FxCrossRate = InputBox(msg, "Inserire il cambio manualmente", 1)
+                ' The prompt defaults to 1; a cancelled or non-numeric answer also gives 1.
+                Dim fxInput As String = InputBox(msg, "Inserire il cambio manualmente", 1)
+                If IsNumeric(fxInput) Then
+                    MyHolding.FxCrossRate = CDbl(fxInput)
+                Else
+                    MyHolding.FxCrossRate = 1
+                End If
             End If
             Select Case MyHolding.AssetType
                 Case "Single stock"
@@ -335,6 +344,7 @@ NextStep:
                     If MyHolding.AssetCrncy = "GBp" Then MyHolding.LastPriceAdj /= 100
                     MyHolding.RefMktAdjExposure = MyHolding.Qty * MyHolding.LastPriceAdj * MyHolding.Beta
                 Case "Bond"
+                    MyHolding.LastPrice = 0
                     Dim MyBond As BondInfo = GetEuroMotPrice(myptf(hln).AssetID)
                     If IsNumeric(MyBond.LastPrice) And MyBond.LastPrice > 0 Then
                         MyHolding.LastPrice = MyBond.LastPrice
@@ -358,10 +368,13 @@ NextStep:
                     MyHolding.LastPriceAdj = myptf(hln).LastPrice / MyHolding.FxCrossRate
                     If MyHolding.AssetCrncy = "GBp" Then MyHolding.LastPriceAdj /= 100
                     MyHolding.RefMktAdjExposure = MyHolding.Qty * MyHolding.LastPriceAdj * MyHolding.Beta
+                    ' The grid shows a bond's adjusted price per 100 of par, as adding or editing a bond does.
+                    MyHolding.LastPriceAdj = MyHolding.LastPrice / MyHolding.FxCrossRate
+                Case Else
+                    MyHolding.LastPriceAdj = MyHolding.LastPrice / MyHolding.FxCrossRate
             End Select
 
 
-            MyHolding.LastPriceAdj = MyHolding.LastPrice / MyHolding.FxCrossRate
             MyHolding.HoldingID = myptf(hln).HoldingID
             If MyHolding.AssetType = "Fund" Then
                 ' A fund whose HoldingID contains "_1/" gets an extra note row above it. The note
