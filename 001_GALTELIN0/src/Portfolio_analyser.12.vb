@@ -119,10 +119,11 @@ error1:
 
         If BoxNew.Checked Then IsNewPtf = True Else IsNewPtf = False
 
-        ' The writer opens the "_temp" file before any validation, so every early exit below must
-        ' close it. Otherwise the temporary file stays locked and the next save cannot reopen it.
+        ' The writer opens the "_temp" file before any validation, so the Finally below closes it
+        ' on every exit. Otherwise the temporary file stays locked and the next save cannot reopen it.
         Dim Writer As New StreamWriter(CurrentSettings.CptfPath & "\" & CurrentSettings.CptfFile & "_temp")
         'in questo writer andranno scritte tutte le righe che NON vanno modificate / il portafoglio in considerazione va scritto riga per riga senza considerarne i valori delle holdings
+        Try
 
         If IsNewPtf Then
             Dim NewPtf As ClientPortfolio
@@ -134,11 +135,11 @@ error1:
             NewPtf.ClientRiskProfile = ComboCRP.Text
             Dim ButtonClicked As DialogResult
             Dim CurrentPath As String = CurrentSettings.CptfPath & "\" & CurrentSettings.CptfFile
-            ' Yes and Cancel both fall through to the existence check below. That check tests the
-            ' settings path only and aborts the save if the file is still missing.
+            ' Yes and Cancel both fall through to the existence check below. That check tests the chosen
+            ' file, or the settings path if none was chosen, and aborts the save if the file is still missing.
             If My.Computer.FileSystem.FileExists(CurrentPath) = False Then
                 ButtonClicked = MessageBox.Show("Si desidera cercare nel disco locale?", "Default .cptf non trovato", MessageBoxButtons.YesNoCancel)
-                If ButtonClicked = DialogResult.Yes Then OpenFileCldb.ShowDialog()
+                If ButtonClicked = DialogResult.Yes AndAlso OpenFilePortfolios.ShowDialog() = DialogResult.OK Then CurrentPath = OpenFilePortfolios.FileName
                 If ButtonClicked = DialogResult.No Then GoTo error2
             End If
             If My.Computer.FileSystem.FileExists(CurrentPath) = False Then GoTo error2
@@ -196,7 +197,7 @@ nextHolding:   'alternativa a define subprocedures
             ' target name already exists. Both streams must already be closed, or the delete and
             ' rename hit a file in use. Between these two calls the portfolio file does not exist
             ' on disk.
-            My.Computer.FileSystem.DeleteFile(CurrentSettings.CptfPath & "\" & CurrentSettings.CptfFile)
+            If My.Computer.FileSystem.FileExists(CurrentSettings.CptfPath & "\" & CurrentSettings.CptfFile) Then My.Computer.FileSystem.DeleteFile(CurrentSettings.CptfPath & "\" & CurrentSettings.CptfFile)
             ' RenameFile takes only the new file name, not a path, so the file stays in the
             ' CptfPath folder.
             My.Computer.FileSystem.RenameFile(CurrentSettings.CptfPath & "\" & CurrentSettings.CptfFile & "_temp", CurrentSettings.CptfFile)
@@ -287,6 +288,10 @@ nextHolding2:   'alternativa a define subprocedures
 
         End If
 
+
+        Finally
+            Writer.Close()
+        End Try
 
 ' Both the abort paths and a successful save reach this label. On success the writer is already
 ' closed, and closing a StreamWriter a second time has no effect.
@@ -532,7 +537,7 @@ skip:
                         NewRow.TreeButton = iGTreeButtonState.Hidden
                         NewRow.Cells(0).Value = TmpAssetAlloc(k).AssetName
                         NewRow.Cells(1).Value = FormatNumber(AssetAlloc_Grid(k).HoldingAmount, 0)
-                        NewRow.Cells(2).Value = FormatPercent(AssetAlloc_Grid(k).PctBenchmark, 1)
+                        NewRow.Cells(2).Value = AssetAlloc_Grid(k).PctBenchmark
                     End If
                 End If
             End If
