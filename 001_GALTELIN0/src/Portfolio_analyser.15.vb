@@ -160,7 +160,7 @@ Partial Public Class Portfolio_analyser
         End If
         ' Preserve keeps the base markets in place and appends the extra slots after them.
         ReDim Preserve BaseMktList(MktCounter1 + AltMktCounter - 1)
-        Dim AltMktsCounter2 As Integer = 0
+        Dim AltMktsCounter2 As Integer = 0, AltMktsFilled As Integer = 0
 
         Dim IDCounter3 As Integer, IDCounter4 As Integer
 
@@ -187,6 +187,7 @@ Partial Public Class Portfolio_analyser
                     BaseMktList(IDCounter3).Sigma1w = GetMktExpRetVol(BaseMktList(IDCounter3).Name, GetSelectedRefReturn()).ExpVol1w / 100
                     BaseMktList(IDCounter3).Sigma1y = SigmaBasedChangedIID(BaseMktList(IDCounter3).Sigma1w, "1w", "12m")
                     AltMktsCounter2 += 1
+                    AltMktsFilled += 1
                     Exit For
 
                 ElseIf Mid(AltMkts(IDCounter4).AltMktCode, 1, 2) = "MM" Or GetMktExpRetVol(AltMkts(IDCounter4).AltMktName, GetSelectedRefReturn()).ExpRet9m <= 0 Then
@@ -196,6 +197,7 @@ Partial Public Class Portfolio_analyser
             Next IDCounter4
 
         Next IDCounter3
+        ReDim Preserve BaseMktList(MktCounter1 + AltMktsFilled - 1)
 
         Dim MaxSharpePtf2() As MarkowOpt
 
