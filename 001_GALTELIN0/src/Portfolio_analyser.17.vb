@@ -293,11 +293,17 @@ Partial Public Class Portfolio_analyser  'Frontier Estimator
         EFChart.Series("ClientPtf").MarkerBorderColor = Color.DarkBlue 'Set marker border color
         EFChart.Series("ClientPtf").MarkerColor = Color.AliceBlue 'Set marker color
 
+        If Obs3 < 0 Then
+            EFChart.ChartAreas(0).AxisY.StripLines.Clear()
+            EFChart.ChartAreas(0).AxisX.StripLines.Clear()
+            Exit Sub
+        End If
+
         Dim StripExpRetLine As DataVisualization.Charting.StripLine = New DataVisualization.Charting.StripLine()
         ' Horizontal band 0.004 wide centred on the client's return, e.g. a return of 0.06 gives a
         ' band from 0.058 to 0.062. Interval is left at 0, so the strip is drawn once rather than
         ' repeated along the axis. This needs at least one client portfolio row; with none,
-        ' xClientPtf has upper bound -1 and this index throws.
+        ' the bands are cleared above and not drawn.
         StripExpRetLine.IntervalOffset = xClientPtf(0, 1) - 0.002
         StripExpRetLine.BackColor = Color.LightGray
         StripExpRetLine.StripWidth = 0.004
