@@ -182,8 +182,9 @@ Partial Public Class Portfolio_analyser
         Dim SetOfCrncyPairSeries() As PublicStructures.SetOfCrncyPairSeries
         Dim SetOfMktTimeSeries() As PublicStructures.SetOfMktTimeSeries
 
-        ' At least one non-EUR instrument is needed here. If every instrument is in EUR,
-        ' FxPairList is still Nothing and GetUpperBound cannot be called on it.
+        ' If every instrument is in EUR, FxPairList is still Nothing here, so it becomes an
+        ' empty list and no FX series is downloaded.
+        If FxPairList Is Nothing Then ReDim FxPairList(-1)
         ReDim SetOfCrncyPairSeries(FxPairList.GetUpperBound(0))
 
         For i = 0 To FxPairList.GetUpperBound(0) 'download from Bloomberg the fx series
@@ -341,11 +342,12 @@ Partial Public Class Portfolio_analyser
             ' ascending and repeated dates are skipped, provided the first market's series is in
             ' ascending order.
             If CpHistDate > HistDate(HistDate.GetUpperBound(0)) Then
-                Dim OkAdd As Boolean = False
+                Dim OkAdd As Boolean = True
                 ' A candidate date is kept only when OkAdd is True after the scan of the other
-                ' markets. With a single market this loop does not run, OkAdd stays False, and
-                ' HistDate holds only the start date.
+                ' markets. With a single market this loop does not run, OkAdd stays True, and
+                ' every later date of that market is kept.
                 For i = 1 To SetOfMktTimeSeries.GetUpperBound(0)
+                    OkAdd = False
                     For k = 0 To SetOfMktTimeSeries(i).HistPrices.GetUpperBound(0)
                         ' k is reused here as an index into this market's prices, since its
                         ' grid-row role has ended.
@@ -1677,6 +1679,7 @@ Partial Public Class Portfolio_analyser
         Annotation.X = 80
         Annotation.Y = 5
         BTChart.AntiAliasing = AntiAliasingStyles.Text
+        BTChart.Annotations.Clear()
         BTChart.Annotations.Add(Annotation)
 
     End Sub
