@@ -108,8 +108,8 @@ Partial Public Class Portfolio_analyser
         Dim unita As Double
         Dim conversione As Double
 
-        ' If any input is empty, the previously shown amounts are left unchanged.
-        If lblLastPrice.Text = "" Or lblCrossRate.Text = "" Or NumOfShares.Text = "" Or PtfCrncy.Text = "" Then
+        ' If any input is empty or the price is not a number, the shown amounts are left unchanged.
+        If Not IsNumeric(lblLastPrice.Text) Or lblCrossRate.Text = "" Or NumOfShares.Text = "" Or PtfCrncy.Text = "" Then
             'do nothing
         Else
             prezzo = CDbl(lblLastPrice.Text)
@@ -128,6 +128,7 @@ Partial Public Class Portfolio_analyser
             lblAmnt1.Text = "Valore in " & PtfCrncy.Text
             lblFx2.Text = FormatNumber(conversione, 2)
             lblAmnt2.Text = "Valore in " & lblStockCrncy.Text
+            If lblStockCrncy.Text = "GBp" Then lblAmnt2.Text = "Valore in GBP"
         End If
 
     End Sub
@@ -137,7 +138,7 @@ Partial Public Class Portfolio_analyser
         Dim prezzo As Double
         Dim unita As Double
         Dim conversione As Double
-        If txtEtpPrice.Text = "" Or lblEtpFx.Text = "" Or EtpUnits.Text = "" Or PtfCrncy.Text = "" Then
+        If txtEtpPrice.Text = "" Or lblEtpFx.Text = "" Or Not IsNumeric(EtpUnits.Text) Or PtfCrncy.Text = "" Then
         Else
             prezzo = CDbl(txtEtpPrice.Text)
             unita = CDbl(EtpUnits.Text)
@@ -149,6 +150,7 @@ Partial Public Class Portfolio_analyser
             If etpcrncy = "GBp" Then conversione = unita * prezzo / 100
             lblEtpAmt2.Text = FormatNumber(conversione, 2)
             DesEtpAmt2.Text = "Valore in " & txtEtpCur.Text
+            If etpcrncy = "GBp" Then DesEtpAmt2.Text = "Valore in GBP"
             lblEtpAmt1.Text = FormatNumber((conversione / Fxriferimento), 2)
             DesEtpAmt1.Text = "Valore in " & PtfCrncy.Text
 
@@ -160,7 +162,7 @@ Partial Public Class Portfolio_analyser
         Dim prezzo As Double
         Dim unita As Double
         Dim conversione As Double
-        If txtFndPrice.Text = "" Or lblFndFx.Text = "" Or fndUnits.Text = "" Or PtfCrncy.Text = "" Then
+        If Not IsNumeric(txtFndPrice.Text) Or lblFndFx.Text = "" Or fndUnits.Text = "" Or PtfCrncy.Text = "" Then
         Else
             prezzo = CDbl(txtFndPrice.Text)
             unita = CDbl(fndUnits.Text)
@@ -292,9 +294,13 @@ Partial Public Class Portfolio_analyser
             MsgBox("Inserire un simbolo AlphaVantage valido", MsgBoxStyle.Information)
             Exit Sub
         End If
-        ' A non-numeric price does not stop the add. Instead, the user is asked to type the price
-        ' by hand.
+        ' A non-numeric price first asks the user to type the price by hand. If that is still not
+        ' numeric, the add stops.
         If IsNumeric(FixDecimalPoint(lblLastPrice.Text)) = False Then lblLastPrice.Text = InputBox("Inserire il prezzo di mercato per" & vbCr & lblStockName.Text, "Manca il prezzo")
+        If IsNumeric(FixDecimalPoint(lblLastPrice.Text)) = False Then
+            MsgBox("Inserire il prezzo di mercato per" & vbCr & lblStockName.Text, MsgBoxStyle.Information)
+            Exit Sub
+        End If
         ' A share count of exactly "0" is rejected, along with non-numeric text.
         If IsNumeric(FixDecimalPoint(NumOfShares.Text)) = False Or NumOfShares.Text = "0" Then
             MsgBox("Inserire il numero di azioni", MsgBoxStyle.Information)
