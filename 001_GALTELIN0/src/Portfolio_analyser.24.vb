@@ -152,6 +152,10 @@ Partial Public Class Portfolio_analyser
             Crncy = e.NewText
             Crncy = PublicFunctions.CleanNonNumeric(Crncy)
             Crncy = PublicFunctions.FixDecimalPoint(Crncy)
+            If Not IsNumeric(Crncy) Then
+                e.NewValue = iGholdings.Cells(e.RowIndex, e.ColIndex).Value
+                Exit Sub
+            End If
             ' Replaces the typed rate with cleaned text rounded to 8 decimals, which is what the
             ' grid stores.
             e.NewValue = FormatNumber(Crncy, 8)
@@ -180,6 +184,10 @@ Partial Public Class Portfolio_analyser
             Crncy = e.NewText
             Crncy = PublicFunctions.CleanNonNumeric(Crncy)
             Crncy = PublicFunctions.FixDecimalPoint(Crncy)
+            If Not IsNumeric(Crncy) Then
+                e.NewValue = iGholdings.Cells(e.RowIndex, e.ColIndex).Value
+                Exit Sub
+            End If
             CrossRate = PublicFunctions.FixDecimalPoint(iGholdings.Cells(e.RowIndex, "FX").Value)
             ' Same conversion as for the FX column, but starting from the edited purchase price
             ' instead of LastPrice.
@@ -205,8 +213,12 @@ Partial Public Class Portfolio_analyser
             LastPrice = CDbl(Crncy)
             qty = iGholdings.Cells(e.RowIndex, "Qty").Value
             If iGholdings.Cells(e.RowIndex, "Type").Value = "Bond" Then qty = qty / 100
-            ' Only the decimal mark is normalised here, so text that is not a plain number makes
-            ' CDbl throw.
+            ' Only the decimal mark is normalised here, so text that is not a plain number
+            ' is refused and the cell keeps its old value.
+            If Not IsNumeric(PublicFunctions.FixDecimalPoint(e.NewText)) Then
+                e.NewValue = iGholdings.Cells(e.RowIndex, e.ColIndex).Value
+                Exit Sub
+            End If
             Beta = CDbl(PublicFunctions.FixDecimalPoint(e.NewText))
             CrossRate = CDbl(PublicFunctions.FixDecimalPoint(iGholdings.Cells(e.RowIndex, "FX").Value))
             PMprice = LastPrice / CrossRate
