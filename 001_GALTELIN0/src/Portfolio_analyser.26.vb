@@ -291,8 +291,9 @@ Partial Public Class Portfolio_analyser
 
         ' The profile is requested on every click, before the branch, so hiding the panel also
         ' reloads the labels. It is looked up by AVsymbol, which a grid pick fills with the ISIN.
-        Profile = GetAV_CompanyOverview(AVsymbol.Text)
         btnCompanyProfile.Text = "attendere..."
+        btnCompanyProfile.Refresh()
+        Profile = GetAV_CompanyOverview(AVsymbol.Text)
         ' Height 35 marks the collapsed profile panel and 190 the open one. The button text, image
         ' and height follow the same state, so all of them must change together.
         If (PanelCompanyProfile.Height = 35) Then
