@@ -217,6 +217,10 @@ RefMktSelected:
             If ChkAreas.GetItemCheckState(3) = CheckState.Checked Then MktsToTest = AddEmergingMkts(MktsToTest)
         End If
 
+        If MktsToTest Is Nothing Then
+            Exit Sub
+        End If
+
         ' GetUpperBound(0) + 1 is the number of markets queued. For example, France alone gives
         ' codes 0..2, so 3 markets.
         lblStatus.Text = "Analisi di " & MktsToTest.GetUpperBound(0) + 1 & " mercati..."
