@@ -208,9 +208,9 @@ Partial Public Class Portfolio_analyser
         If GridEqtyMkts.RowCount < 1 Then Exit Sub
 
         ' The row is taken from the current cell, so any cell of a row selects that row's market.
-        Dim rowIdx As Integer = GridEqtyMkts.CurrentCell.RowIndex
+        Dim rowIdx As Integer = If(GridEqtyMkts.CurrentCell Is Nothing, -1, GridEqtyMkts.CurrentCell.RowIndex)
 
-        If IsNothing(rowIdx) Then
+        If rowIdx < 0 Then
             MsgBox("Nessun mercato selezionato (cliccare sull'intestazione di riga)", vbInformation)
             Exit Sub
         End If
