@@ -380,6 +380,8 @@ Partial Public Class Portfolio_analyser
     ''' </summary>
     Private Sub GridAllMkts1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridAllMkts1.CellClick
 
+        If e.RowIndex < 0 Then Exit Sub
+
         ' An empty ticker stops the click before validation or any price request.
         If AVsymbol.Text = "" Then
             MsgBox("Please enter a valid equity ticker before running analysis", MsgBoxStyle.Information)
@@ -412,10 +414,10 @@ Partial Public Class Portfolio_analyser
         Dim MktName As String
         Dim Yticker As String = AVsymbol.Text
 
-        ' The row comes from the current cell, not from the event arguments. Column 1 must hold
+        ' The row comes from the event arguments, not from the current cell. Column 1 must hold
         ' the market code and column 0 the display name, as every Add...ToGrid1 method writes
         ' them.
-        rowidx = GridAllMkts1.CurrentCell.RowIndex
+        rowidx = e.RowIndex
         MktCode = GridAllMkts1.Item(1, rowidx).Value
         MktName = GridAllMkts1.Item(0, rowidx).Value
 
