@@ -8,7 +8,7 @@ Partial Public Class Portfolio_analyser
 
     Private Sub btnSearchFnd_Click(sender As Object, e As EventArgs) Handles btnSearchFnd.Click
 
-        If Not InternetConnection() Then MsgBox("Nessuna connessione Internet rilevata", vbCritical, "Necessaria connessione a Internet")
+        If Not InternetConnection() Then MsgBox("Nessuna connessione Internet rilevata", vbCritical, "Necessaria connessione a Internet") : Exit Sub
         Dim fundList() As CorrelatedFund
         Dim MyString As String = GetHtmlCode(URLFundSearch(txtFndName.Text))
 
@@ -102,11 +102,11 @@ Partial Public Class Portfolio_analyser
             MsgBox("Inserire il codice ISIN", vbInformation)
             Exit Sub
         End If
-        ' This does not exit. With no benchmark rows the loop adds no holding, but the inputs are
-        ' still cleared.
+        ' With no benchmark rows no holding could be added, so this exits and keeps the inputs.
         If GrigliaBenchmark.Rows.Count <= 0 Then
             MsgBox("Definire un benchmark di replica per il fondo corrente", vbInformation)
             TabControl2.SelectedIndex = 1
+            Exit Sub
         End If
 
 
@@ -209,7 +209,7 @@ Partial Public Class Portfolio_analyser
         lblEtpMktAdjBeta.Text = txtManualBeta2.Text
     End Sub
     Private Sub BtnAddEtp_Click(sender As Object, e As EventArgs) Handles BtnAddEtp.Click
-        If Not IsNumeric(EtpUnits.Text) Then EtpUnits.Text = InputBox("Please enter market price for" & vbCr & EtpUnits.Text, "Missing price information")
+        If Not IsNumeric(EtpUnits.Text) Then EtpUnits.Text = InputBox("Please enter the number of ETF/ETC units for" & vbCr & EtpUnits.Text, "Missing units information")
 
         ' OrElse stops before the comparison with 0 when the text is not numeric, so that
         ' comparison never sees non-numeric text.
