@@ -238,8 +238,9 @@ Module PriceFunctions
 
     Function GetAVSyncedPrices(ByVal GivenSeries() As YahooFunctions.YahooHistData, ByVal MktCode As String, ByVal Yticker As String, ByVal StartDt As Date, ByVal EndDt As Date) As SyncdSeries()
         ' The synchronisation runs on a clone of the given array.
-        Dim AllData() As YahooFunctions.YahooHistData = DirectCast(GivenSeries.Clone, YahooFunctions.YahooHistData())
-        If AllData Is Nothing Or AllData.Length = 1 Then
+        Dim AllData() As YahooFunctions.YahooHistData = Nothing
+        If GivenSeries IsNot Nothing Then AllData = DirectCast(GivenSeries.Clone, YahooFunctions.YahooHistData())
+        If AllData Is Nothing OrElse AllData.Length = 1 Then
             Dim tempMsg As String
             tempMsg = "Not enough historical prices from Alpha Vantage server for " & UCase(Yticker) & vbCr
             tempMsg = tempMsg & "For this stock please set manually a value for beta"
