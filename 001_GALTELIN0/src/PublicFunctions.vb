@@ -154,9 +154,11 @@ Module PublicFunctions
                 If MktData.Des = MktName Then
                     MktClass = MktData.AssetClass
                     GetMktClass = MktClass
+                    dbCorr.Close()
                     Exit Function
                 End If
             End While
+            dbCorr.Close()
             GetMktClass = MktClass
         End If
 
@@ -187,9 +189,11 @@ Module PublicFunctions
                 If MktData.Des = MktName Then
                     MktClass = MktData.Area
                     GetMktArea = MktClass
+                    dbCorr.Close()
                     Exit Function
                 End If
             End While
+            dbCorr.Close()
             GetMktArea = MktClass
         End If
 
@@ -220,9 +224,11 @@ Module PublicFunctions
                 If MktData.Des = MktName Then
                     MktClass = MktData.Crncy
                     GetMktCrncy = MktClass
+                    dbCorr.Close()
                     Exit Function
                 End If
             End While
+            dbCorr.Close()
             GetMktCrncy = MktClass
         End If
 
@@ -253,9 +259,11 @@ Module PublicFunctions
                 If MktData.Des = MktName Then
                     MktClass = MktData.MktCode
                     GetMktCode = MktClass
+                    dbCorr.Close()
                     Exit Function
                 End If
             End While
+            dbCorr.Close()
             GetMktCode = MktClass
         End If
 
@@ -287,9 +295,11 @@ Module PublicFunctions
                 If MktData.MktCode = MktCode Then
                     MktClass = MktData.Des
                     GetMktName = MktClass
+                    dbCorr.Close()
                     Exit Function
                 End If
             End While
+            dbCorr.Close()
             GetMktName = MktClass
         End If
 
@@ -320,9 +330,11 @@ Module PublicFunctions
                 If MktData.Des = MktName Then
                     MktClass = MktData.Duration
                     GetMktDuration = MktClass
+                    dbCorr.Close()
                     Exit Function
                 End If
             End While
+            dbCorr.Close()
             GetMktDuration = MktClass
         End If
 
@@ -353,9 +365,11 @@ Module PublicFunctions
                 If MktData.Des = MktName Then
                     MktClass = MktData.MktType
                     GetMktType = MktClass
+                    dbCorr.Close()
                     Exit Function
                 End If
             End While
+            dbCorr.Close()
             GetMktType = MktClass
         End If
 
@@ -407,7 +421,7 @@ Module PublicFunctions
                         'Trova il percorso dei dati
                         dbPath1 = UserData.DfltFolder & "\" & "LT_RETS.efrt"
 
-                        If Not FileIO.FileSystem.FileExists(dbPath1) Then MessageBox.Show("Errore", "File LT_RETS.efrt non trovato", MessageBoxButtons.OK)
+                        If Not FileIO.FileSystem.FileExists(dbPath1) Then MessageBox.Show("Errore", "File LT_RETS.efrt non trovato", MessageBoxButtons.OK) : Exit Select
                         Dim tmpdbCorr1 As IO.StreamReader
                         tmpdbCorr1 = New IO.StreamReader(dbPath1)
                         While Not tmpdbCorr1.EndOfStream
@@ -437,7 +451,7 @@ Module PublicFunctions
 
                         'Trova il percorso dei dati  
                         dbPath1 = UserData.DfltFolder & "\" & "LT_RETS_ADJ.efrt"
-                        If Not FileIO.FileSystem.FileExists(dbPath1) Then MessageBox.Show("Errore", "File LT_RETS_ADJ.efrt non trovato", MessageBoxButtons.OK)
+                        If Not FileIO.FileSystem.FileExists(dbPath1) Then MessageBox.Show("Errore", "File LT_RETS_ADJ.efrt non trovato", MessageBoxButtons.OK) : Exit Select
                         Dim tmpdbCorr2 As IO.StreamReader
                         tmpdbCorr2 = New IO.StreamReader(dbPath1)
                         While Not tmpdbCorr2.EndOfStream
@@ -462,7 +476,7 @@ Module PublicFunctions
 
                         'Trova il percorso dei dati 
                         dbPath1 = UserData.DfltFolder & "\" & "QLYS_RETS.efrt"
-                        If Not FileIO.FileSystem.FileExists(dbPath1) Then MessageBox.Show("Errore", "File QLYS_RETS.efrt non trovato", MessageBoxButtons.OK)
+                        If Not FileIO.FileSystem.FileExists(dbPath1) Then MessageBox.Show("Errore", "File QLYS_RETS.efrt non trovato", MessageBoxButtons.OK) : Exit Select
                         Dim tmpdbCorr3 As IO.StreamReader
                         tmpdbCorr3 = New IO.StreamReader(dbPath1)
                         While Not tmpdbCorr3.EndOfStream
@@ -487,7 +501,7 @@ Module PublicFunctions
 
                         'Trova il percorso dei dati 
                         dbPath1 = UserData.DfltFolder & "\" & "QLYS_RETS_ADJ.efrt"
-                        If Not FileIO.FileSystem.FileExists(dbPath1) Then MessageBox.Show("Errore", "File QLYS_RETS_ADJ.efrt non trovato", MessageBoxButtons.OK)
+                        If Not FileIO.FileSystem.FileExists(dbPath1) Then MessageBox.Show("Errore", "File QLYS_RETS_ADJ.efrt non trovato", MessageBoxButtons.OK) : Exit Select
                         Dim tmpdbCorr4 As IO.StreamReader
                         tmpdbCorr4 = New IO.StreamReader(dbPath1)
                         While Not tmpdbCorr4.EndOfStream
@@ -946,6 +960,7 @@ Module PublicFunctions
 
         For r = 0 To n
             If t(r, r) = 0 Then
+                p = 0
                 For k = r To UBound(t, 1)
                     If t(k, r) <> 0 Then
 
@@ -1252,17 +1267,15 @@ Module PublicFunctions
 
         'Rimuove gli elementi dell'array senza nome
         Dim TmpNewArray() As Ratings
-        ReDim TmpNewArray(0)
+        ReDim TmpNewArray(-1)
         For i = 0 To Rtgs.Count - 1
-            If Rtgs(i).RtgName = "" Then
-                TmpNewArray(TmpNewArray.GetUpperBound(0)) = Rtgs(i)
-            Else
+            If Rtgs(i).RtgName <> "" Then
                 ReDim Preserve TmpNewArray(TmpNewArray.GetUpperBound(0) + 1)
                 TmpNewArray(TmpNewArray.GetUpperBound(0)) = Rtgs(i)
             End If
         Next
 
-        Return Rtgs
+        Return TmpNewArray
 
     End Function
 
