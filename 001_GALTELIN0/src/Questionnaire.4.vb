@@ -261,6 +261,7 @@ Partial Public Class Questionnaire
             lblCode.Text = CustData.CustCode
             lblName.Text = CustData.CustName & " " & CustData.CustSurname
         End If
+        P.Dispose()
     End Sub
 
     ''' <summary>
