@@ -89,9 +89,8 @@ Partial Public Class Questionnaire
         ' VB's "/" always yields a floating-point result, so integer weights are not truncated to
         ' 0.
         Dim Results As QuestionnaireResults = ComputeScores(CurAnswers, CurSettings.RCwgh / 100, CurSettings.RTwgh / 100, CurSettings.COwgh / 100)
-        ' The identifier uses the current culture's date format with one-second resolution, so two
-        ' saves within the same second produce the same text.
-        Results.UniqueID = Now.ToString
+        ' The identifier is a new GUID for every save, so two saves never share the same text.
+        Results.UniqueID = Guid.NewGuid().ToString()
         ' The ID must be stamped before saving, since the stored record carries it.
         DataBaseFunctions.SaveQuestionnaire(Results)
 
