@@ -39,7 +39,7 @@ Partial Public Class RiskProfiles
         If FileIO.FileSystem.FileExists(OpenFileClrp.FileName) = False Then
             Exit Sub
         End If
-        Dim stream As New IO.StreamReader(sFile)
+        Using stream As New IO.StreamReader(sFile)
         Dim ClientRiskProfile As PublicStructures.ClientRiskProfile
         Dim ReadLine As String
         ' The bound is 7, so the array holds slots 0 to 7. Slot 0 is filled if the file has a line
@@ -277,9 +277,10 @@ Partial Public Class RiskProfiles
         Else
             Priority7.Text = "Most Conservative"
         End If
-        ' The reader stays open while all seven groups are filled and is closed only after the
-        ' last control is set.
+        ' The reader stays open while all seven groups are filled and is closed after the
+        ' last control is set, or when an exception leaves the block.
         stream.Close()
+        End Using
     End Sub
 
 
