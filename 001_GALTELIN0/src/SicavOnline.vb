@@ -40,7 +40,6 @@ Public Class SicavOnline
         Else
             txtNavValue.Text = FormatNumber(Fnd.PRICE_VAL, 3)
         End If
-        txtNavValue.Text = FormatNumber(Fnd.PRICE_VAL, 2)
         txtNavDate.Text = FormatDateTime(Fnd.PRICE_DT)
         lblAvgDur.Text = FormatNumber(Fnd.AVG_DUR, 2) & " (stimata)"
         lblAvgRtg.Text = Fnd.AVG_RTG
