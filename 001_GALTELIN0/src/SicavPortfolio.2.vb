@@ -12,7 +12,7 @@ Partial Public Class SicavPortfolio
         Dim TotHoldings(0) As ElmeliaSicavHoldings
 
 
-        OpenPortfolio.ShowDialog()
+        If OpenPortfolio.ShowDialog() <> DialogResult.OK Then Exit Sub
         If OpenPortfolio.FileName = "" Then Exit Sub
 
         Dim ext As String
@@ -27,7 +27,9 @@ Partial Public Class SicavPortfolio
         End If
 
         Dim xlApp As New Excel.Application
-        Dim xlWorkBookPlanOfAccount As Excel.Workbook = xlApp.Workbooks.Open(OpenPortfolio.FileName)
+        Dim xlWorkBookPlanOfAccount As Excel.Workbook
+        Try
+        xlWorkBookPlanOfAccount = xlApp.Workbooks.Open(OpenPortfolio.FileName)
         ' The workbook must contain a sheet with exactly this name.
         Dim xlwSheetPortfolio As Excel.Worksheet = xlWorkBookPlanOfAccount.Worksheets("Posizioni gestito")
         Dim PortfolioRange As Excel.Range = xlwSheetPortfolio.UsedRange()
@@ -73,6 +75,8 @@ Partial Public Class SicavPortfolio
                 newRow.Cells("FundIsin").Value = TotHoldings(i).ISIN
                 newRow.Cells("FundCrncy").Value = TotHoldings(i).FndCrncy
                 newRow.Cells("AvgCost").Value = TotHoldings(i).CostoMedio
+                ' The workbook's NAV is in EUR: LastNAV shows it in the fund's currency, which the
+                ' look-through divides by the same rate, and Amount stays in EUR.
                 If TotHoldings(i).FndCrncy = "EUR" Then
                     newRow.Cells("LastNAV").Value = TotHoldings(i).UltimoNAV
                 Else
@@ -86,8 +90,10 @@ Partial Public Class SicavPortfolio
         GridLookThrough.Rows.Clear()
 
         'Rilascio componenti per apertura corretta...
-        xlWorkBookPlanOfAccount.Close()
-        xlApp.Quit()
+        Finally
+            If xlWorkBookPlanOfAccount IsNot Nothing Then xlWorkBookPlanOfAccount.Close()
+            xlApp.Quit()
+        End Try
         btnPrintReport.Enabled = False
 
     End Sub
