@@ -250,9 +250,9 @@ Partial Public Class SicavPortfolio
                 ClassiDettaglio.Text = "Contributo di ogni Sicav alla PARTE AZIONARIA"
 
                 For j As Integer = 0 To LookThrough.Length - 1
-                    ' Only funds with a positive equity weight are listed. The bond, cash and
-                    ' other branches below use <> 0, so negative weights are listed there.
-                    If LookThrough(j).CLASS_ALLOCATION.EquityWgh > 0 Then
+                    ' Funds with any non-zero equity weight are listed, as in the bond, cash
+                    ' and other branches below, so negative weights are listed too.
+                    If Not LookThrough(j).CLASS_ALLOCATION.EquityWgh = 0 Then
                         classMV = LookThrough(j).HeldInPortfolio.LastPriceAdj * LookThrough(j).HeldInPortfolio.Qty
                         ' Fund's share of the class = class weight × fund market value ÷ portfolio
                         ' total in that class. Example: EquityWgh 0.6, price 10, qty 500 gives
