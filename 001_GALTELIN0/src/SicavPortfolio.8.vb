@@ -16,7 +16,7 @@ Partial Public Class SicavPortfolio
 
     Private Sub btnDarta_Click(sender As Object, e As EventArgs) Handles btnDarta.Click
         Dim ExcelFile(0) As ElmeliaSicavHoldings
-        OpenPortfolio.ShowDialog()
+        If OpenPortfolio.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         If OpenPortfolio.FileName = "" Then Exit Sub
 
         Dim ExcA1 As Microsoft.Office.Interop.Excel.Application
@@ -34,6 +34,7 @@ Partial Public Class SicavPortfolio
         End If
 
         ExcA1 = New Microsoft.Office.Interop.Excel.Application
+        Try
         ExcW1 = ExcA1.Workbooks.Open(OpenPortfolio.FileName)
         Ews1 = ExcW1.Worksheets(1)
         Era1 = Ews1.UsedRange
@@ -96,8 +97,10 @@ Partial Public Class SicavPortfolio
         iGridDettaglio.Rows.Clear()
         GridLookThrough.Rows.Clear()
 
-        ExcW1.Close()
-        ExcA1.Quit()
+        Finally
+            If ExcW1 IsNot Nothing Then ExcW1.Close()
+            ExcA1.Quit()
+        End Try
         btnPrintReport.Enabled = False
 
 
