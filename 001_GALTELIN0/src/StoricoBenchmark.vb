@@ -132,18 +132,23 @@ Public Class StoricoBenchmark
         End With
 
         With Chart1
-            ' Clearing drops the designer's Series1 and the previous fund's points before the new
-            ' series is built.
+            ' Clearing drops the designer's Series1 and the previous fund's series before one
+            ' series per market is built. Without a saved benchmark the chart stays empty.
             .Series.Clear()
-            .Series.Add("Storico")
-
-
-            .Series("Storico").ChartType = DataVisualization.Charting.SeriesChartType.StackedArea100
+            If arrBmarks(0).CurrBenchCode = "" Then Exit Sub
+            For Each mktCode As String In arrBmarks.Select(Function(b) b.CurrBenchCode).Distinct()
+                .Series.Add(mktCode).ChartType = DataVisualization.Charting.SeriesChartType.StackedArea100
+            Next
 
             For i As Integer = 0 To arrBmarks.GetUpperBound(0)
-                ' Dates become OLE Automation day numbers for the X axis. Every entry is plotted,
-                ' even when the grid was left without rows.
-                .Series("Storico").Points.AddXY(arrBmarks(i).RefDate.ToOADate, arrBmarks(i).CurrBenchWgh)
+                ' Dates become OLE Automation day numbers for the X axis. Each date gets a point in
+                ' every market's series, zero for a market it lacks, so the stacked series align.
+                If i = 0 OrElse arrBmarks(i).RefDate <> arrBmarks(i - 1).RefDate Then
+                    For Each mktSeries As DataVisualization.Charting.Series In .Series
+                        mktSeries.Points.AddXY(arrBmarks(i).RefDate.ToOADate, 0)
+                    Next
+                End If
+                .Series(arrBmarks(i).CurrBenchCode).Points.Last.YValues(0) = arrBmarks(i).CurrBenchWgh
             Next
 
         End With
