@@ -19,8 +19,7 @@ Partial Module WebFunctions
         Dim out As FundAggregation
         Dim TotalValue As Double = 0
         For i = 0 To FundList.Length - 1
-            ' This sums every fund, including those marked "No SicavOnline" or with no weights. It
-            ' is also the divisor of the average duration at the end.
+            ' This sums every fund, including those marked "No SicavOnline" or with no weights.
             TotalValue = TotalValue + FundList(i).HeldInPortfolio.Qty * FundList(i).HeldInPortfolio.LastPriceAdj
         Next
         out.TOTAL_M2M = TotalValue
@@ -130,9 +129,9 @@ Partial Module WebFunctions
 
         For i = 0 To FundList.Length - 1
             ' Not applies only to the comparison, so the test reads "not marked No SicavOnline,
-            ' and sector data available". And evaluates both sides, so the availability check
-            ' still runs for funds without data.
-            If Not FundList(i).GenericError = "No SicavOnline" And SectorEquityInfoAvailable(FundList(i)) Then
+            ' sector data available and equity weight present". And evaluates every side, so the
+            ' availability check still runs for funds without data.
+            If Not FundList(i).GenericError = "No SicavOnline" And SectorEquityInfoAvailable(FundList(i)) And FundList(i).CLASS_ALLOCATION.EquityWgh <> -1 Then
 
                 ' Each sector amount is sector weight × equity weight × market value. Example: 0.2
                 ' × 0.6 × 5000 = 600.
@@ -156,7 +155,7 @@ Partial Module WebFunctions
 
         For i = 0 To FundList.Length - 1
             ' Same filter and formula as the sector loop, here split by region.
-            If Not FundList(i).GenericError = "No SicavOnline" And GeoEquityInfoAvailable(FundList(i)) Then
+            If Not FundList(i).GenericError = "No SicavOnline" And GeoEquityInfoAvailable(FundList(i)) And FundList(i).CLASS_ALLOCATION.EquityWgh <> -1 Then
 
                 out.GEO_ALLOCATION_AMT.AFRICA_AMT = out.GEO_ALLOCATION_AMT.AFRICA_AMT + FundList(i).GEO_ALLOCATION.AFRICA_WGH * FundList(i).CLASS_ALLOCATION.EquityWgh * FundList(i).HeldInPortfolio.LastPriceAdj * FundList(i).HeldInPortfolio.Qty
                 out.GEO_ALLOCATION_AMT.ASIA_DM_AMT = out.GEO_ALLOCATION_AMT.ASIA_DM_AMT + FundList(i).GEO_ALLOCATION.ASIA_DM_WGH * FundList(i).CLASS_ALLOCATION.EquityWgh * FundList(i).HeldInPortfolio.LastPriceAdj * FundList(i).HeldInPortfolio.Qty
@@ -180,7 +179,7 @@ Partial Module WebFunctions
         '  è stato utilizzato un metodo computazionalmente semplificato
         '
         For i = 0 To FundList.Length - 1
-            If Not FundList(i).GenericError = "No SicavOnline" Then
+            If Not FundList(i).GenericError = "No SicavOnline" And FundList(i).CLASS_ALLOCATION.EquityWgh <> -1 Then
                 ' A fund's whole equity money goes to a single style. A STYLE other than the three
                 ' listed adds nothing.
                 Select Case FundList(i).STYLE
@@ -196,7 +195,7 @@ Partial Module WebFunctions
 
         ' ================= MKT CAP AGGREGATION =============================='
         For i = 0 To FundList.Length - 1
-            If Not FundList(i).GenericError = "No SicavOnline" Then
+            If Not FundList(i).GenericError = "No SicavOnline" And MktCapEquityInfoAvailable(FundList(i)) And FundList(i).CLASS_ALLOCATION.EquityWgh <> -1 Then
                 ' Each size band is band weight × equity weight × market value.
                 out.MKT_CAP.GIANT_AMT = out.MKT_CAP.GIANT_AMT + FundList(i).MKT_CAP.GIANT_WGH * FundList(i).CLASS_ALLOCATION.EquityWgh * FundList(i).HeldInPortfolio.LastPriceAdj * FundList(i).HeldInPortfolio.Qty
                 out.MKT_CAP.BIG_AMT = out.MKT_CAP.BIG_AMT + FundList(i).MKT_CAP.BIG_WGH * FundList(i).CLASS_ALLOCATION.EquityWgh * FundList(i).HeldInPortfolio.LastPriceAdj * FundList(i).HeldInPortfolio.Qty
@@ -442,7 +441,7 @@ Partial Module WebFunctions
         Dim emd As Double
         Dim AVG_CPN As Double = 0
         For i = 0 To FundList.Length - 1
-            If FundList(i).AVG_CPN > 0 Then
+            If FundList(i).AVG_CPN > 0 And FundList(i).CLASS_ALLOCATION.BondWgh <> -1 And Not FundList(i).GenericError = "No SicavOnline" Then
                 ' emd is this fund's share of TtlYtmBondInfo, the bond money of funds with a
                 ' positive AVG_CPN. Example: bond money of 3000 at coupon 4 and 1000 at coupon 2
                 ' gives 4 × 0.75 + 2 × 0.25 = 3.5. When no fund passes the check, no division runs
@@ -462,13 +461,10 @@ Partial Module WebFunctions
                 ' BondWgh > 0 leaves out funds with no bonds and funds whose bond weight is the
                 ' missing marker -1.
                 If FundList(i).CLASS_ALLOCATION.BondWgh > 0 Then
-                    ' BondWgh appears above and below the fraction and cancels, so bw is just the
-                    ' fund's market value over TOTAL_M2M. Duration is therefore weighted by whole
-                    ' fund value, not by bond money. Funds without bonds and funds marked "No
-                    ' SicavOnline" still count in TOTAL_M2M, so the shares add up to less than 1.
-                    ' Example: a 5000 fund in a 20000 portfolio with AVG_DUR 6 adds 0.25 × 6 =
-                    ' 1.5.
-                    bw = FundList(i).CLASS_ALLOCATION.BondWgh * FundList(i).HeldInPortfolio.LastPriceAdj * FundList(i).HeldInPortfolio.Qty / (FundList(i).CLASS_ALLOCATION.BondWgh * out.TOTAL_M2M)
+                    ' bw is the fund's bond money over TtlBondAmt, so duration is weighted by
+                    ' bond money and the shares add up to 1.
+                    ' Example: the only bond fund, with AVG_DUR 6, adds 1 × 6 = 6.
+                    bw = FundList(i).CLASS_ALLOCATION.BondWgh * FundList(i).HeldInPortfolio.LastPriceAdj * FundList(i).HeldInPortfolio.Qty / TtlBondAmt
                     AVG_DUR = AVG_DUR + bw * FundList(i).AVG_DUR
                 End If
             End If
