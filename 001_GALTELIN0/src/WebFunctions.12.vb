@@ -923,13 +923,12 @@ Partial Module WebFunctions
         End If
 
         'Return / Risk ratio 1y, 3y and 5y
-        SicavOnlineFundFigures.Ret_Vol_ratio_1y = SicavOnlineFundFigures.CumPerf1y / SicavOnlineFundFigures.Sigma1y
+        SicavOnlineFundFigures.Ret_Vol_ratio_1y = If(SicavOnlineFundFigures.Sigma1y = 0, 0.0, SicavOnlineFundFigures.CumPerf1y / SicavOnlineFundFigures.Sigma1y)
         ' Each ratio is the cumulative return divided by the volatility over the same span. For
-        ' example, CumPerf3y 0.12 and Sigma3y 0.08 give 1.5. A volatility left at 0 above makes
-        ' the Double division return Infinity, or NaN when the return is also 0, and no exception
-        ' is raised.
-        SicavOnlineFundFigures.Ret_Vol_ratio_3y = SicavOnlineFundFigures.CumPerf3y / SicavOnlineFundFigures.Sigma3y
-        SicavOnlineFundFigures.Ret_Vol_ratio_5y = SicavOnlineFundFigures.CumPerf5y / SicavOnlineFundFigures.Sigma5y
+        ' example, CumPerf3y 0.12 and Sigma3y 0.08 give 1.5. A volatility left at 0 above gives
+        ' a ratio of 0, like any other figure that cannot be read.
+        SicavOnlineFundFigures.Ret_Vol_ratio_3y = If(SicavOnlineFundFigures.Sigma3y = 0, 0.0, SicavOnlineFundFigures.CumPerf3y / SicavOnlineFundFigures.Sigma3y)
+        SicavOnlineFundFigures.Ret_Vol_ratio_5y = If(SicavOnlineFundFigures.Sigma5y = 0, 0.0, SicavOnlineFundFigures.CumPerf5y / SicavOnlineFundFigures.Sigma5y)
 
 
     End Function
