@@ -207,6 +207,7 @@ Partial Module WebFunctions
             GetFndEtpPrices = Nothing
         Else
             html = ExtractStringAdvanced(html.Original, "<table", "</table")
+            html.Original = html.Extracted
             Dim pos, i As Integer
             For i = 0 To html.Original.Length
                 pos = InStr(html.Original, "</tr><tr>")
