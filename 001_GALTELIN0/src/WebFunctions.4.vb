@@ -198,7 +198,7 @@ Partial Module WebFunctions
 
         If DecimalSep = "," Then
             For i = 1 To Len(testo) - 1
-                If IsNumeric(Mid(testo, i, 1)) Or Mid(testo, i, i) = "," Then
+                If IsNumeric(Mid(testo, i, 1)) Or Mid(testo, i, 1) = "," Then
                     StartZCH = i
                     Exit For
                 End If
@@ -208,7 +208,7 @@ Partial Module WebFunctions
         If DecimalSep = "." Then
 
             For i = 1 To Len(testo) - 1
-                If IsNumeric(Mid(testo, i, 1)) Or Mid(testo, i, i) = "." Then
+                If IsNumeric(Mid(testo, i, 1)) Or Mid(testo, i, 1) = "." Then
                     StartZCH = i
                     Exit For
                 End If
@@ -242,9 +242,15 @@ Partial Module WebFunctions
             http = HttpWebRequest.Create(WebAddress)
             http.UserAgent = "Mozilla/5.0 (Windows NT 6.1; Trident/7.0; rv:11.0) like Gecko"
             myResponse = http.GetResponse
-            reader = New StreamReader(myResponse.GetResponseStream)
-            htmlCode = reader.ReadToEnd
+            Using myResponse
+                reader = New StreamReader(myResponse.GetResponseStream)
+                Using reader
+                    htmlCode = reader.ReadToEnd
+                End Using
+            End Using
 
+        Catch ex As WebException
+            If ex.Response IsNot Nothing Then ex.Response.Close()
         Catch ex As Exception
 
         End Try
@@ -303,12 +309,14 @@ Partial Module WebFunctions
             HtmlCurrency = Mid(ProcessText, InStr(ProcessText, [friend], CompareMethod.Binary) + Len([friend]), 3)
 
             ' Pence codes are reported as GBP.
+            Dim PageCurrency As String = HtmlCurrency
             If HtmlCurrency = "GBX" Or HtmlCurrency = "GBx" Or HtmlCurrency = "GBp" Then HtmlCurrency = "GBP"
             Res.CRNCY = HtmlCurrency
             ' The price text runs from the currency code to the end of its cell.
-            ProcessText = ExtractString(ProcessText, Res.CRNCY, "</td>")
+            ProcessText = ExtractString(ProcessText, PageCurrency, "</td>")
 
             Res.PRICE_VAL = PriceValidation(ProcessText, DecimalSep)
+            If PageCurrency <> HtmlCurrency Then Res.PRICE_VAL = Res.PRICE_VAL / 100
             ' The window is taken again because ProcessText was narrowed to the price cell above.
             ProcessText = Mid(PageText, InStr(PageText, UnoticaryString, CompareMethod.Binary) + Len(UnoticaryString), 500)
 
