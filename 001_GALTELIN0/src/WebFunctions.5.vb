@@ -224,14 +224,15 @@ Partial Module WebFunctions
             TMP = Mid(InnerPage, InStr(InnerPage, Mystr) + Len(Mystr), 3)
             ' Pence quotes are relabelled GBP; only the code changes here.
             If TMP = "GBX" Or TMP = "GBx" Or TMP = "GBp" Then
-                TMP = "GBP"
+                _Fund.CRNCY = "GBP"
+            Else
+                _Fund.CRNCY = TMP
             End If
-            _Fund.CRNCY = TMP
 
             'PRICE
-            InnerPage = DataBaseFunctions.ExtractString(InnerPage, _Fund.CRNCY, "</td>")
-            ' InnerPage now holds only the text between the currency code and the next </td>, so
-            ' CRNCY must be set first.
+            InnerPage = DataBaseFunctions.ExtractString(InnerPage, TMP, "</td>")
+            ' InnerPage now holds only the text between the currency code as shown on the page and
+            ' the next </td>, so the currency must be read first.
             _Fund.PRICE_VAL = PriceValidation(InnerPage, CommaCode)
 
             'PRICE DT
@@ -268,7 +269,6 @@ afterCAP:
 
 
     Public Function SicavOnlineSearchResult(ByVal URL As String) As String
-        URL = "https://www.sicavonline.fr/index.cfm?action=catalogue&libelle=LU1731833304"
         Dim StartKey As String = "/index.cfm?action=fiche&code="
         Dim EndKey As String = Chr(34)
 
