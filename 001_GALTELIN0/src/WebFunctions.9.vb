@@ -90,7 +90,7 @@ Partial Module WebFunctions
             TempArray2 = FromAreaToBenchmark("Africa", FondoDaReplicare.GEO_ALLOCATION.AFRICA_WGH)
             For i As Integer = 0 To TempArray2.Length - 1
                 If TempArray1(TempArray1.GetUpperBound(0)).MktName = "" Then
-                    If TempArray2(i).MktWgh > 0.05 Then
+                    If TempArray2(i).MktWgh >= 0.05 Then
                         TempArray1(TempArray1.GetUpperBound(0)).MktName = TempArray2(i).MktName
                         TempArray1(TempArray1.GetUpperBound(0)).MktCode = TempArray2(i).MktCode
                         TempArray1(TempArray1.GetUpperBound(0)).MktWgh = Math.Round(TempArray2(i).MktWgh, 4)
@@ -114,7 +114,7 @@ Partial Module WebFunctions
             TempArray2 = FromAreaToBenchmark("Asia Sviluppata", FondoDaReplicare.GEO_ALLOCATION.ASIA_DM_WGH)
             For i As Integer = 0 To TempArray2.Length - 1
                 If TempArray1(TempArray1.GetUpperBound(0)).MktName = "" Then
-                    If TempArray2(i).MktWgh > 0.05 Then
+                    If TempArray2(i).MktWgh >= 0.05 Then
                         TempArray1(TempArray1.GetUpperBound(0)).MktName = TempArray2(i).MktName
                         TempArray1(TempArray1.GetUpperBound(0)).MktCode = TempArray2(i).MktCode
                         TempArray1(TempArray1.GetUpperBound(0)).MktWgh = Math.Round(TempArray2(i).MktWgh, 4)
@@ -136,7 +136,7 @@ Partial Module WebFunctions
             TempArray2 = FromAreaToBenchmark("Asia Emergente", FondoDaReplicare.GEO_ALLOCATION.ASIA_EM_WGH)
             For i As Integer = 0 To TempArray2.Length - 1
                 If TempArray1(TempArray1.GetUpperBound(0)).MktName = "" Then
-                    If TempArray2(i).MktWgh > 0.05 Then
+                    If TempArray2(i).MktWgh >= 0.05 Then
                         TempArray1(TempArray1.GetUpperBound(0)).MktName = TempArray2(i).MktName
                         TempArray1(TempArray1.GetUpperBound(0)).MktCode = TempArray2(i).MktCode
                         TempArray1(TempArray1.GetUpperBound(0)).MktWgh = Math.Round(TempArray2(i).MktWgh, 4)
@@ -158,7 +158,7 @@ Partial Module WebFunctions
             TempArray2 = FromAreaToBenchmark("Australasia", FondoDaReplicare.GEO_ALLOCATION.AUSTRALASIA_WGH)
             For i As Integer = 0 To TempArray2.Length - 1
                 If TempArray1(TempArray1.GetUpperBound(0)).MktName = "" Then
-                    If TempArray2(i).MktWgh > 0.05 Then
+                    If TempArray2(i).MktWgh >= 0.05 Then
                         TempArray1(TempArray1.GetUpperBound(0)).MktName = TempArray2(i).MktName
                         TempArray1(TempArray1.GetUpperBound(0)).MktCode = TempArray2(i).MktCode
                         TempArray1(TempArray1.GetUpperBound(0)).MktWgh = Math.Round(TempArray2(i).MktWgh, 4)
@@ -180,7 +180,7 @@ Partial Module WebFunctions
             TempArray2 = FromAreaToBenchmark("Canada", FondoDaReplicare.GEO_ALLOCATION.CANADA_WGH)
             For i As Integer = 0 To TempArray2.Length - 1
                 If TempArray1(TempArray1.GetUpperBound(0)).MktName = "" Then
-                    If TempArray2(i).MktWgh > 0.05 Then
+                    If TempArray2(i).MktWgh >= 0.05 Then
                         TempArray1(TempArray1.GetUpperBound(0)).MktName = TempArray2(i).MktName
                         TempArray1(TempArray1.GetUpperBound(0)).MktCode = TempArray2(i).MktCode
                         TempArray1(TempArray1.GetUpperBound(0)).MktWgh = Math.Round(TempArray2(i).MktWgh, 4)
@@ -202,7 +202,7 @@ Partial Module WebFunctions
             TempArray2 = FromAreaToBenchmark("Eurozona", FondoDaReplicare.GEO_ALLOCATION.EUROZONA_WGH)
             For i As Integer = 0 To TempArray2.Length - 1
                 If TempArray1(TempArray1.GetUpperBound(0)).MktName = "" Then
-                    If TempArray2(i).MktWgh > 0.05 Then
+                    If TempArray2(i).MktWgh >= 0.05 Then
                         TempArray1(TempArray1.GetUpperBound(0)).MktName = TempArray2(i).MktName
                         TempArray1(TempArray1.GetUpperBound(0)).MktCode = TempArray2(i).MktCode
                         TempArray1(TempArray1.GetUpperBound(0)).MktWgh = Math.Round(TempArray2(i).MktWgh, 4)
@@ -224,7 +224,7 @@ Partial Module WebFunctions
             TempArray2 = FromAreaToBenchmark("Europa Emergente", FondoDaReplicare.GEO_ALLOCATION.EU_EM_WGH)
             For i As Integer = 0 To TempArray2.Length - 1
                 If TempArray1(TempArray1.GetUpperBound(0)).MktName = "" Then
-                    If TempArray2(i).MktWgh > 0.05 Then
+                    If TempArray2(i).MktWgh >= 0.05 Then
                         TempArray1(TempArray1.GetUpperBound(0)).MktName = TempArray2(i).MktName
                         TempArray1(TempArray1.GetUpperBound(0)).MktCode = TempArray2(i).MktCode
                         TempArray1(TempArray1.GetUpperBound(0)).MktWgh = Math.Round(TempArray2(i).MktWgh, 4)
@@ -246,7 +246,7 @@ Partial Module WebFunctions
             TempArray2 = FromAreaToBenchmark("Europa ex-EUR", FondoDaReplicare.GEO_ALLOCATION.EU_ExEUR_WGH)
             For i As Integer = 0 To TempArray2.Length - 1
                 If TempArray1(TempArray1.GetUpperBound(0)).MktName = "" Then
-                    If TempArray2(i).MktWgh > 0.05 Then
+                    If TempArray2(i).MktWgh >= 0.05 Then
                         TempArray1(TempArray1.GetUpperBound(0)).MktName = TempArray2(i).MktName
                         TempArray1(TempArray1.GetUpperBound(0)).MktCode = TempArray2(i).MktCode
                         TempArray1(TempArray1.GetUpperBound(0)).MktWgh = Math.Round(TempArray2(i).MktWgh, 4)
@@ -268,7 +268,7 @@ Partial Module WebFunctions
             TempArray2 = FromAreaToBenchmark("Giappone", FondoDaReplicare.GEO_ALLOCATION.JAPAN_WGH)
             For i As Integer = 0 To TempArray2.Length - 1
                 If TempArray1(TempArray1.GetUpperBound(0)).MktName = "" Then
-                    If TempArray2(i).MktWgh > 0.05 Then
+                    If TempArray2(i).MktWgh >= 0.05 Then
                         TempArray1(TempArray1.GetUpperBound(0)).MktName = TempArray2(i).MktName
                         TempArray1(TempArray1.GetUpperBound(0)).MktCode = TempArray2(i).MktCode
                         TempArray1(TempArray1.GetUpperBound(0)).MktWgh = Math.Round(TempArray2(i).MktWgh, 4)
@@ -290,7 +290,7 @@ Partial Module WebFunctions
             TempArray2 = FromAreaToBenchmark("America Latina", FondoDaReplicare.GEO_ALLOCATION.LATAM_WGH)
             For i As Integer = 0 To TempArray2.Length - 1
                 If TempArray1(TempArray1.GetUpperBound(0)).MktName = "" Then
-                    If TempArray2(i).MktWgh > 0.05 Then
+                    If TempArray2(i).MktWgh >= 0.05 Then
                         TempArray1(TempArray1.GetUpperBound(0)).MktName = TempArray2(i).MktName
                         TempArray1(TempArray1.GetUpperBound(0)).MktCode = TempArray2(i).MktCode
                         TempArray1(TempArray1.GetUpperBound(0)).MktWgh = Math.Round(TempArray2(i).MktWgh, 4)
@@ -312,7 +312,7 @@ Partial Module WebFunctions
             TempArray2 = FromAreaToBenchmark("Medio Oriente", FondoDaReplicare.GEO_ALLOCATION.MIDDLE_EAST_WGH)
             For i As Integer = 0 To TempArray2.Length - 1
                 If TempArray1(TempArray1.GetUpperBound(0)).MktName = "" Then
-                    If TempArray2(i).MktWgh > 0.05 Then
+                    If TempArray2(i).MktWgh >= 0.05 Then
                         TempArray1(TempArray1.GetUpperBound(0)).MktName = TempArray2(i).MktName
                         TempArray1(TempArray1.GetUpperBound(0)).MktCode = TempArray2(i).MktCode
                         TempArray1(TempArray1.GetUpperBound(0)).MktWgh = Math.Round(TempArray2(i).MktWgh, 4)
@@ -334,7 +334,7 @@ Partial Module WebFunctions
             TempArray2 = FromAreaToBenchmark("UK", FondoDaReplicare.GEO_ALLOCATION.UK_WGH)
             For i As Integer = 0 To TempArray2.Length - 1
                 If TempArray1(TempArray1.GetUpperBound(0)).MktName = "" Then
-                    If TempArray2(i).MktWgh > 0.05 Then
+                    If TempArray2(i).MktWgh >= 0.05 Then
                         TempArray1(TempArray1.GetUpperBound(0)).MktName = TempArray2(i).MktName
                         TempArray1(TempArray1.GetUpperBound(0)).MktCode = TempArray2(i).MktCode
                         TempArray1(TempArray1.GetUpperBound(0)).MktWgh = Math.Round(TempArray2(i).MktWgh, 4)
@@ -356,7 +356,7 @@ Partial Module WebFunctions
             TempArray2 = FromAreaToBenchmark("Stati Uniti", FondoDaReplicare.GEO_ALLOCATION.USA_WGH)
             For i As Integer = 0 To TempArray2.Length - 1
                 If TempArray1(TempArray1.GetUpperBound(0)).MktName = "" Then
-                    If TempArray2(i).MktWgh > 0.05 Then
+                    If TempArray2(i).MktWgh >= 0.05 Then
                         TempArray1(TempArray1.GetUpperBound(0)).MktName = TempArray2(i).MktName
                         TempArray1(TempArray1.GetUpperBound(0)).MktCode = TempArray2(i).MktCode
                         TempArray1(TempArray1.GetUpperBound(0)).MktWgh = Math.Round(TempArray2(i).MktWgh, 4)
@@ -416,7 +416,7 @@ Partial Module WebFunctions
 
                 'Fase di adjust, quando occorre, che deve prendere quelli troppo sbilanciati
                 Dim adjust As Decimal = 0  'quanto hai speso fino ad ora, inizialmente zero
-                Dim MaxEquityPerc As Integer = 0  'percentuale maggiore su cui ridistribuire la differenza
+                Dim MaxEquityPerc As Double = 0  'percentuale maggiore su cui ridistribuire la differenza
 
                 ' Each area weight is scaled by EquityWeight and rounded to four decimals.
                 ' Example: 0.5, 0.3 and 0.2 with EquityWeight 0.75 give 0.375, 0.225 and 0.15.
@@ -543,11 +543,10 @@ Partial Module WebFunctions
 
                 Case Else ' TUTTE LE ALTRE CATEGORIE
 
-                    ' Any other code starts ListOfBondBM over. It then refills the list with every
-                    ' Debt and Liquidity entry of the category benchmark, whatever their codes.
-                    ReDim ListOfBondBM(0)
+                    ' Any other code is added to ListOfBondBM under its own code when it is a
+                    ' Debt or Liquidity entry of the category benchmark.
                     Dim TotalBondWeight As Decimal = 0
-                    For j As Integer = 0 To tmpBMArray.Length - 1
+                    Dim j As Integer = i
 
                         If PublicFunctions.GetMktClass(tmpBMArray(j).MktName) = "Debt" Or PublicFunctions.GetMktClass(tmpBMArray(j).MktName) = "Liquidity" Then
                             If ListOfBondBM(ListOfBondBM.GetUpperBound(0)).MktName = "" Then
@@ -568,7 +567,6 @@ Partial Module WebFunctions
 
                         End If
 
-                    Next
             End Select
 
         Next
