@@ -20,7 +20,7 @@ Partial Module WebFunctions
             Dim wc As New WebClient
             HtmlCode = wc.DownloadString(WebAddress)
         Catch ex As Exception
-            HtmlCode = ex.Message
+            HtmlCode = ""
         End Try
         If HtmlCode = "" Then
             ' This second attempt sends a browser user agent. An empty result from it is returned
@@ -31,8 +31,8 @@ Partial Module WebFunctions
     End Function
     Public Function GetHtmlCodeBis(ByVal WebAddress As String) As String
         Dim myHttpWebRequest As HttpWebRequest
-        Dim myHttpWebResponse As HttpWebResponse
-        Dim myStreamReader As StreamReader
+        Dim myHttpWebResponse As HttpWebResponse = Nothing
+        Dim myStreamReader As StreamReader = Nothing
         Dim HtmlCode As String = String.Empty
         Try
             myHttpWebRequest = WebRequest.Create(WebAddress)
@@ -42,6 +42,9 @@ Partial Module WebFunctions
             HtmlCode = myStreamReader.ReadToEnd()
             myHttpWebResponse.Close()
         Catch e As Exception
+        Finally
+            If myStreamReader IsNot Nothing Then myStreamReader.Close()
+            If myHttpWebResponse IsNot Nothing Then myHttpWebResponse.Close()
         End Try
         Return HtmlCode
     End Function
@@ -114,7 +117,7 @@ Partial Module WebFunctions
     Public Function URLFundSearch(PartOfName As String) As String
         Dim urlAddress As String
         urlAddress = "http://www.marketdata.example/EF3_data/ricercafondo.aspx?PartOfName="
-        urlAddress = urlAddress & PartOfName
+        urlAddress = urlAddress & System.Uri.EscapeDataString(PartOfName)
         Return urlAddress
     End Function
     Public Function URLStrumenti(MktCode As String) As String
@@ -146,8 +149,7 @@ Partial Module WebFunctions
     End Function
     Public Function URL_BorsaItalianaSearch(parolachiave As String) As String
         Dim urlAddress As String
-        ' Only spaces are encoded before the keyword is appended.
-        parolachiave = Replace(parolachiave, " ", "%20")
+        parolachiave = System.Uri.EscapeDataString(parolachiave)
         urlAddress = "http://www.marketdata.example/"
         urlAddress = urlAddress & "EF3_data/borsaitalianaricerca.aspx?"
         urlAddress = urlAddress & "PartOfName=" & parolachiave
