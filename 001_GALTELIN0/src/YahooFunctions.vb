@@ -44,7 +44,7 @@ Module YahooFunctions
         'https://www.alphavantage.co/query?function=SYMBOL_SEARCH&keywords=rte.de&apikey=YOUR_API_KEY
         Dim UserStg = DataBaseFunctions.GetSavedUserSettings
         Dim WebAddress As String = "https://www.alphavantage.co/query?function=SYMBOL_SEARCH&keywords="
-        WebAddress += Keyword + "&apikey=" + UserStg.AV_API
+        WebAddress += System.Uri.EscapeDataString(Keyword) + "&apikey=" + UserStg.AV_API
         Dim LookupResult As Object = WebFunctions.GetHtmlCode(WebAddress)
         ' With no "bestMatches" key, one element of empty strings is returned instead of an empty
         ' array.
@@ -365,7 +365,7 @@ Module YahooFunctions
 
         Dim YData() As YahooHistData = YahooFunctions.GetStockDailyData(Yticker)
         ' When the daily fetch fails, the single default element makes this "0".
-        Dim LastPrice As String = YData(YData.GetUpperBound(0)).YAdjClose
+        Dim LastPrice As String = YData(YData.GetUpperBound(0)).YClose
 
         Return LastPrice
     End Function
@@ -411,8 +411,8 @@ Module YahooFunctions
 
             request = Net.HttpWebRequest.Create(WebAddress)
             Try
-            Catch ex As Exception
                 response = request.GetResponse()
+            Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Information)
             End Try
 
@@ -496,7 +496,7 @@ Module YahooFunctions
 
         Dim Arr() As Object = Split(LookupResult, ",")
 
-        If Not IsNothing(Arr) Then
+        If Not IsNothing(Arr) AndAlso Arr.Length > 4 Then
             ' The fifth comma-separated field holds the rate. "#" is appended as the end marker so
             ' that ExtractString can take everything after "Exchange Rate:".
             LookupResult = Replace(Arr(4), Qt, "") & "#"
