@@ -81,6 +81,13 @@ Public Class OptimizationTests
         Assert.All(opt.ComboAsset12.Items.Cast(Of String), Sub(n) Assert.Equal("Debt", GetMktClass(n)))
         opt.Max1.Text = "50%"
         opt.Min2.Text = "10%"
+        ' 1% steps, market 1 at most 50%, market 2 at least 10%: 3366 mixes; an emptied step box changes nothing.
+        ClickAnswering(opt, "TxtStepSize_Leave")
+        Assert.Equal(3366, CDbl(opt.LblTtlSim.Text))
+        opt.TxtStepSize.Text = ""
+        ClickAnswering(opt, "TxtStepSize_Leave")
+        Assert.Equal(3366, CDbl(opt.LblTtlSim.Text))
+        opt.TxtStepSize.Text = "1%"
 
         Assert.Empty(RunFrontier(opt))
         Assert.Equal("START", opt.btnBG.Text)
