@@ -78,8 +78,9 @@ Public Class AnalyserTests
                                                                                End Function))
     End Sub
 
-    Private Function LoadMix() As Portfolio_analyser
+    Private Function LoadMix(Optional unquotedBond As Boolean = False) As Portfolio_analyser
         WriteMixPortfolio()
+        If unquotedBond Then File.AppendAllLines(Path.Combine(dir, "PortfolioDB.cptf"), {File.ReadAllLines(Path.Combine(dir, "PortfolioDB.cptf"))(1).Replace("IT0004444444", "IT0009999999")})
         Dim f = Open()
         f.DataGridClients.CurrentCell = f.DataGridClients(0, 0)
         Invoke(f, "DataGridClients_CellClick", Nothing, New DataGridViewCellEventArgs(0, 0))
@@ -118,6 +119,14 @@ Public Class AnalyserTests
         Assert.Equal(10000 * 0.9784, Num(f.iGholdings.Cells(1, "Exposure").Value), 2)
         Dim total = Enumerable.Range(0, 3).Sum(Function(r) Num(f.iGholdings.Cells(r, "Exposure").Value))
         Assert.Equal(Math.Round(total), Double.Parse(f.lblPtfVal.Text.Split(" "c)(0)))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LoadedBond_NoVenueQuotes_KeepsItsSavedPrice()
+        ' The unquoted bond follows the priced ETP; its exposure comes from its own saved price (0,95).
+        Dim f = LoadMix(True)
+        Assert.Equal(10000 * 0.95, Num(f.iGholdings.Cells(3, "Exposure").Value), 2)
         f.Close()
     End Sub
 
@@ -367,6 +376,9 @@ Public Class AnalyserTests
         f.gridResults.SetCurCell(0, 0)
         ClickAnswering(f, "gridResults_Click")
         f.ChkCustom.Checked = True
+        ' With no box ticked there is nothing to test, and the click stops.
+        ClickAnswering(f, "btnBenchmarking_Click")
+        Assert.Equal("", f.lblStatus.Text)
         f.ChkAreas.SetItemChecked(0, True)
         ClickAnswering(f, "btnBenchmarking_Click")
         Dim names = f.GridEqtyMkts.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToList()
