@@ -294,6 +294,10 @@ Public Class AnalyserTests
         args = Activator.CreateInstance(GetType(iGBeforeCommitEditEventArgs), BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {1, 11, "0,8", Nothing}, Nothing)
         Invoke(f, "iGholdings_BeforeCommitEdit", f.iGholdings, args)
         Assert.Equal(10000 * Num(f.iGholdings.Cells(1, "LastPrice").Value) / 100 * 0.8, Num(f.iGholdings.Cells(1, "Exposure").Value), 2)
+        ' A cleared beta cell is refused: the cell keeps its value.
+        args = Activator.CreateInstance(GetType(iGBeforeCommitEditEventArgs), BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {1, 11, "", ""}, Nothing)
+        Invoke(f, "iGholdings_BeforeCommitEdit", f.iGholdings, args)
+        Assert.Equal(f.iGholdings.Cells(1, 11).Value, args.NewValue)
         ' A USD base currency converts every EUR holding at the saved rate (EUR|USD 1.25 after setup).
         Dim rate = YahooFunctions.EUR_FX_CrossRate("USD", "EUR")
         f.PtfCrncy.SelectedItem = "USD"
