@@ -139,7 +139,7 @@ Public Class ForecastsTests
             s.txtISIN.Text = "LU0123456789"
             s.txtCrncy.Text = "EUR"
             Invoke(s, "btnGetData_Click", Nothing, EventArgs.Empty)
-            Assert.Equal({f("Name"), "EUR", f("Assogestioni"), StandInNumber(nav("Price")).ToString("N2", It), nav("Date"), "AVVIA ANALISI"},
+            Assert.Equal({f("Name"), "EUR", f("Assogestioni"), StandInNumber(nav("Price")).ToString("N3", It), nav("Date"), "AVVIA ANALISI"},
                          {s.txtFndName.Text, s.txtFndCrncy.Text, s.txtAssogestioni.Text, s.txtNavValue.Text, s.txtNavDate.Text, s.btnGetData.Text})
             Dim points = Function(c As DataVisualization.Charting.Chart) c.Series(0).Points.Select(Function(p) Math.Round(p.YValues(0), 10)).ToArray()
             Assert.Equal({pct("Obligations"), pct("Liquidités")}, points(s.AssetsChart))
