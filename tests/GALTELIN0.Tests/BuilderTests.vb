@@ -341,12 +341,13 @@ Public Class BuilderTests
     <Fact>
     Public Sub AggregationPutsAFundWithoutDataInTheExcludedAmount()
         Dim held = Function(qty As Double, px As Double) New PortfolioHolding With {.Qty = qty, .LastPriceAdj = px}
-        Dim funds = {New WebFunctions.Fund With {.HeldInPortfolio = held(10, 100), .CLASS_ALLOCATION = New WebFunctions.ClassAlloc With {.EquityWgh = 0.6, .BondWgh = 0.4}},
+        Dim funds = {New WebFunctions.Fund With {.HeldInPortfolio = held(10, 100), .CLASS_ALLOCATION = New WebFunctions.ClassAlloc With {.EquityWgh = 0.6, .BondWgh = 0.4}, .AVG_DUR = 6},
                      New WebFunctions.Fund With {.HeldInPortfolio = held(5, 200), .GenericError = "No SicavOnline"}}
         Dim a = WebFunctions.FundsAggregation(funds)
         Assert.Equal(2000.0, a.TOTAL_M2M)
         Assert.Equal(1000.0, a.CLASS_ALLOCATION_AMT.NA_Amt)
         Assert.Equal(600.0, a.CLASS_ALLOCATION_AMT.EquityAmt, 6)
         Assert.Equal(400.0, a.CLASS_ALLOCATION_AMT.BondAmt, 6)
+        Assert.Equal(6.0, a.AVG_DUR, 6) ' the only bond fund's duration
     End Sub
 End Class
