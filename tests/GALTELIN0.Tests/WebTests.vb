@@ -292,6 +292,7 @@ Public Class WebTests
                 Assert.Equal(days.Count, daily.Length)
                 Assert.Equal(Date.ParseExact(days.Last()("Date"), "yyyy-MM-dd", CultureInfo.InvariantCulture), daily.Last().YDate)
                 Assert.Equal(StandInNumber(days.Last()("Close")), daily.Last().YClose, 6)
+                Assert.Equal(StandInNumber(days.Last()("Close")), CDbl(YahooFunctions.GetYLastPrice("NWTC")), 6)
                 Dim weekly = YahooFunctions.GetStockWeeklyData("NWTC", True)
                 Assert.Equal(StandInNumber(days.Last()("Close")), weekly.Last().YClose, 6)
                 Assert.Equal(days.Max(Function(r) StandInNumber(r("High"))), weekly.Max(Function(r) r.YHigh), 4)
