@@ -14,6 +14,8 @@ Public Class ClientsTests
         Dim dir = UseTempDataFolder()
         Using f As New ManageCustomers
             ClickAnswering(f, "ManageCustomers_Load")
+            ' Saving before a code is created is refused with a message.
+            Assert.Contains("Manca il codice cliente", ClickAnswering(f, "btnUpdateClient_Click"))
             ClickAnswering(f, "btnCreateCode_Click")
             Assert.Equal("1", f.CustCode.Text)
             f.CustName.Text = "Mario" : f.CustSurname.Text = "Rossi" : f.ComboCRP.SelectedIndex = 3
@@ -112,6 +114,8 @@ Public Class ClientsTests
     <Fact>
     Public Sub PreferredList_IsOpenedAndSavedUnderANewName()
         Dim dir = UseTempDataFolder()
+        ' A beta of 0 is kept through load and save.
+        File.WriteAllText(Path.Combine(dir, "Preferred.pref"), File.ReadAllText(Path.Combine(dir, "Preferred.pref")).Replace("<Beta>1</>", "<Beta>0</>"))
         Dim isins = GetPrefInstrList("Preferred").Select(Function(p) p.InstrIsin).ToArray()
         Using f As New ManagePreferred
             ClickAnswering(f, "ManagePreferred_Load")
@@ -122,6 +126,7 @@ Public Class ClientsTests
             ClickAnswering(f, "btnSave_Click", "mylist")
         End Using
         Assert.Equal(isins.OrderBy(Function(i) i), GetPrefInstrList("mylist").Select(Function(p) p.InstrIsin).OrderBy(Function(i) i))
+        Assert.All(GetPrefInstrList("mylist"), Sub(p) Assert.Equal(0.0, p.DefaultBeta))
     End Sub
 
     ' ---------------- the rules ----------------
