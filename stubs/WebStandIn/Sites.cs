@@ -1,6 +1,7 @@
 // Stands in for the sites the program reads: the vendor data server (www.marketdata.example,
 // marketdata.example, www.funddata.example), the fund pages (www.morningstar.it, www.sicavonline.fr),
-// Borsa Italiana, Boerse Berlin, EuroTLX, investing.com, Alpha Vantage and google.com (online check).
+// Borsa Italiana, Boerse Berlin, EuroTLX, investing.com, Alpha Vantage, Yahoo Finance (a share's currency) and
+// google.com (online check).
 // Every answer is computed from the data files, in the layout the program's parsers read
 // (shared/reference/web-formats.md); an unknown code or ISIN gets the page the parser reads as "not found".
 using System.Globalization;
@@ -43,6 +44,9 @@ class Sites
                 break;
             case "www.alphavantage.co":
                 if (path == "/query") return AlphaVantage(Q);
+                break;
+            case "finance.yahoo.com":
+                if (path.StartsWith("/quote/") && path.EndsWith("/history")) return YahooHistory(pathQuery.Split('/')[2]);
                 break;
             case "www.morningstar.it":
                 if (path == "/it/funds/snapshot/snapshot.aspx") return FundPage(Q("id"));
@@ -365,6 +369,13 @@ class Sites
         if (r == null) return NotFound("www.investing.com/currencies/" + pair);
         return Ok($"<!DOCTYPE html>\r\n<html><head><title>{parts[0]} {parts[1]} | Exchange rate</title></head><body>\r\n" +
             $"<h1>{parts[0]}/{parts[1]} - {r["Date"]}</h1><div><span class=\"text-2xl\" data-test=\"instrument-price-last\">{r["Rate"]}</span></div></body></html>");
+    }
+
+    (int, string, string) YahooHistory(string symbol)
+    {
+        var stock = d.AvStocks.FirstOrDefault(s => s["Symbol"] == Uri.UnescapeDataString(symbol));
+        if (stock == null) return NotFound("finance.yahoo.com/quote/" + symbol);
+        return Ok($"<!DOCTYPE html><html><body><h1>{stock["Name"]} ({stock["Symbol"]})</h1><span>Currency in {stock["Currency"]}</span></body></html>");
     }
 
     (int, string, string) AlphaVantage(Func<string, string> Q)
