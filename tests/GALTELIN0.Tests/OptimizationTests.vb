@@ -184,7 +184,7 @@ Public Class OptimizationTests
 
     <Fact>
     Public Sub AlternativeMarkets_NoneLocked_Nothing_OneLocked_ListedWithClasses()
-        DataWithMarkets()
+        Dim dir = DataWithMarkets()
         Dim opt = OpenWithThreeMarkets()
         Assert.Single(ClickAnswering(opt, "Button1_Click"))
         Assert.Equal(0, opt.GridAlternatives.Rows.Count)
@@ -196,6 +196,11 @@ Public Class OptimizationTests
         Assert.Equal("Commodities", classOf(Names(2)))
         opt.FilterClass.SelectedItem = "Debt"
         Assert.Equal({Names(1)}, opt.GridAlternatives.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) CStr(r.Cells(1).Value)))
+        ' With no correlations stored for the locked market there are no alternatives.
+        Dim rfct = Path.Combine(dir, "Correlations.rfct")
+        File.WriteAllLines(rfct, File.ReadAllLines(rfct).Where(Function(l) Not l.Contains(Codes(0))))
+        ClickAnswering(opt, "Button1_Click")
+        Assert.Equal(0, opt.GridAlternatives.Rows.Count)
         opt.Close()
     End Sub
 
