@@ -447,12 +447,10 @@ Partial Public Class Optimization
                 counter += 1
             End If
             If TotalRisk_Marg_Other <> 0 Then
-                ' The Other total gathers every class not matched in the totals loop. Only markets
-                ' whose class is literally "Other" are listed under this node, however, so its
-                ' children can add up to less than the parent.
+                ' The Other total gathers every class not matched in the totals loop, and lists them all.
                 TreeViewRisk.Nodes.Add(FormatPercent(TotalRisk_Marg_Other, 2) & " Other")
                 For n = 0 To NumOfAssets - 1
-                    If Alloc(n).AssetClass = "Other" Then
+                    If Not Alloc(n).AssetClass = "Equity" AndAlso Not Alloc(n).AssetClass = "Debt" AndAlso Not Alloc(n).AssetClass = "Liquidity" AndAlso Not Alloc(n).AssetClass = "Commodities" AndAlso Not Alloc(n).AssetClass = "Private Equity" AndAlso Not Alloc(n).AssetClass = "Real Estate" Then
                         TreeViewRisk.Nodes(counter).Nodes.Add(FormatPercent(Alloc(n).MarginalRisk * Alloc(n).WghValues * Alloc(n).WghSigns * Alloc(n).Leverage, 2) & " " & GetMktName(Alloc(n).MktCodes))
                     End If
                 Next
