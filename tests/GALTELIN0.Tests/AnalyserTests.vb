@@ -4,7 +4,7 @@ Imports System.Threading
 Imports EvteRio.Windows.iGridLib
 Imports GALTELIN._0.PublicStructures
 
-' Issue 9: the portfolio analyser's jobs through the form's own handlers, on a temp data folder
+' The portfolio analyser's jobs through the form's own handlers, on a temp data folder
 ' (client 1001, forecasts for every market) and the web stand-in's prices.
 <Collection("WebStandIn")>
 Public Class AnalyserTests
@@ -89,7 +89,7 @@ Public Class AnalyserTests
         Return f
     End Function
 
-    ' Job 1 -----------------------------------------------------------------------------------
+    ' Opening the form ------------------------------------------------------------------------
 
     <Fact>
     Public Sub Open_ListsClients_Profiles_AndAsksForAMissingAlphaVantageKey()
@@ -106,7 +106,7 @@ Public Class AnalyserTests
         f.Close()
     End Sub
 
-    ' Jobs 2, 3 -------------------------------------------------------------------------------
+    ' Loading and repricing a portfolio -------------------------------------------------------
 
     <Fact>
     Public Sub LoadedPortfolio_IsRepricedFromTheWeb_AndTotalledByPortfolioRefresh()
@@ -141,7 +141,7 @@ Public Class AnalyserTests
         f.Close()
     End Sub
 
-    ' Job 4 -----------------------------------------------------------------------------------
+    ' Saving a portfolio ----------------------------------------------------------------------
 
     <Fact>
     Public Sub SavedPortfolio_RoundTripsThroughTheCptfFile()
@@ -163,7 +163,7 @@ Public Class AnalyserTests
         f.Close()
     End Sub
 
-    ' Jobs 5, 6, 7 ----------------------------------------------------------------------------
+    ' Adding stocks, bonds and ETPs -----------------------------------------------------------
 
     <Fact>
     Public Sub StockFoundAndBenchmarked_IsAddedWithBetaAdjustedExposure()
@@ -244,7 +244,7 @@ Public Class AnalyserTests
         f.Close()
     End Sub
 
-    ' Jobs 7 (fund), 8 ------------------------------------------------------------------------
+    ' Adding a fund and its benchmark history -------------------------------------------------
 
     <Fact>
     Public Sub Fund_WithAReplicaBenchmark_IsAddedAndItsHistoryListed()
@@ -281,7 +281,7 @@ Public Class AnalyserTests
         f.Close()
     End Sub
 
-    ' Job 9 -----------------------------------------------------------------------------------
+    ' Editing holdings ------------------------------------------------------------------------
 
     <Fact>
     Public Sub HoldingsGridEdits_RecalculateExposure()
@@ -315,12 +315,12 @@ Public Class AnalyserTests
         f.Close()
     End Sub
 
-    ' Jobs 10, 11, 12, 13 ---------------------------------------------------------------------
+    ' Analysis, optimisation, backtest and report ---------------------------------------------
 
     <Fact>
     Public Sub Analysis_Optimisation_Backtest_AndReport_OnALoadedPortfolio()
         Dim f = LoadMix()
-        ' 10: one top row per market, their weights summing to 1, a VaR point per horizon.
+        ' One top row per market, their weights summing to 1, a VaR point per horizon.
         Dim aa = Grid(f, "GridAA")
         Dim tops = Enumerable.Range(0, aa.Rows.Count).Where(Function(r) aa.Rows(r).Level = 0).ToList()
         Assert.Equal(3, tops.Count)
@@ -328,7 +328,7 @@ Public Class AnalyserTests
         Assert.Equal(8, f.VarChart.Series("var").Points.Count)
         Assert.NotEqual("", f.lblPtfRet.Text)
 
-        ' 11: the frontier, a point picked on it, and that point's allocation saved.
+        ' The frontier, a point picked on it, and that point's allocation saved.
         ClickAnswering(f, "Button2_Click")
         ClickAnswering(f, "Button1_Click")
         Dim hit = (From x In Enumerable.Range(0, f.EFChart.Width) From y In Enumerable.Range(0, f.EFChart.Height)
@@ -344,13 +344,13 @@ Public Class AnalyserTests
         Assert.Equal(picked.Count, saved.Count)
         Assert.All(saved, Sub(s) Assert.Equal(picked(s.MktName), s.WghValue, 3))
 
-        ' 12: the backtest of the picked allocation over the stand-in's market prices.
+        ' The backtest of the picked allocation over the stand-in's market prices.
         f.BackTime.Text = "1Y"
         ClickAnswering(f, "btnBackTest_Click")
         Assert.True(Grid(f, "iGridHP").Rows.Count > 0)
         Assert.True(f.BTChart.Series.Count > 0)
 
-        ' 13: the report: holdings page(s), then three more.
+        ' The report: holdings page(s), then three more.
         Assert.Equal(4, PrintPages(f))
         f.Close()
     End Sub

@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports GALTELIN._0.PublicStructures
 
-' Suitability and clients (issue 10): the jobs of ManageCustomers, Questionnaire, RiskProfiles and
+' Suitability and clients: the jobs of ManageCustomers, Questionnaire, RiskProfiles and
 ' ManagePreferred through the forms' own handlers, then the rules they rest on.
 Public Class ClientsTests
 

@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' Issue 7: the first start (setup), the settings file, and the data files every job reads
+' The first start (setup), the settings file, and the data files every job reads
 ' (shipped in 001_GALTELIN0/data), read through the program's own parsers and lookups.
 Public Class DataTests
 

@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports System.Threading
 
-' Issue 8: asset allocation (Optimization, OptimChild, PCA) through the forms' own handlers, on markets
+' Asset allocation (Optimization, OptimChild, PCA) through the forms' own handlers, on markets
 ' whose returns, volatilities and correlations the test saves in the data folder.
 Public Class OptimizationTests
 
