@@ -43,15 +43,14 @@ Public Module TestData
                                For Each f As Form In Application.OpenForms
                                    If f.Modal AndAlso answered.Add(f) Then
                                        seen.Add(f.Text)
-                                       Dim d = f
                                        f.BeginInvoke(Sub()
                                                          If typed IsNot Nothing Then
-                                                             For Each c In AllControls(d)
+                                                             For Each c In AllControls(f)
                                                                  If TypeOf c Is TextBox OrElse TypeOf c Is ComboBox Then c.Text = typed
                                                              Next
                                                          End If
-                                                         If d.AcceptButton IsNot Nothing Then d.AcceptButton.PerformClick() Else d.Close()
-                                                         answered.Remove(d)
+                                                         If f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() Else f.Close()
+                                                         answered.Remove(f)
                                                      End Sub)
                                        Exit For
                                    End If

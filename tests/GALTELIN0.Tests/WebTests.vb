@@ -134,8 +134,7 @@ Public Class WebTests
             Assert.True(WebFunctions.InternetConnection())
             Dim rates = W.Rows("fxrates.csv")
             For Each ccy In "ARS AUD BRL CAD CHF CNY CZK DKK GBP HKD HRK HUF IDR ILS INR JPY KRW MXN MYR NOK NZD PHP PLN RON RUB SEK SGD THB TRY TWD USD ZAR".Split(" "c)
-                Dim c = ccy
-                Assert.Equal(StandInNumber(rates.Last(Function(r) r("Fx2") = c)("Rate")), WebFunctions.FxRateInvestingDotCom("EUR", ccy), 6)
+                Assert.Equal(StandInNumber(rates.Last(Function(r) r("Fx2") = ccy)("Rate")), WebFunctions.FxRateInvestingDotCom("EUR", ccy), 6)
             Next
         End Using
     End Sub
