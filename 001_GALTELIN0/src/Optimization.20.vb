@@ -253,17 +253,17 @@ Partial Public Class Optimization
                 If MathOptimDim(r).ExpRet12m > -1 Then
                     SaveToFile(r, 51) = Math.Round(MathOptimDim(r).ExpRet12m / MathOptimDim(r).ExpVol12m, 4)
                     SaveToFile(r, 52) = BContextNumOfAssets
-                    Dim ZC As Integer = 0
-                    ' QQQ takes 1, 5, 9 and so on, up to 1 + 4*(NumOfAssets - 1). For 2 assets
-                    ' that is columns 1 to 8. ZC walks AssetList in step with it.
-                    For QQQ As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
-                        SaveToFile(r, QQQ) = MathOptimDim(r).AssetList(ZC).MktCodes
+                    Dim AssetIdx As Integer = 0
+                    ' AssetCol takes 1, 5, 9 and so on, up to 1 + 4*(NumOfAssets - 1). For 2 assets
+                    ' that is columns 1 to 8. AssetIdx walks AssetList in step with it.
+                    For AssetCol As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
+                        SaveToFile(r, AssetCol) = MathOptimDim(r).AssetList(AssetIdx).MktCodes
                         ' CStr uses the current culture, so the decimal separator in these cells
                         ' follows the machine's regional settings.
-                        SaveToFile(r, QQQ + 1) = CStr(MathOptimDim(r).AssetList(ZC).WghValues)
-                        SaveToFile(r, QQQ + 2) = CStr(MathOptimDim(r).AssetList(ZC).WghSigns)
-                        SaveToFile(r, QQQ + 3) = CStr(MathOptimDim(r).AssetList(ZC).Leverage)
-                        ZC += 1
+                        SaveToFile(r, AssetCol + 1) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghValues)
+                        SaveToFile(r, AssetCol + 2) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghSigns)
+                        SaveToFile(r, AssetCol + 3) = CStr(MathOptimDim(r).AssetList(AssetIdx).Leverage)
+                        AssetIdx += 1
                     Next
                 End If
             Next
@@ -274,8 +274,8 @@ Partial Public Class Optimization
         If BContextNumOfAssets = 3 Then
             ' Three assets: asset 2 is outermost over its full band, asset 1 runs up to D3, and
             ' asset 0 takes D2. With bands 0 to 1 at a 0.1 step there are at most 11 × 11 = 121
-            ' points, before sign patterns. QQQq indexes AssetList when the table is written.
-            Dim QQQq As Integer
+            ' points, before sign patterns. AssetIdx indexes AssetList when the table is written.
+            Dim AssetIdx As Integer
             '-----------asset3---------------------------------------------------------------------------
             For F0i As Decimal = CDec(BContextAssets(2).MinWgh) To CDec(BContextAssets(2).MaxWgh) Step CDec(BStepSize)
                 ' The outermost level has no remainder bound; only its own MinWgh and MaxWgh limit
@@ -381,14 +381,14 @@ Partial Public Class Optimization
                 If MathOptimDim(r).ExpRet12m > -1 Then
                     SaveToFile(r, 51) = MathOptimDim(r).ExpRet12m / MathOptimDim(r).ExpVol12m
                     SaveToFile(r, 52) = BContextNumOfAssets
-                    QQQq = 0
-                    ' Columns 1 to 12: QQQ takes 1, 5 and 9 for assets 0, 1 and 2.
-                    For QQQ As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
-                        SaveToFile(r, QQQ) = MathOptimDim(r).AssetList(QQQq).MktCodes
-                        SaveToFile(r, QQQ + 1) = CStr(MathOptimDim(r).AssetList(QQQq).WghValues)
-                        SaveToFile(r, QQQ + 2) = CStr(MathOptimDim(r).AssetList(QQQq).WghSigns)
-                        SaveToFile(r, QQQ + 3) = CStr(MathOptimDim(r).AssetList(QQQq).Leverage)
-                        QQQq += 1
+                    AssetIdx = 0
+                    ' Columns 1 to 12: AssetCol takes 1, 5 and 9 for assets 0, 1 and 2.
+                    For AssetCol As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
+                        SaveToFile(r, AssetCol) = MathOptimDim(r).AssetList(AssetIdx).MktCodes
+                        SaveToFile(r, AssetCol + 1) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghValues)
+                        SaveToFile(r, AssetCol + 2) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghSigns)
+                        SaveToFile(r, AssetCol + 3) = CStr(MathOptimDim(r).AssetList(AssetIdx).Leverage)
+                        AssetIdx += 1
                     Next
                 End If
             Next
@@ -400,7 +400,7 @@ Partial Public Class Optimization
             ' Four assets: asset 3 is outermost, then assets 2 and 1 are swept, and asset 0 takes
             ' D2. With bands 0 to 1 at a 0.05 step there are at most 21³ = 9,261 points, each
             ' multiplied by 2^NumOfShorts when shorts are on.
-            Dim QQQq As Integer
+            Dim AssetIdx As Integer
             '-----------asset4---------------------------------------------------------------------------
             For F0i As Decimal = CDec(BContextAssets(3).MinWgh) To CDec(BContextAssets(3).MaxWgh) Step CDec(BStepSize)
                 ' Asset 3 sweeps its full band. The Decimal loop variable keeps the upper bound
@@ -514,14 +514,14 @@ Partial Public Class Optimization
                 If MathOptimDim(r).ExpRet12m > -1 Then
                     SaveToFile(r, 51) = MathOptimDim(r).ExpRet12m / MathOptimDim(r).ExpVol12m
                     SaveToFile(r, 52) = BContextNumOfAssets
-                    QQQq = 0
-                    ' Columns 1 to 16: QQQ takes 1, 5, 9 and 13.
-                    For QQQ As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
-                        SaveToFile(r, QQQ) = MathOptimDim(r).AssetList(QQQq).MktCodes
-                        SaveToFile(r, QQQ + 1) = CStr(MathOptimDim(r).AssetList(QQQq).WghValues)
-                        SaveToFile(r, QQQ + 2) = CStr(MathOptimDim(r).AssetList(QQQq).WghSigns)
-                        SaveToFile(r, QQQ + 3) = CStr(MathOptimDim(r).AssetList(QQQq).Leverage)
-                        QQQq += 1
+                    AssetIdx = 0
+                    ' Columns 1 to 16: AssetCol takes 1, 5, 9 and 13.
+                    For AssetCol As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
+                        SaveToFile(r, AssetCol) = MathOptimDim(r).AssetList(AssetIdx).MktCodes
+                        SaveToFile(r, AssetCol + 1) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghValues)
+                        SaveToFile(r, AssetCol + 2) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghSigns)
+                        SaveToFile(r, AssetCol + 3) = CStr(MathOptimDim(r).AssetList(AssetIdx).Leverage)
+                        AssetIdx += 1
                     Next
                 End If
             Next
@@ -532,7 +532,7 @@ Partial Public Class Optimization
             ' Five assets: asset 4 is outermost, assets 3 to 1 are swept, and asset 0 takes D2.
             ' With bands 0 to 1 at a 0.05 step there are at most 21⁴ = 194,481 points before sign
             ' patterns.
-            Dim QQQq As Integer
+            Dim AssetIdx As Integer
             '-----------asset5---------------------------------------------------------------------------
             For F0i As Decimal = CDec(BContextAssets(4).MinWgh) To CDec(BContextAssets(4).MaxWgh) Step CDec(BStepSize)
                 ' Asset 4 sweeps its full band.
@@ -656,14 +656,14 @@ Partial Public Class Optimization
                 If MathOptimDim(r).ExpRet12m > -1 Then
                     SaveToFile(r, 51) = MathOptimDim(r).ExpRet12m / MathOptimDim(r).ExpVol12m
                     SaveToFile(r, 52) = BContextNumOfAssets
-                    QQQq = 0
-                    ' Columns 1 to 20: QQQ takes 1, 5, 9, 13 and 17.
-                    For QQQ As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
-                        SaveToFile(r, QQQ) = MathOptimDim(r).AssetList(QQQq).MktCodes
-                        SaveToFile(r, QQQ + 1) = CStr(MathOptimDim(r).AssetList(QQQq).WghValues)
-                        SaveToFile(r, QQQ + 2) = CStr(MathOptimDim(r).AssetList(QQQq).WghSigns)
-                        SaveToFile(r, QQQ + 3) = CStr(MathOptimDim(r).AssetList(QQQq).Leverage)
-                        QQQq += 1
+                    AssetIdx = 0
+                    ' Columns 1 to 20: AssetCol takes 1, 5, 9, 13 and 17.
+                    For AssetCol As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
+                        SaveToFile(r, AssetCol) = MathOptimDim(r).AssetList(AssetIdx).MktCodes
+                        SaveToFile(r, AssetCol + 1) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghValues)
+                        SaveToFile(r, AssetCol + 2) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghSigns)
+                        SaveToFile(r, AssetCol + 3) = CStr(MathOptimDim(r).AssetList(AssetIdx).Leverage)
+                        AssetIdx += 1
                     Next
                 End If
             Next
@@ -676,7 +676,7 @@ Partial Public Class Optimization
             ' Six assets: asset 5 is outermost, assets 4 to 1 are swept, and asset 0 takes D2.
             ' With bands 0 to 1 at a 0.1 step there are at most 11⁵ = 161,051 points before sign
             ' patterns.
-            Dim QQQq As Integer
+            Dim AssetIdx As Integer
             '-----------asset6---------------------------------------------------------------------------
             For F0i As Decimal = CDec(BContextAssets(5).MinWgh) To CDec(BContextAssets(5).MaxWgh) Step CDec(BStepSize)
                 ' Asset 5 sweeps its full band.
@@ -806,14 +806,14 @@ Partial Public Class Optimization
                 If MathOptimDim(r).ExpRet12m > -1 Then
                     SaveToFile(r, 51) = MathOptimDim(r).ExpRet12m / MathOptimDim(r).ExpVol12m
                     SaveToFile(r, 52) = BContextNumOfAssets
-                    QQQq = 0
-                    ' Columns 1 to 24: QQQ takes 1, 5, 9, 13, 17 and 21.
-                    For QQQ As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
-                        SaveToFile(r, QQQ) = MathOptimDim(r).AssetList(QQQq).MktCodes
-                        SaveToFile(r, QQQ + 1) = CStr(MathOptimDim(r).AssetList(QQQq).WghValues)
-                        SaveToFile(r, QQQ + 2) = CStr(MathOptimDim(r).AssetList(QQQq).WghSigns)
-                        SaveToFile(r, QQQ + 3) = CStr(MathOptimDim(r).AssetList(QQQq).Leverage)
-                        QQQq += 1
+                    AssetIdx = 0
+                    ' Columns 1 to 24: AssetCol takes 1, 5, 9, 13, 17 and 21.
+                    For AssetCol As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
+                        SaveToFile(r, AssetCol) = MathOptimDim(r).AssetList(AssetIdx).MktCodes
+                        SaveToFile(r, AssetCol + 1) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghValues)
+                        SaveToFile(r, AssetCol + 2) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghSigns)
+                        SaveToFile(r, AssetCol + 3) = CStr(MathOptimDim(r).AssetList(AssetIdx).Leverage)
+                        AssetIdx += 1
                     Next
                 End If
             Next
@@ -825,7 +825,7 @@ Partial Public Class Optimization
             ' Seven assets: asset 6 is outermost, assets 5 to 1 are swept, and asset 0 takes D2.
             ' With bands 0 to 1 at a 0.1 step there are at most 11⁶ = 1,771,561 points before sign
             ' patterns.
-            Dim QQQq As Integer
+            Dim AssetIdx As Integer
             '-----------asset7---------------------------------------------------------------------------
             For F0i As Decimal = CDec(BContextAssets(6).MinWgh) To CDec(BContextAssets(6).MaxWgh) Step CDec(BStepSize)
                 ' Asset 6 sweeps its full band.
@@ -964,14 +964,14 @@ Partial Public Class Optimization
                 If MathOptimDim(r).ExpRet12m > -1 Then
                     SaveToFile(r, 51) = MathOptimDim(r).ExpRet12m / MathOptimDim(r).ExpVol12m
                     SaveToFile(r, 52) = BContextNumOfAssets
-                    QQQq = 0
-                    ' Columns 1 to 28: QQQ takes 1, 5, …, 25.
-                    For QQQ As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
-                        SaveToFile(r, QQQ) = MathOptimDim(r).AssetList(QQQq).MktCodes
-                        SaveToFile(r, QQQ + 1) = CStr(MathOptimDim(r).AssetList(QQQq).WghValues)
-                        SaveToFile(r, QQQ + 2) = CStr(MathOptimDim(r).AssetList(QQQq).WghSigns)
-                        SaveToFile(r, QQQ + 3) = CStr(MathOptimDim(r).AssetList(QQQq).Leverage)
-                        QQQq += 1
+                    AssetIdx = 0
+                    ' Columns 1 to 28: AssetCol takes 1, 5, …, 25.
+                    For AssetCol As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
+                        SaveToFile(r, AssetCol) = MathOptimDim(r).AssetList(AssetIdx).MktCodes
+                        SaveToFile(r, AssetCol + 1) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghValues)
+                        SaveToFile(r, AssetCol + 2) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghSigns)
+                        SaveToFile(r, AssetCol + 3) = CStr(MathOptimDim(r).AssetList(AssetIdx).Leverage)
+                        AssetIdx += 1
                     Next
                 End If
             Next
@@ -983,7 +983,7 @@ Partial Public Class Optimization
             ' Eight assets: asset 7 is outermost, assets 6 to 1 are swept, and asset 0 takes D2.
             ' With bands 0 to 1 at a 0.1 step there are at most 11⁷ = 19,487,171 points before
             ' sign patterns.
-            Dim QQQq As Integer
+            Dim AssetIdx As Integer
             '-----------asset8---------------------------------------------------------------------------
             For F0i As Decimal = CDec(BContextAssets(7).MinWgh) To CDec(BContextAssets(7).MaxWgh) Step CDec(BStepSize)
                 ' Asset 7 sweeps its full band.
@@ -1130,14 +1130,14 @@ Partial Public Class Optimization
                 If MathOptimDim(r).ExpRet12m > -1 Then
                     SaveToFile(r, 51) = MathOptimDim(r).ExpRet12m / MathOptimDim(r).ExpVol12m
                     SaveToFile(r, 52) = BContextNumOfAssets
-                    QQQq = 0
-                    ' Columns 1 to 32: QQQ takes 1, 5, …, 29.
-                    For QQQ As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
-                        SaveToFile(r, QQQ) = MathOptimDim(r).AssetList(QQQq).MktCodes
-                        SaveToFile(r, QQQ + 1) = CStr(MathOptimDim(r).AssetList(QQQq).WghValues)
-                        SaveToFile(r, QQQ + 2) = CStr(MathOptimDim(r).AssetList(QQQq).WghSigns)
-                        SaveToFile(r, QQQ + 3) = CStr(MathOptimDim(r).AssetList(QQQq).Leverage)
-                        QQQq += 1
+                    AssetIdx = 0
+                    ' Columns 1 to 32: AssetCol takes 1, 5, …, 29.
+                    For AssetCol As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
+                        SaveToFile(r, AssetCol) = MathOptimDim(r).AssetList(AssetIdx).MktCodes
+                        SaveToFile(r, AssetCol + 1) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghValues)
+                        SaveToFile(r, AssetCol + 2) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghSigns)
+                        SaveToFile(r, AssetCol + 3) = CStr(MathOptimDim(r).AssetList(AssetIdx).Leverage)
+                        AssetIdx += 1
                     Next
                 End If
             Next
@@ -1149,7 +1149,7 @@ Partial Public Class Optimization
             ' Nine assets: asset 8 is outermost, assets 7 to 1 are swept, and asset 0 takes D2.
             ' With bands 0 to 1 at a 0.1 step there are at most 11⁸ = 214,358,881 points before
             ' sign patterns.
-            Dim QQQq As Integer
+            Dim AssetIdx As Integer
             '-----------asset9---------------------------------------------------------------------------
             For F0i As Decimal = CDec(BContextAssets(8).MinWgh) To CDec(BContextAssets(8).MaxWgh) Step CDec(BStepSize)
                 ' Asset 8 sweeps its full band.
@@ -1306,14 +1306,14 @@ Partial Public Class Optimization
                 If MathOptimDim(r).ExpRet12m > -1 Then
                     SaveToFile(r, 51) = MathOptimDim(r).ExpRet12m / MathOptimDim(r).ExpVol12m
                     SaveToFile(r, 52) = BContextNumOfAssets
-                    QQQq = 0
-                    ' Columns 1 to 36: QQQ takes 1, 5, …, 33.
-                    For QQQ As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
-                        SaveToFile(r, QQQ) = MathOptimDim(r).AssetList(QQQq).MktCodes
-                        SaveToFile(r, QQQ + 1) = CStr(MathOptimDim(r).AssetList(QQQq).WghValues)
-                        SaveToFile(r, QQQ + 2) = CStr(MathOptimDim(r).AssetList(QQQq).WghSigns)
-                        SaveToFile(r, QQQ + 3) = CStr(MathOptimDim(r).AssetList(QQQq).Leverage)
-                        QQQq += 1
+                    AssetIdx = 0
+                    ' Columns 1 to 36: AssetCol takes 1, 5, …, 33.
+                    For AssetCol As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
+                        SaveToFile(r, AssetCol) = MathOptimDim(r).AssetList(AssetIdx).MktCodes
+                        SaveToFile(r, AssetCol + 1) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghValues)
+                        SaveToFile(r, AssetCol + 2) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghSigns)
+                        SaveToFile(r, AssetCol + 3) = CStr(MathOptimDim(r).AssetList(AssetIdx).Leverage)
+                        AssetIdx += 1
                     Next
                 End If
             Next
@@ -1325,7 +1325,7 @@ Partial Public Class Optimization
             ' Ten assets: asset 9 is outermost, assets 8 to 1 are swept, and asset 0 takes D2.
             ' With bands 0 to 1 at a 0.1 step there are at most 11⁹ = 2,357,947,691 points,
             ' already above Integer.MaxValue, which is why StepCounter is a Double.
-            Dim QQQq As Integer
+            Dim AssetIdx As Integer
             '-----------asset10---------------------------------------------------------------------------
             For F0i As Decimal = CDec(BContextAssets(9).MinWgh) To CDec(BContextAssets(9).MaxWgh) Step CDec(BStepSize)
                 ' Asset 9 sweeps its full band.
@@ -1491,14 +1491,14 @@ Partial Public Class Optimization
                 If MathOptimDim(r).ExpRet12m > -1 Then
                     SaveToFile(r, 51) = MathOptimDim(r).ExpRet12m / MathOptimDim(r).ExpVol12m
                     SaveToFile(r, 52) = BContextNumOfAssets
-                    QQQq = 0
-                    ' Columns 1 to 40: QQQ takes 1, 5, …, 37.
-                    For QQQ As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
-                        SaveToFile(r, QQQ) = MathOptimDim(r).AssetList(QQQq).MktCodes
-                        SaveToFile(r, QQQ + 1) = CStr(MathOptimDim(r).AssetList(QQQq).WghValues)
-                        SaveToFile(r, QQQ + 2) = CStr(MathOptimDim(r).AssetList(QQQq).WghSigns)
-                        SaveToFile(r, QQQ + 3) = CStr(MathOptimDim(r).AssetList(QQQq).Leverage)
-                        QQQq += 1
+                    AssetIdx = 0
+                    ' Columns 1 to 40: AssetCol takes 1, 5, …, 37.
+                    For AssetCol As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
+                        SaveToFile(r, AssetCol) = MathOptimDim(r).AssetList(AssetIdx).MktCodes
+                        SaveToFile(r, AssetCol + 1) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghValues)
+                        SaveToFile(r, AssetCol + 2) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghSigns)
+                        SaveToFile(r, AssetCol + 3) = CStr(MathOptimDim(r).AssetList(AssetIdx).Leverage)
+                        AssetIdx += 1
                     Next
                 End If
             Next
@@ -1510,7 +1510,7 @@ Partial Public Class Optimization
             ' Eleven assets: asset 10 is outermost, assets 9 to 1 are swept, and asset 0 takes D2.
             ' With bands 0 to 1 at a 0.1 step there are at most 11¹⁰ = 25,937,424,601 points
             ' before sign patterns.
-            Dim QQQq As Integer
+            Dim AssetIdx As Integer
             '-----------asset11---------------------------------------------------------------------------
             For F0i As Decimal = CDec(BContextAssets(10).MinWgh) To CDec(BContextAssets(10).MaxWgh) Step CDec(BStepSize)
                 ' Asset 10 sweeps its full band.
@@ -1684,14 +1684,14 @@ Partial Public Class Optimization
                 If MathOptimDim(r).ExpRet12m > -1 Then
                     SaveToFile(r, 51) = MathOptimDim(r).ExpRet12m / MathOptimDim(r).ExpVol12m
                     SaveToFile(r, 52) = BContextNumOfAssets
-                    QQQq = 0
-                    ' Columns 1 to 44: QQQ takes 1, 5, …, 41.
-                    For QQQ As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
-                        SaveToFile(r, QQQ) = MathOptimDim(r).AssetList(QQQq).MktCodes
-                        SaveToFile(r, QQQ + 1) = CStr(MathOptimDim(r).AssetList(QQQq).WghValues)
-                        SaveToFile(r, QQQ + 2) = CStr(MathOptimDim(r).AssetList(QQQq).WghSigns)
-                        SaveToFile(r, QQQ + 3) = CStr(MathOptimDim(r).AssetList(QQQq).Leverage)
-                        QQQq += 1
+                    AssetIdx = 0
+                    ' Columns 1 to 44: AssetCol takes 1, 5, …, 41.
+                    For AssetCol As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
+                        SaveToFile(r, AssetCol) = MathOptimDim(r).AssetList(AssetIdx).MktCodes
+                        SaveToFile(r, AssetCol + 1) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghValues)
+                        SaveToFile(r, AssetCol + 2) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghSigns)
+                        SaveToFile(r, AssetCol + 3) = CStr(MathOptimDim(r).AssetList(AssetIdx).Leverage)
+                        AssetIdx += 1
                     Next
                 End If
             Next
@@ -1702,7 +1702,7 @@ Partial Public Class Optimization
             ' Twelve assets is the most the table holds. Asset 11 is outermost, assets 10 to 1 are
             ' swept, and asset 0 takes D2. With bands 0 to 1 at a 0.1 step there are at most 11¹¹
             ' = 285,311,670,611 points before sign patterns.
-            Dim QQQq As Integer
+            Dim AssetIdx As Integer
 
             '-----------asset12---------------------------------------------------------------------------
             For F0i As Decimal = CDec(BContextAssets(11).MinWgh) To CDec(BContextAssets(11).MaxWgh) Step CDec(BStepSize)
@@ -1888,15 +1888,15 @@ Partial Public Class Optimization
                 If MathOptimDim(r).ExpRet12m > -1 Then
                     SaveToFile(r, 51) = MathOptimDim(r).ExpRet12m / MathOptimDim(r).ExpVol12m
                     SaveToFile(r, 52) = BContextNumOfAssets
-                    QQQq = 0
-                    ' Columns 1 to 48: QQQ takes 1, 5, …, 45, which fills every per-asset column
+                    AssetIdx = 0
+                    ' Columns 1 to 48: AssetCol takes 1, 5, …, 45, which fills every per-asset column
                     ' up to the return column 49.
-                    For QQQ As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
-                        SaveToFile(r, QQQ) = MathOptimDim(r).AssetList(QQQq).MktCodes
-                        SaveToFile(r, QQQ + 1) = CStr(MathOptimDim(r).AssetList(QQQq).WghValues)
-                        SaveToFile(r, QQQ + 2) = CStr(MathOptimDim(r).AssetList(QQQq).WghSigns)
-                        SaveToFile(r, QQQ + 3) = CStr(MathOptimDim(r).AssetList(QQQq).Leverage)
-                        QQQq += 1
+                    For AssetCol As Integer = 1 To 1 + 4 * (BContextNumOfAssets - 1) Step 4
+                        SaveToFile(r, AssetCol) = MathOptimDim(r).AssetList(AssetIdx).MktCodes
+                        SaveToFile(r, AssetCol + 1) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghValues)
+                        SaveToFile(r, AssetCol + 2) = CStr(MathOptimDim(r).AssetList(AssetIdx).WghSigns)
+                        SaveToFile(r, AssetCol + 3) = CStr(MathOptimDim(r).AssetList(AssetIdx).Leverage)
+                        AssetIdx += 1
                     Next
                 End If
             Next
