@@ -299,12 +299,12 @@ Partial Public Class OptimChild
             ' The disclaimer sits at the fixed y = 1050 on every positions page. On the first page
             ' the header ends at y = 427, so the 20th row lands at 827 and the rows never reach
             ' it. On a continuation page the last row is at 540.
-            Dim xtyo = "Rapporto previsionale basato su stime di andamento futuro di rendimenti, volatilità e correlazioni degli attivi finanziari. Queste previsioni"
-            e.Graphics.DrawString(xtyo, MyFontTbl, Brushes.Black, xCo + 320, yCoordinate0, sfc)
-            xtyo = "sono soggette a rischi e incertezze che potrebbero determinare risultati economici molto diversi da quanto qui anticipato. Sono stime, comunque,"
-            e.Graphics.DrawString(xtyo, MyFontTbl, Brushes.Black, xCo + 320, yCoordinate0 + 14, sfc)
-            xtyo = "si basano su ipotesi e dati disponibili presso fonti da noi ritenute affidabili."
-            e.Graphics.DrawString(xtyo, MyFontTbl, Brushes.Black, xCo + 320, yCoordinate0 + 28, sfc)
+            Dim DisclaimerLine = "Rapporto previsionale basato su stime di andamento futuro di rendimenti, volatilità e correlazioni degli attivi finanziari. Queste previsioni"
+            e.Graphics.DrawString(DisclaimerLine, MyFontTbl, Brushes.Black, xCo + 320, yCoordinate0, sfc)
+            DisclaimerLine = "sono soggette a rischi e incertezze che potrebbero determinare risultati economici molto diversi da quanto qui anticipato. Sono stime, comunque,"
+            e.Graphics.DrawString(DisclaimerLine, MyFontTbl, Brushes.Black, xCo + 320, yCoordinate0 + 14, sfc)
+            DisclaimerLine = "si basano su ipotesi e dati disponibili presso fonti da noi ritenute affidabili."
+            e.Graphics.DrawString(DisclaimerLine, MyFontTbl, Brushes.Black, xCo + 320, yCoordinate0 + 28, sfc)
 
             ' imgpp is counted after drawing because the row range above is computed from it.
             imgpp = imgpp + 1
