@@ -267,8 +267,7 @@ Partial Public Class OptimChild
 
                     ' Page imgpp covers rows imgpp × 20 to imgpp × 20 + 19, capped at the last
                     ' index. For example, imgpp = 2 prints rows 40 to 59.
-                    Dim jjgr = imgpp * PagesNr
-                    For jj = jjgr To Math.Min(PagesNr - 1 + imgpp * PagesNr, PtfTest.TestedPortfolio.GetUpperBound(0))
+                    For jj = imgpp * PagesNr To Math.Min(PagesNr - 1 + imgpp * PagesNr, PtfTest.TestedPortfolio.GetUpperBound(0))
                         Dim MyWhere As String
                         If PtfTest.TestedPortfolio(jj).WghSigns = 1 Then
                             MyWhere = "Al rialzo"
