@@ -87,7 +87,7 @@ Partial Public Class Portfolio_analyser
                         SinglePosition.FxCrossRate = Currencies(k).FxRate
                         GoTo SkipCross
                     ElseIf Currencies(k).Fx2 = PtfLoaded(i).PtfCrncy And Currencies(k).Fx1 = PtfLoaded(i).AssetCrncy Then
-                        SinglePosition.FxCrossRate = 1 / Currencies(k).FxRate
+                        SinglePosition.FxCrossRate = If(Currencies(k).FxRate = 0, 0, 1 / Currencies(k).FxRate)
                         GoTo SkipCross
                     End If
 
@@ -119,7 +119,13 @@ SkipCross:
                 Dim iMsg As String
                 iMsg = "Impossibile recuperare il cambio " & PtfLoaded(i).PtfCrncy & "|" & PtfLoaded(i).AssetCrncy & vbCrLf
                 iMsg = iMsg & "Si prega di inserire un valore manuale"
-                SinglePosition.FxCrossRate = InputBox(iMsg, "Alpha Vantage Error", 1)
+                ' A cancelled or non-numeric answer gives 1, the prompt's default.
+                Dim fxInput As String = InputBox(iMsg, "Alpha Vantage Error", 1)
+                If IsNumeric(fxInput) Then
+                    SinglePosition.FxCrossRate = CDbl(fxInput)
+                Else
+                    SinglePosition.FxCrossRate = 1
+                End If
 
             End If
 
@@ -205,6 +211,7 @@ SkipCross:
 
                 Case "Bond"
 
+                    SinglePosition.LastPrice = 0
                     Dim MyBond As BondInfo = GetEuroMotPrice(PtfLoaded(i).AssetID)
                     If IsNumeric(MyBond.LastPrice) And MyBond.LastPrice > 0 Then
 
@@ -240,13 +247,14 @@ SkipCross:
                     SinglePosition.LastPriceAdj = PtfLoaded(i).LastPrice / SinglePosition.FxCrossRate
                     If SinglePosition.AssetCrncy = "GBp" Then SinglePosition.LastPriceAdj = SinglePosition.LastPriceAdj / 100
                     SinglePosition.RefMktAdjExposure = SinglePosition.Qty * SinglePosition.LastPriceAdj * SinglePosition.Beta
+                    ' The grid shows a bond's adjusted price per 100 of par, as adding or editing a bond does.
+                    SinglePosition.LastPriceAdj = SinglePosition.LastPrice / SinglePosition.FxCrossRate
+
+                Case Else
+                    SinglePosition.LastPriceAdj = SinglePosition.LastPrice / SinglePosition.FxCrossRate
 
             End Select
 
-            ' This overwrites the adjusted price set in the cases above. The displayed price
-            ' therefore never has the GBp or bond /100 steps, while RefMktAdjExposure keeps the
-            ' figure each case computed.
-            SinglePosition.LastPriceAdj = SinglePosition.LastPrice / SinglePosition.FxCrossRate
             SinglePosition.HoldingID = PtfLoaded(i).HoldingID
 
             ' Every holding gets a grid row; a fund's first sub-position also gets a header row.
