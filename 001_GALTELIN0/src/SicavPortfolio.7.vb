@@ -430,8 +430,7 @@ Partial Public Class SicavPortfolio
         '|      FUND NAME     |  ISIN   |  Curr. |  Quantity  |
         '------------------------------------------------
         Dim LoadedPortfolio(0) As ElmeliaSicavHoldings
-        ' The dialog's result is not checked; only an empty FileName below stops the load.
-        OpenPortfolio.ShowDialog()        'Find file
+        If OpenPortfolio.ShowDialog() <> DialogResult.OK Then Exit Sub        'Find file
         ' An empty file name ends the load here, before any Excel instance is started.
         If OpenPortfolio.FileName = "" Then Exit Sub
         Dim FileToOpen As String = GetRightTxt(OpenPortfolio.FileName, Len(OpenPortfolio.FileName) - 2)
@@ -451,6 +450,7 @@ Partial Public Class SicavPortfolio
         Dim nowValue As Object
         'create a new instance of excel
         xlApp = New Microsoft.Office.Interop.Excel.Application
+        Try
         xlWorkBook = xlApp.Workbooks.Open(OpenPortfolio.FileName)
         xlWorkSheet = xlWorkBook.Worksheets(1)
         xlRange = xlWorkSheet.UsedRange
@@ -500,9 +500,11 @@ Partial Public Class SicavPortfolio
         ' printing is disabled until a new analysis is run.
         iGridDettaglio.Rows.Clear()
         GridLookThrough.Rows.Clear()
-        'release the objects
-        xlWorkBook.Close()
-        xlApp.Quit()
+        Finally
+            'release the objects
+            If xlWorkBook IsNot Nothing Then xlWorkBook.Close()
+            xlApp.Quit()
+        End Try
         btnPrintReport.Enabled = False
 
     End Sub
