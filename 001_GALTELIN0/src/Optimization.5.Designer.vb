@@ -1062,7 +1062,7 @@ Partial Public Class Optimization
         '
         'OpenFileOptp
         '
-        Me.OpenFileOptp.DefaultExt = "cldb"
+        Me.OpenFileOptp.DefaultExt = "optp"
         Me.OpenFileOptp.FileName = "Frontier.optp"
         Me.OpenFileOptp.Filter = "Optimal portfolios file (*.optp)|*.optp"
         Me.OpenFileOptp.InitialDirectory = "c:\"
