@@ -29,9 +29,9 @@ Public Class ForecastsManager
         End If
         Dim mFile As String = OpenFileMkts.FileName
         If Not FileIO.FileSystem.FileExists(OpenFileMkts.FileName) Then Exit Sub
-        Dim mkFile As New StreamReader(mFile)
         Dim Riga As String
         Dim myMkt As PublicStructures.Market
+        Using mkFile As New StreamReader(mFile)
         MarketsGrid.Rows.Clear()
         MarketsGrid.RowTemplate.Height = 20
         Do While Not mkFile.EndOfStream
@@ -41,7 +41,7 @@ Public Class ForecastsManager
             ' 4 volatility, 5 status image, 6 sync button.
             MarketsGrid.Rows.Add(New Object() {myMkt.MktCode, myMkt.Des, "", "", "", My.Resources.NotUpdated16})
         Loop
-        mkFile.Close()
+        End Using
 
         '############################################################################
         With iGridStorici
@@ -143,7 +143,7 @@ Public Class ForecastsManager
             If DialogResult = Windows.Forms.DialogResult.No Then Exit Sub
         End If
         If Not FileIO.FileSystem.FileExists(OpenFileMkts.FileName) Then Exit Sub
-        Dim ltFile As New StreamReader(OpenFileMkts.FileName)
+        Using ltFile As New StreamReader(OpenFileMkts.FileName)
         Do While Not ltFile.EndOfStream
             Riga = ltFile.ReadLine
             ' Each array starts with one blank element. The first parsed line fills slot 0, and
@@ -156,7 +156,7 @@ Public Class ForecastsManager
                 LongTerm(UBound(LongTerm, 1)) = DataBaseFunctions.ParseSavedReturns(Riga)
             End If
         Loop
-        ltFile.Close()
+        End Using
 
         'load Adjusted LT retunrs
         OpenFileMkts.InitialDirectory = myUsr.MkdbPath
@@ -168,7 +168,7 @@ Public Class ForecastsManager
             If DialogResult = Windows.Forms.DialogResult.No Then Exit Sub
         End If
         If Not FileIO.FileSystem.FileExists(OpenFileMkts.FileName) Then Exit Sub
-        Dim ltadjFile As New StreamReader(OpenFileMkts.FileName)
+        Using ltadjFile As New StreamReader(OpenFileMkts.FileName)
         Do While Not ltadjFile.EndOfStream
             Riga = ltadjFile.ReadLine
             If LongTermAdj(UBound(LongTermAdj, 1)).Code = "" Then
@@ -178,7 +178,7 @@ Public Class ForecastsManager
                 LongTermAdj(UBound(LongTermAdj, 1)) = DataBaseFunctions.ParseSavedReturns(Riga)
             End If
         Loop
-        ltadjFile.Close()
+        End Using
         'load Quantalys retunrs
         OpenFileMkts.InitialDirectory = myUsr.MkdbPath
         OpenFileMkts.FileName = OpenFileMkts.InitialDirectory & "\" & "QLYS_RETS" & ".efrt"
@@ -189,7 +189,7 @@ Public Class ForecastsManager
             If DialogResult = Windows.Forms.DialogResult.No Then Exit Sub
         End If
         If Not FileIO.FileSystem.FileExists(OpenFileMkts.FileName) Then Exit Sub
-        Dim qlysFile As New StreamReader(OpenFileMkts.FileName)
+        Using qlysFile As New StreamReader(OpenFileMkts.FileName)
         Do While Not qlysFile.EndOfStream
             Riga = qlysFile.ReadLine
             If Quantalys(UBound(Quantalys, 1)).Code = "" Then
@@ -199,7 +199,7 @@ Public Class ForecastsManager
                 Quantalys(UBound(Quantalys, 1)) = DataBaseFunctions.ParseSavedReturns(Riga)
             End If
         Loop
-        qlysFile.Close()
+        End Using
 
         'load Adjusted Quantalys retunrs
         OpenFileMkts.InitialDirectory = myUsr.MkdbPath
@@ -211,7 +211,7 @@ Public Class ForecastsManager
             If DialogResult = Windows.Forms.DialogResult.No Then Exit Sub
         End If
         If Not FileIO.FileSystem.FileExists(OpenFileMkts.FileName) Then Exit Sub
-        Dim qlysadjFile As New StreamReader(OpenFileMkts.FileName)
+        Using qlysadjFile As New StreamReader(OpenFileMkts.FileName)
         Do While Not qlysadjFile.EndOfStream
             Riga = qlysadjFile.ReadLine
             If QtlysAdj(UBound(QtlysAdj, 1)).Code = "" Then
@@ -221,7 +221,7 @@ Public Class ForecastsManager
                 QtlysAdj(UBound(QtlysAdj, 1)) = DataBaseFunctions.ParseSavedReturns(Riga)
             End If
         Loop
-        qlysadjFile.Close()
+        End Using
 
         ' Rows come from LongTerm only. A market missing from the other three files leaves that
         ' cell blank, and a market only in the other files is not shown.
@@ -429,7 +429,7 @@ Public Class ForecastsManager
         End If
         Dim mFile As String = OpenFileEfrv.FileName
         If Not FileIO.FileSystem.FileExists(OpenFileEfrv.FileName) Then Exit Sub
-        Dim efrvFile As New StreamReader(mFile)
+        Using efrvFile As New StreamReader(mFile)
         Dim Riga As String
         Dim myEfrvLine As PublicStructures.SavedRetsAndVols
         Dim DateLimit As Date = WebFunctions.LastDate("MM01")
@@ -455,7 +455,7 @@ Public Class ForecastsManager
                 End If
             Next
         Loop
-        efrvFile.Close()
+        End Using
     End Sub
 
     Private Sub MarketsGrid_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles MarketsGrid.CellContentClick
@@ -684,12 +684,11 @@ Public Class ForecastsManager
 
     Private Sub btnQuantalys_Click(sender As Object, e As EventArgs) Handles btnQuantalys.Click
 
-        ' The dialog result is not tested. On cancel, FileName keeps its previous value, and only
-        ' the existence check below decides whether a file is read.
-        OpenFileEfrv.ShowDialog()
+        ' The existence check below decides whether the chosen file is read.
+        If OpenFileEfrv.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         Dim mFile As String = OpenFileEfrv.FileName
         If Not FileIO.FileSystem.FileExists(OpenFileEfrv.FileName) Then Exit Sub
-        Dim efrvFile As New StreamReader(mFile)
+        Using efrvFile As New StreamReader(mFile)
         Dim Riga As String
         Dim myEfrvLine As PublicStructures.SavedRetsAndVols
         Do While Not efrvFile.EndOfStream
@@ -707,7 +706,7 @@ Public Class ForecastsManager
                 End If
             Next
         Loop
-        efrvFile.Close()
+        End Using
     End Sub
 #End Region
 
