@@ -197,7 +197,7 @@ Public Class ClientsTests
         Assert.True(IsCRPsuitable("P7 - Very High risk", fromP3))
         Dim none As New SuitabilityTest
         Assert.False(IsCRPsuitable("P6 - High risk", none))
-        Assert.True(IsCRPsuitable("P7 - Very High risk", none))
+        Assert.False(IsCRPsuitable("P7 - Very High risk", none))
     End Sub
 
 End Class
