@@ -334,6 +334,8 @@ Public Class OptimizationTests
         Assert.True(SigmaScalingAR(0.02, "1y", -0.2) < SigmaBasedChangedIID(0.02, "1w", "1y"))
         ' 9-month returns scale linearly to 12 months.
         Assert.Equal(8, ReturnBaseChanged(6, "9m", "12m"), 6)
+        ' A simulated path with no volatility: 52 weekly steps of a 5.2% yearly drift make one year.
+        Assert.Equal(100 * Math.Exp(0.052), MC_SinglePath(100, 0.052, 0, 52)(52), 6)
     End Sub
 
 End Class
