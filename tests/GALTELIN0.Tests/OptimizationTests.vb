@@ -88,6 +88,7 @@ Public Class OptimizationTests
         ClickAnswering(opt, "TxtStepSize_Leave")
         Assert.Equal(3366, CDbl(opt.LblTtlSim.Text))
         opt.TxtStepSize.Text = "1%"
+        opt.Min1.Text = "20%"
 
         Assert.Empty(RunFrontier(opt))
         Assert.Equal("START", opt.btnBG.Text)
@@ -97,7 +98,7 @@ Public Class OptimizationTests
         For Each r As DataGridViewRow In opt.GridPortfolios.Rows
             Dim w = Enumerable.Range(0, 3).Select(Function(c) Pct(r.Cells(c).Value)).ToArray()
             Assert.InRange(w.Sum(), 0.997, 1.003)
-            Assert.InRange(w(0), 0, 0.5)
+            Assert.InRange(w(0), 0.2, 0.5)
             Assert.InRange(w(1), 0.1, 1)
         Next
 
