@@ -277,9 +277,8 @@ Partial Public Class RiskProfiles
         Else
             Priority7.Text = "Most Conservative"
         End If
-        ' The reader stays open while all seven groups are filled and is closed after the
+        ' The reader stays open while all seven groups are filled; End Using closes it after the
         ' last control is set, or when an exception leaves the block.
-        stream.Close()
         End Using
     End Sub
 

@@ -40,7 +40,6 @@ Partial Module WebFunctions
             myHttpWebResponse = CType(myHttpWebRequest.GetResponse(), HttpWebResponse)
             myStreamReader = New StreamReader(myHttpWebResponse.GetResponseStream())
             HtmlCode = myStreamReader.ReadToEnd()
-            myHttpWebResponse.Close()
         Catch e As Exception
         Finally
             If myStreamReader IsNot Nothing Then myStreamReader.Close()
