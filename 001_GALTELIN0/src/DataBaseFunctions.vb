@@ -2026,8 +2026,8 @@ Module DataBaseFunctions
 
 
         If Not FileIO.FileSystem.FileExists(TempFullPath) Then
-            QuestionnairesFile.Close()
-            Exit Sub
+            Dim NewFileRpqs As New System.IO.StreamWriter(TempFullPath)
+            NewFileRpqs.Close()
         End If
 
         Dim intCounter As Integer
@@ -2469,8 +2469,8 @@ Module DataBaseFunctions
         Dim TempFullPath As String = UserSettings.DfltFolder & "\FXdatabase.fxdb"
 
         If Not FileIO.FileSystem.FileExists(TempFullPath) Then
-            FxFile.Close()
-            Exit Sub
+            Dim NewFileFxDb As New System.IO.StreamWriter(TempFullPath)
+            NewFileFxDb.Close()
         End If
 
         Dim intCounter As Integer
