@@ -74,6 +74,17 @@ Public Class ClientsTests
     End Sub
 
     <Fact>
+    Public Sub Questionnaire_IsSaved_WhenNoSavedQuestionnaireFileExistsYet()
+        Dim dir = UseTempDataFolder()
+        File.Delete(Path.Combine(dir, "SavedCrp.rpqs"))
+        Using q As New GALTELIN._0.Questionnaire
+            q.lblCode.Text = "7"
+            ClickAnswering(q, "btnSave_Click")
+        End Using
+        Assert.Single(LoadClientSavedQuestionnairesIds(7))
+    End Sub
+
+    <Fact>
     Public Sub RiskProfiles_LoadsTheMarketRisksAndTheClrp_AndSavesThemBack()
         Dim dir = UseTempDataFolder()
         ' The market database may live elsewhere: the .mkrp is found through MkrpPath.

@@ -101,6 +101,16 @@ Public Class DataTests
         Assert.Equal(3, GetSavedQuestionnaireByID("Q-1").FinalRiskProfile)
     End Sub
 
+    <Fact>
+    Public Sub FxRates_AreSaved_WhenTheFxDatabaseDoesNotExistYet()
+        Dim dir = TestData.UseTempDataFolder()
+        File.Delete(Path.Combine(dir, "FXdatabase.fxdb"))
+        SaveFxRates({New FxRates With {.Fx1 = "EUR", .Fx2 = "GBP", .FxRate = 0.85, .FxDate = Today}})
+        Dim rates As FxRates() = Nothing
+        TestData.AnswerDialogs(Sub() rates = GetSavedFxList(True))
+        Assert.Equal("GBP", rates(0).Fx2)
+    End Sub
+
 End Class
 
 ' frmMain's start-up checks against the web stand-in: forecasts older than the vendor's ask for an update.
