@@ -215,10 +215,9 @@ Public Class frmMain
         OpenFileEfrv.FileName = OpenFileEfrv.InitialDirectory + "\" + sett.EfrvFile
         If Not FileIO.FileSystem.FileExists(OpenFileEfrv.FileName) Then
             ans = MessageBox.Show("Do you want to browse your disk?", sett.EfrvFile & " file not found", MessageBoxButtons.YesNoCancel)
-            If ans = Windows.Forms.DialogResult.Yes Then OpenFileEfrv.ShowDialog()
-            ' Only No returns here. Yes and Cancel both go on to read whatever
-            ' OpenFileEfrv.FileName holds.
-            If ans = Windows.Forms.DialogResult.No Then Exit Sub
+            If ans = Windows.Forms.DialogResult.Yes Then ans = OpenFileEfrv.ShowDialog()
+            ' Only a file picked in the dialog is read: No, Cancel and a cancelled dialog return here.
+            If ans <> Windows.Forms.DialogResult.OK Then Exit Sub
         End If
         fpath = OpenFileEfrv.FileName
         sr = New IO.StreamReader(fpath)
@@ -255,9 +254,9 @@ Public Class frmMain
         OpenFileRfct.FileName = OpenFileRfct.InitialDirectory + "\" + sett.RfctFile
         If Not FileIO.FileSystem.FileExists(OpenFileRfct.FileName) Then
             ans = MessageBox.Show("Do you want to browse your disk?", "File .rfct not found", MessageBoxButtons.YesNoCancel)
-            If ans = Windows.Forms.DialogResult.Yes Then OpenFileRfct.ShowDialog()
-            ' Only No returns here. Yes and Cancel both go on to read OpenFileRfct.FileName.
-            If ans = Windows.Forms.DialogResult.No Then Exit Sub
+            If ans = Windows.Forms.DialogResult.Yes Then ans = OpenFileRfct.ShowDialog()
+            ' Only a file picked in the dialog is read: No, Cancel and a cancelled dialog return here.
+            If ans <> Windows.Forms.DialogResult.OK Then Exit Sub
         End If
         fpath = OpenFileRfct.FileName
         sr = New IO.StreamReader(fpath)
