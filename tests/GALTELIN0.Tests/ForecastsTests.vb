@@ -115,6 +115,30 @@ Public Class ForecastsTests
     End Sub
 
     <Fact>
+    Public Sub Startup_checks_stop_when_a_missing_forecast_file_is_not_browsed_for()
+        Dim dir = TestData.UseTempDataFolder()
+        File.Delete(Path.Combine(dir, "Parameters.efrv"))
+        File.Delete(Path.Combine(dir, "Correlations.rfct"))
+        Using main As New frmMain
+            ' Each "file not found" question is closed, which answers Cancel.
+            Dim t As New Windows.Forms.Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                       f.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            Try
+                main.CheckRetVolUpdate()
+                main.CheckRhoUpdate()
+            Finally
+                t.Dispose()
+            End Try
+            Assert.Equal({"Detected available Internet connection"}, main.GridAlerts.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Browser_shows_the_saved_9m_return_and_1w_volatility_over_12_months()
         Dim dir = TestData.UseTempDataFolder()
         Dim rv As New SavedRetsAndVols With {.Code = "AzE04", .Des = "Equity EU - Large cap", .LastUpdate = #12/11/2026#, .ExpRet9m = 5.4, .ExpVol1w = 2}
