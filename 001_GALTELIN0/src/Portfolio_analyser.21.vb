@@ -17,7 +17,7 @@ Partial Public Class Portfolio_analyser
         ' Markers are shrunk before any chart is painted so the efficient frontier stays readable
         ' at print size. OrangeRed points keep a slightly larger marker (3 against 1) so they
         ' remain distinguishable. This runs on every page, not only the page that paints EFChart.
-        If EFChart.Series.Count >= 0 And EFChart.Series(0).Name = "BaseEF" Then
+        If EFChart.Series.Count > 0 AndAlso EFChart.Series(0).Name = "BaseEF" Then
             For Each p As DataVisualization.Charting.DataPoint In EFChart.Series("BaseEF").Points
                 If p.MarkerColor = Color.OrangeRed Then
                     p.MarkerSize = 3
@@ -623,13 +623,18 @@ Partial Public Class Portfolio_analyser
 
         '************************************************************
 
-        If EFChart.Series.Count >= 0 And EFChart.Series(0).Name = "BaseEF" Then
+        If EFChart.Series.Count > 0 AndAlso EFChart.Series(0).Name = "BaseEF" Then
             For Each p As DataVisualization.Charting.DataPoint In EFChart.Series("BaseEF").Points
 
-                p.MarkerSize = 7
-                p.MarkerBorderWidth = 1
-                p.MarkerBorderColor = Color.DarkBlue
-                p.MarkerColor = Color.AliceBlue
+                If p.MarkerColor = Color.OrangeRed Then
+                    p.MarkerSize = 8
+                    p.MarkerBorderWidth = 2
+                Else
+                    p.MarkerSize = 7
+                    p.MarkerBorderWidth = 1
+                    p.MarkerBorderColor = Color.DarkBlue
+                    p.MarkerColor = Color.AliceBlue
+                End If
 
             Next
         End If
@@ -637,16 +642,26 @@ Partial Public Class Portfolio_analyser
         If EFChart.Series.Count > 1 Then
             For Each p As DataVisualization.Charting.DataPoint In EFChart.Series("EnhancedEF").Points
 
-                p.MarkerSize = 7
-                p.MarkerBorderWidth = 1
-                p.MarkerBorderColor = Color.DarkRed
-                p.MarkerColor = Color.Linen
+                If p.MarkerColor = Color.OrangeRed Then
+                    p.MarkerSize = 8
+                    p.MarkerBorderWidth = 2
+                Else
+                    p.MarkerSize = 7
+                    p.MarkerBorderWidth = 1
+                    p.MarkerBorderColor = Color.DarkRed
+                    p.MarkerColor = Color.Linen
+                End If
             Next
             For Each p As DataVisualization.Charting.DataPoint In EFChart.Series("ClientPtf").Points
-                p.MarkerSize = 10
-                p.MarkerBorderWidth = 2
-                p.MarkerBorderColor = Color.DarkBlue
-                p.MarkerColor = Color.AliceBlue
+                If p.MarkerColor = Color.OrangeRed Then
+                    p.MarkerSize = 12
+                    p.MarkerBorderWidth = 3
+                Else
+                    p.MarkerSize = 10
+                    p.MarkerBorderWidth = 2
+                    p.MarkerBorderColor = Color.DarkBlue
+                    p.MarkerColor = Color.AliceBlue
+                End If
             Next
         End If
 
