@@ -170,10 +170,12 @@ SkipCross:
                 Case "Fund"
 
                     PricingPosition = SicavOnlinePriceInfo(PtfLoaded(i).AssetID, PtfLoaded(i).AssetCrncy)
-                    If IsNumeric(PricingPosition.PriceVal) Then
+                    If IsNumeric(PricingPosition.PriceVal) And PricingPosition.PriceVal > 0 Then
 
                         SinglePosition.LastPrice = PricingPosition.PriceVal
 
+                    Else
+                        SinglePosition.LastPrice = PtfLoaded(i).LastPrice
                     End If
 
                     SinglePosition.LastPriceAdj = SinglePosition.LastPrice / SinglePosition.FxCrossRate
