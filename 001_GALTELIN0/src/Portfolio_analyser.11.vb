@@ -322,7 +322,7 @@ NextStep:
                     MyHolding.RefMktAdjExposure = MyHolding.Qty * MyHolding.LastPriceAdj * MyHolding.Beta
                 Case "Fund"
                     Dim MyFund As MktPrices = SicavOnlinePriceInfo(myptf(hln).AssetID, myptf(hln).AssetCrncy)
-                    If IsNumeric(MyFund.PriceVal) Then MyHolding.LastPrice = MyFund.PriceVal
+                    If IsNumeric(MyFund.PriceVal) And MyFund.PriceVal > 0 Then MyHolding.LastPrice = MyFund.PriceVal Else MyHolding.LastPrice = myptf(hln).LastPrice
                     MyHolding.LastPriceAdj = MyHolding.LastPrice / MyHolding.FxCrossRate
                     If MyHolding.AssetCrncy = "GBp" Then MyHolding.LastPriceAdj /= 100
                     MyHolding.RefMktAdjExposure = MyHolding.Qty * MyHolding.LastPriceAdj * MyHolding.Beta
