@@ -78,9 +78,10 @@ Public Class AnalyserTests
                                                                                End Function))
     End Sub
 
-    Private Function LoadMix(Optional unquotedBond As Boolean = False) As Portfolio_analyser
+    Private Function LoadMix(Optional unquotedBond As Boolean = False, Optional unpricedFund As Boolean = False) As Portfolio_analyser
         WriteMixPortfolio()
         If unquotedBond Then File.AppendAllLines(Path.Combine(dir, "PortfolioDB.cptf"), {File.ReadAllLines(Path.Combine(dir, "PortfolioDB.cptf"))(1).Replace("IT0004444444", "IT0009999999")})
+        If unpricedFund Then File.AppendAllLines(Path.Combine(dir, "PortfolioDB.cptf"), {File.ReadAllLines(Path.Combine(dir, "PortfolioDB.cptf"))(2).Replace("<AssetType>ETP", "<AssetType>Fund").Replace("IE0001234567", "LU0999999999").Replace("<HoldingID>3", "<HoldingID>4_1/1")})
         Dim f = Open()
         f.DataGridClients.CurrentCell = f.DataGridClients(0, 0)
         Invoke(f, "DataGridClients_CellClick", Nothing, New DataGridViewCellEventArgs(0, 0))
@@ -127,6 +128,18 @@ Public Class AnalyserTests
         ' The unquoted bond follows the priced ETP; its exposure comes from its own saved price (0,95).
         Dim f = LoadMix(True)
         Assert.Equal(10000 * 0.95, Num(f.iGholdings.Cells(3, "Exposure").Value), 2)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LoadedFund_NotPricedOnline_KeepsItsSavedPrice()
+        ' A fund no web source knows, after the priced ETP, is valued at its own saved price (80)
+        ' by either load button (row 3 is the fund's header row).
+        Dim f = LoadMix(unpricedFund:=True)
+        Assert.Equal(50 * 80.0, Num(f.iGholdings.Cells(4, "Exposure").Value), 2)
+        f.GridPtfNames.CurrentCell = f.GridPtfNames(0, 0)
+        ClickAnswering(f, "btnLoad2_Click")
+        Assert.Equal(50 * 80.0, Num(f.iGholdings.Cells(4, "Exposure").Value), 2)
         f.Close()
     End Sub
 
@@ -350,8 +363,11 @@ Public Class AnalyserTests
         Assert.True(Grid(f, "iGridHP").Rows.Count > 0)
         Assert.True(f.BTChart.Series.Count > 0)
 
-        ' The report: holdings page(s), then three more.
+        ' The report: holdings page(s), then three more; the picked point stays highlighted.
+        Dim pickedPoint = f.EFChart.Series("BaseEF").Points.Cast(Of DataVisualization.Charting.DataPoint).Single(Function(p) p.MarkerColor = Color.OrangeRed)
         Assert.Equal(4, PrintPages(f))
+        Assert.Equal(Color.OrangeRed, pickedPoint.MarkerColor)
+        Assert.Equal(8, pickedPoint.MarkerSize)
         f.Close()
     End Sub
 
