@@ -121,7 +121,7 @@ Partial Public Class PortfolioBuilder
         Dim tmpStr As String
         Dim tmpRes As DialogResult
 
-        tmpStr = CBmktName.SelectedItem.ToString
+        tmpStr = CStr(CBmktName.SelectedItem)
         Dim strMessage As String = "Add currently selected financial instruments to" & vbCr
         strMessage = strMessage & tmpStr & " ?"
         tmpRes = MsgBox(strMessage, MsgBoxStyle.OkCancel)
@@ -165,10 +165,10 @@ Partial Public Class PortfolioBuilder
         Dim tmpCrncy As String
         Dim idxRow As Integer
 
-        If Not IsNothing(DataGridClients.CurrentCell.RowIndex) Then
+        If Not IsNothing(DataGridClients.CurrentCell) Then
             idxRow = DataGridClients.CurrentCell.RowIndex
         Else
-
+            Exit Sub
         End If
 
         ' Column 0 holds the client code and column 3 holds the client's currency.
