@@ -60,6 +60,7 @@ Partial Public Class Portfolio_analyser
 
         Dim CurrentSettings As UserSettings = GetSavedUserSettings()
         Dim CurrentRow As Integer = 0
+        If IsNothing(DataGridClients.CurrentCell) Then GoTo error1
         CurrentRow = DataGridClients.CurrentCell.RowIndex
 
         ' An empty cell gives Nothing, which VB treats as equal to "". Either case stops before
