@@ -301,6 +301,23 @@ Public Class BuilderTests
     End Sub
 
     <Fact>
+    Public Sub BuilderClicksWithNothingChosenChangeNothing()
+        Using f As New PortfolioBuilder
+            f.SetupGridWeights()
+            ' A header of the empty clients grid (no current cell): no client is picked.
+            Invoke(f, "DataGridClients_CellClick", Nothing, New DataGridViewCellEventArgs(0, -1))
+            Assert.Equal("0", f.ptfClientCode.Text)
+            ' Add All before a market is chosen: nothing is added.
+            AnswerDialogs(Sub() Click(f, "btnAddAll_Click"))
+            Assert.Equal(0, f.GridHoldings.Rows.Count)
+        End Using
+        Using a As New Portfolio_analyser ' its clients grid, the same click
+            Invoke(a, "DataGridClients_CellClick", Nothing, New DataGridViewCellEventArgs(0, -1))
+            Assert.Empty(a.ListOfPtfByCode.Items)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PortfolioRiskIsTheWeightedCovarianceWithLeverageAndSign()
         Dim s1 = 0.02 * Math.Sqrt(52), s2 = 0.01 * Math.Sqrt(52)
         Dim aa = {New AssetAllocation With {.MktCodes = "AzE04", .ExpRet12m = 0.08, .ExpSigma12m = s1, .WghValues = 0.5, .WghSigns = 1, .Leverage = 2},
