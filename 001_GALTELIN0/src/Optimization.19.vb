@@ -85,6 +85,7 @@ Partial Public Class Optimization
             Dim ExpRetCheck As Boolean = True
 
 
+            Try
             If Check1.Checked Then
 
                 newMkt(i).Name = Me.ComboAsset1.Text
@@ -92,7 +93,7 @@ Partial Public Class Optimization
                 newMkt(i).AssetClass = GetMktClass(newMkt(i).Name)
                 ' Percent boxes are read as numbers after stripping "%", so "12.5%" becomes 12.5 /
                 ' 100 = 0.125. CDbl follows the current culture's decimal separator and throws
-                ' InvalidCastException on empty or non-numeric text.
+                ' InvalidCastException on empty or non-numeric text, which the Catch below reports.
                 newMkt(i).MinWgh = CDbl(Replace(Me.Min1.Text, "%", "")) / 100
                 newMkt(i).MaxWgh = CDbl(Replace(Me.Max1.Text, "%", "")) / 100
                 newMkt(i).Return1y = CDbl(Replace(Me.Ret1.Text, "%", "")) / 100
@@ -347,6 +348,14 @@ Partial Public Class Optimization
                 i += 1
 
             End If
+            Catch ex As InvalidCastException
+
+                'stampa msg
+                MsgBox("Inserire valori numerici per i mercati selezionati", MsgBoxStyle.Critical, "Ottimizzazione non eseguita")
+                btnBG.Text = "START"
+                Exit Sub
+
+            End Try
 
             'condizione esistenza rendimenti attesi positivi
             If ExpRetCheck And ShortCount = 0 Then
