@@ -339,4 +339,18 @@ Public Class OptimizationTests
         Assert.Equal(100 * Math.Exp(0.052), MC_SinglePath(100, 0.052, 0, 52)(52), 6)
     End Sub
 
+    <Fact>
+    Public Sub Frontier_NonNumericBox_RefusedAndStartsAgain()
+        DataWithMarkets()
+        Dim opt = OpenWithThreeMarkets()
+        Dim ret2 = opt.Ret2.Text
+        opt.Ret2.Text = "x"
+        Assert.Single(RunFrontier(opt))
+        Assert.Equal("START", opt.btnBG.Text)
+        opt.Ret2.Text = ret2
+        Assert.Empty(RunFrontier(opt))
+        Assert.True(opt.GridPortfolios.Rows.Count >= 5)
+        opt.Close()
+    End Sub
+
 End Class
