@@ -844,9 +844,10 @@ Partial Public Class Optimization
         If TimeBucket = "1 month" Then TimeBucket = "1m"
         If TimeBucket = "3 months" Then TimeBucket = "3m"
         If TimeBucket = "6 months" Then TimeBucket = "6m"
-        ' The profile passes when GetVar's result is at or above -VarMax / 100. Example: VarMax 5
-        ' gives a threshold of -0.05, so a result of -0.03 passes and -0.07 fails.
-        If PortfolioFunctions.GetVar(Prof1Ret, Prof1Sgm, ConfLevel, 1) >= (-1 * ClientRiskProfileArr(0).VarMax) / 100 Then Prof1Var = True
+        ' Return and sigma are rescaled to the profile's horizon. The profile passes when GetVar's
+        ' result is at or above -VarMax / 100. Example: VarMax 5 gives a threshold of -0.05, so a
+        ' result of -0.03 passes and -0.07 fails.
+        If PortfolioFunctions.GetVar(PortfolioFunctions.ReturnBaseChanged(Prof1Ret, "1y", TimeBucket), PortfolioFunctions.SigmaBasedChangedIID(Prof1Sgm, "1w", TimeBucket), ConfLevel, 1) >= (-1 * ClientRiskProfileArr(0).VarMax) / 100 Then Prof1Var = True
 
         Prof2Var = False
         ConfLevel = CDbl(Replace(ClientRiskProfileArr(1).VarConf, "%", ""))
@@ -855,7 +856,7 @@ Partial Public Class Optimization
         If TimeBucket = "1 month" Then TimeBucket = "1m"
         If TimeBucket = "3 months" Then TimeBucket = "3m"
         If TimeBucket = "6 months" Then TimeBucket = "6m"
-        If PortfolioFunctions.GetVar(Prof1Ret, Prof1Sgm, ConfLevel, 1) >= (-1 * ClientRiskProfileArr(1).VarMax) / 100 Then Prof2Var = True
+        If PortfolioFunctions.GetVar(PortfolioFunctions.ReturnBaseChanged(Prof1Ret, "1y", TimeBucket), PortfolioFunctions.SigmaBasedChangedIID(Prof1Sgm, "1w", TimeBucket), ConfLevel, 1) >= (-1 * ClientRiskProfileArr(1).VarMax) / 100 Then Prof2Var = True
 
         Prof3Var = False
         ConfLevel = CDbl(Replace(ClientRiskProfileArr(2).VarConf, "%", ""))
@@ -864,7 +865,7 @@ Partial Public Class Optimization
         If TimeBucket = "1 month" Then TimeBucket = "1m"
         If TimeBucket = "3 months" Then TimeBucket = "3m"
         If TimeBucket = "6 months" Then TimeBucket = "6m"
-        If PortfolioFunctions.GetVar(Prof1Ret, Prof1Sgm, ConfLevel, 1) >= (-1 * ClientRiskProfileArr(2).VarMax) / 100 Then Prof3Var = True
+        If PortfolioFunctions.GetVar(PortfolioFunctions.ReturnBaseChanged(Prof1Ret, "1y", TimeBucket), PortfolioFunctions.SigmaBasedChangedIID(Prof1Sgm, "1w", TimeBucket), ConfLevel, 1) >= (-1 * ClientRiskProfileArr(2).VarMax) / 100 Then Prof3Var = True
 
         Prof4Var = False
         ConfLevel = CDbl(Replace(ClientRiskProfileArr(3).VarConf, "%", ""))
@@ -873,7 +874,7 @@ Partial Public Class Optimization
         If TimeBucket = "1 month" Then TimeBucket = "1m"
         If TimeBucket = "3 months" Then TimeBucket = "3m"
         If TimeBucket = "6 months" Then TimeBucket = "6m"
-        If PortfolioFunctions.GetVar(Prof1Ret, Prof1Sgm, ConfLevel, 1) >= (-1 * ClientRiskProfileArr(3).VarMax) / 100 Then Prof4Var = True
+        If PortfolioFunctions.GetVar(PortfolioFunctions.ReturnBaseChanged(Prof1Ret, "1y", TimeBucket), PortfolioFunctions.SigmaBasedChangedIID(Prof1Sgm, "1w", TimeBucket), ConfLevel, 1) >= (-1 * ClientRiskProfileArr(3).VarMax) / 100 Then Prof4Var = True
 
         Prof5Var = False
         ConfLevel = CDbl(Replace(ClientRiskProfileArr(4).VarConf, "%", ""))
@@ -882,7 +883,7 @@ Partial Public Class Optimization
         If TimeBucket = "1 month" Then TimeBucket = "1m"
         If TimeBucket = "3 months" Then TimeBucket = "3m"
         If TimeBucket = "6 months" Then TimeBucket = "6m"
-        If PortfolioFunctions.GetVar(Prof1Ret, Prof1Sgm, ConfLevel, 1) >= (-1 * ClientRiskProfileArr(4).VarMax) / 100 Then Prof5Var = True
+        If PortfolioFunctions.GetVar(PortfolioFunctions.ReturnBaseChanged(Prof1Ret, "1y", TimeBucket), PortfolioFunctions.SigmaBasedChangedIID(Prof1Sgm, "1w", TimeBucket), ConfLevel, 1) >= (-1 * ClientRiskProfileArr(4).VarMax) / 100 Then Prof5Var = True
 
         Prof6Var = False
         ConfLevel = CDbl(Replace(ClientRiskProfileArr(5).VarConf, "%", ""))
@@ -891,7 +892,7 @@ Partial Public Class Optimization
         If TimeBucket = "1 month" Then TimeBucket = "1m"
         If TimeBucket = "3 months" Then TimeBucket = "3m"
         If TimeBucket = "6 months" Then TimeBucket = "6m"
-        If PortfolioFunctions.GetVar(Prof1Ret, Prof1Sgm, ConfLevel, 1) >= (-1 * ClientRiskProfileArr(5).VarMax) / 100 Then Prof6Var = True
+        If PortfolioFunctions.GetVar(PortfolioFunctions.ReturnBaseChanged(Prof1Ret, "1y", TimeBucket), PortfolioFunctions.SigmaBasedChangedIID(Prof1Sgm, "1w", TimeBucket), ConfLevel, 1) >= (-1 * ClientRiskProfileArr(5).VarMax) / 100 Then Prof6Var = True
 
         Prof7Var = False
         ConfLevel = CDbl(Replace(ClientRiskProfileArr(6).VarConf, "%", ""))
@@ -900,7 +901,7 @@ Partial Public Class Optimization
         If TimeBucket = "1 month" Then TimeBucket = "1m"
         If TimeBucket = "3 months" Then TimeBucket = "3m"
         If TimeBucket = "6 months" Then TimeBucket = "6m"
-        If PortfolioFunctions.GetVar(Prof1Ret, Prof1Sgm, ConfLevel, 1) >= (-1 * ClientRiskProfileArr(6).VarMax) / 100 Then Prof7Var = True
+        If PortfolioFunctions.GetVar(PortfolioFunctions.ReturnBaseChanged(Prof1Ret, "1y", TimeBucket), PortfolioFunctions.SigmaBasedChangedIID(Prof1Sgm, "1w", TimeBucket), ConfLevel, 1) >= (-1 * ClientRiskProfileArr(6).VarMax) / 100 Then Prof7Var = True
 
         ' Same exact-"N" rule: a disabled VaR check counts as passed.
         If ClientRiskProfileArr(0).Rule3ON = "N" Then Prof1Var = True
