@@ -353,4 +353,22 @@ Public Class OptimizationTests
         opt.Close()
     End Sub
 
+    <Fact>
+    Public Sub AveragePortfolio_VarRuleOnProfileHorizon()
+        Dim dir = DataWithMarkets()
+        ' Only the VaR rule on: P1 allows a 3% loss over 1 month at 95%, P7 30%.
+        Dim clrp = Path.Combine(dir, "CrpSettings.clrp")
+        File.WriteAllText(clrp, File.ReadAllText(clrp).Replace("<Rule1Active>Y</>", "<Rule1Active>N</>").Replace("<Rule2Active>Y</>", "<Rule2Active>N</>"))
+        Dim opt = OpenWithThreeMarkets()
+        RunFrontier(opt)
+        ClickPortfolio(opt, opt.GridPortfolios.Rows.Count - 1)
+        ClickAnswering(opt, "AddToAvg_Click")
+        ' The riskiest portfolio, 8% and 18% a year, over 1 month: 8%/12 - 1.6449 * 18% * sqrt(1/12) = -7.9%.
+        Dim ret = Pct(opt.TxtAvgRet.Text), vol = Pct(opt.TxtAvgVol.Text)
+        Assert.InRange(GetVar(ReturnBaseChanged(ret, "1y", "1m"), SigmaBasedChangedIID(vol, "1y", "1m"), 0.95, 1), -0.3, -0.03)
+        Assert.Equal("non adeguato per rischio molto basso", opt.ToolTip1.GetToolTip(opt.P1lbl))
+        Assert.Equal("adeguato per rischio molto alto", opt.ToolTip1.GetToolTip(opt.P7lbl))
+        opt.Close()
+    End Sub
+
 End Class
