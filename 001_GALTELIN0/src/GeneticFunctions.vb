@@ -758,11 +758,21 @@ Module GeneticFunctions
 
         'loop trough the initial array and check for duplicates
         Dim DuplicateChecked As Boolean
-        For i = 0 To InitialIndividual.MktArray.GetUpperBound(0) - 1
-            For j = 1 To InitialIndividual.MktArray.GetUpperBound(0)
-                DuplicateChecked = False
-                If CheckedIndividual.MktArray(i) = InitialIndividual.MktArray(j) Then DuplicateChecked = True
+        For j = 1 To InitialIndividual.MktArray.GetUpperBound(0)
+            DuplicateChecked = False
+            For i = 0 To CheckedIndividual.MktArray.GetUpperBound(0)
+                If CheckedIndividual.MktArray(i) = InitialIndividual.MktArray(j) Then
+                    DuplicateChecked = True
+                    ' The duplicate's weight joins its first occurrence, so the weights still sum to 100.
+                    CheckedIndividual.WghArray(i) = CheckedIndividual.WghArray(i) + InitialIndividual.WghArray(j)
+                End If
             Next
+            If Not DuplicateChecked Then
+                ReDim Preserve CheckedIndividual.MktArray(CheckedIndividual.MktArray.GetUpperBound(0) + 1)
+                ReDim Preserve CheckedIndividual.WghArray(CheckedIndividual.WghArray.GetUpperBound(0) + 1)
+                CheckedIndividual.MktArray(CheckedIndividual.MktArray.GetUpperBound(0)) = InitialIndividual.MktArray(j)
+                CheckedIndividual.WghArray(CheckedIndividual.WghArray.GetUpperBound(0)) = InitialIndividual.WghArray(j)
+            End If
         Next
 
         Return CheckedIndividual
