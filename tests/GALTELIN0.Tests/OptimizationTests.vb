@@ -371,4 +371,13 @@ Public Class OptimizationTests
         opt.Close()
     End Sub
 
+    <Fact>
+    Public Sub Genetic_RemoveDuplicates_KeepsEachMarketOnceWithItsWeights()
+        ' A market drawn twice keeps one slot holding both weights; the others keep theirs.
+        Dim ind As New Individual With {.MktArray = {Codes(0), Codes(1), Codes(0), Codes(2)}, .WghArray = {20, 30, 40, 10}}
+        Dim r = RemoveDuplicates(ind)
+        Assert.Equal({Codes(0), Codes(1), Codes(2)}, r.MktArray)
+        Assert.Equal({60, 30, 10}, r.WghArray)
+    End Sub
+
 End Class
