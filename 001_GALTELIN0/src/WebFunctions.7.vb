@@ -45,19 +45,25 @@ Partial Module WebFunctions
             Array.Sort(Objarray5)
             ' Each field is compared by exact equality with the maximum, which works because the
             ' array holds the very same Double values. A field changes only inside its own test,
-            ' so an earlier update does not affect later comparisons. In the example, equity 0.50
-            ' is the largest and becomes 0.51, bringing the total to 1.00.
+            ' so an earlier update does not affect later comparisons. The first field equal to the
+            ' maximum takes the whole gap and clears MissingPct, so buckets tied for the largest
+            ' weight do not each receive it. In the example, equity 0.50 is the largest and
+            ' becomes 0.51, bringing the total to 1.00.
             If Sicav.CLASS_ALLOCATION.BondWgh = Objarray5(Objarray5.Length - 1) Then
                 Sicav.CLASS_ALLOCATION.BondWgh += MissingPct
+                MissingPct = 0
             End If
             If Sicav.CLASS_ALLOCATION.CashWgh = Objarray5(Objarray5.Length - 1) Then
                 Sicav.CLASS_ALLOCATION.CashWgh += MissingPct
+                MissingPct = 0
             End If
             If Sicav.CLASS_ALLOCATION.EquityWgh = Objarray5(Objarray5.Length - 1) Then
                 Sicav.CLASS_ALLOCATION.EquityWgh += MissingPct
+                MissingPct = 0
             End If
             If Sicav.CLASS_ALLOCATION.OtherWgh = Objarray5(Objarray5.Length - 1) Then
                 Sicav.CLASS_ALLOCATION.OtherWgh += MissingPct
+                MissingPct = 0
             End If
 
             '-----------------------------------------------------------------------------------------------
@@ -90,46 +96,57 @@ Partial Module WebFunctions
             Array.Sort(Objarray)
             If Sicav.SECTOR_ALLOCATION.CICLICI_WGH = Objarray(Objarray.Length - 1) Then
                 Sicav.SECTOR_ALLOCATION.CICLICI_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.SECTOR_ALLOCATION.DIFENSIVI_WGH = Objarray(Objarray.Length - 1) Then
                 Sicav.SECTOR_ALLOCATION.DIFENSIVI_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.SECTOR_ALLOCATION.ENERGIA_WGH = Objarray(Objarray.Length - 1) Then
                 Sicav.SECTOR_ALLOCATION.ENERGIA_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.SECTOR_ALLOCATION.FINANZIARI_WGH = Objarray(Objarray.Length - 1) Then
                 Sicav.SECTOR_ALLOCATION.FINANZIARI_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.SECTOR_ALLOCATION.IMMOBILIARI_WGH = Objarray(Objarray.Length - 1) Then
                 Sicav.SECTOR_ALLOCATION.IMMOBILIARI_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.SECTOR_ALLOCATION.INDUSTRIALI_WGH = Objarray(Objarray.Length - 1) Then
                 Sicav.SECTOR_ALLOCATION.INDUSTRIALI_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.SECTOR_ALLOCATION.MATERIALI_DI_BASE_WGH = Objarray(Objarray.Length - 1) Then
                 Sicav.SECTOR_ALLOCATION.MATERIALI_DI_BASE_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.SECTOR_ALLOCATION.SANITA_WGH = Objarray(Objarray.Length - 1) Then
                 Sicav.SECTOR_ALLOCATION.SANITA_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.SECTOR_ALLOCATION.TECNOLOGICI_WGH = Objarray(Objarray.Length - 1) Then
                 Sicav.SECTOR_ALLOCATION.TECNOLOGICI_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.SECTOR_ALLOCATION.TELCOM_WGH = Objarray(Objarray.Length - 1) Then
                 Sicav.SECTOR_ALLOCATION.TELCOM_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.SECTOR_ALLOCATION.UTILITIES_WGH = Objarray(Objarray.Length - 1) Then
                 Sicav.SECTOR_ALLOCATION.UTILITIES_WGH += MissingPct
+                MissingPct = 0
             End If
 
             '-----------------------------------------------------------------------------------------------
@@ -164,54 +181,67 @@ Partial Module WebFunctions
             Array.Sort(Objarray2)
             If Sicav.GEO_ALLOCATION.AFRICA_WGH = Objarray2(Objarray2.Length - 1) Then
                 Sicav.GEO_ALLOCATION.AFRICA_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.GEO_ALLOCATION.ASIA_DM_WGH = Objarray2(Objarray2.Length - 1) Then
                 Sicav.GEO_ALLOCATION.ASIA_DM_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.GEO_ALLOCATION.ASIA_EM_WGH = Objarray2(Objarray2.Length - 1) Then
                 Sicav.GEO_ALLOCATION.ASIA_EM_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.GEO_ALLOCATION.AUSTRALASIA_WGH = Objarray2(Objarray2.Length - 1) Then
                 Sicav.GEO_ALLOCATION.AUSTRALASIA_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.GEO_ALLOCATION.CANADA_WGH = Objarray2(Objarray2.Length - 1) Then
                 Sicav.GEO_ALLOCATION.CANADA_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.GEO_ALLOCATION.EUROZONA_WGH = Objarray2(Objarray2.Length - 1) Then
                 Sicav.GEO_ALLOCATION.EUROZONA_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.GEO_ALLOCATION.EU_EM_WGH = Objarray2(Objarray2.Length - 1) Then
                 Sicav.GEO_ALLOCATION.EU_EM_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.GEO_ALLOCATION.EU_ExEUR_WGH = Objarray2(Objarray2.Length - 1) Then
                 Sicav.GEO_ALLOCATION.EU_ExEUR_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.GEO_ALLOCATION.JAPAN_WGH = Objarray2(Objarray2.Length - 1) Then
                 Sicav.GEO_ALLOCATION.JAPAN_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.GEO_ALLOCATION.LATAM_WGH = Objarray2(Objarray2.Length - 1) Then
                 Sicav.GEO_ALLOCATION.LATAM_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.GEO_ALLOCATION.MIDDLE_EAST_WGH = Objarray2(Objarray2.Length - 1) Then
                 Sicav.GEO_ALLOCATION.MIDDLE_EAST_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.GEO_ALLOCATION.UK_WGH = Objarray2(Objarray2.Length - 1) Then
                 Sicav.GEO_ALLOCATION.UK_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.GEO_ALLOCATION.USA_WGH = Objarray2(Objarray2.Length - 1) Then
                 Sicav.GEO_ALLOCATION.USA_WGH += MissingPct
+                MissingPct = 0
             End If
 
             '-----------------------------------------------------------------------------------------------
@@ -235,22 +265,27 @@ Partial Module WebFunctions
             Array.Sort(Objarray3)
             If Sicav.MKT_CAP.BIG_WGH = Objarray3(Objarray3.Length - 1) Then
                 Sicav.MKT_CAP.BIG_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.MKT_CAP.GIANT_WGH = Objarray3(Objarray3.Length - 1) Then
                 Sicav.MKT_CAP.GIANT_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.MKT_CAP.MEDIUM_WGH = Objarray3(Objarray3.Length - 1) Then
                 Sicav.MKT_CAP.MEDIUM_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.MKT_CAP.MICRO_WGH = Objarray3(Objarray3.Length - 1) Then
                 Sicav.MKT_CAP.MICRO_WGH += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.MKT_CAP.SMALL_WGH = Objarray3(Objarray3.Length - 1) Then
                 Sicav.MKT_CAP.SMALL_WGH += MissingPct
+                MissingPct = 0
             End If
 
             '-----------------------------------------------------------------------------------------------
@@ -332,86 +367,107 @@ Partial Module WebFunctions
             Array.Sort(Objarray4)
             If Sicav.CPN_ALLOCATION.da0a05 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da0a05 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da05a1 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da05a1 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da1a15 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da1a15 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da15a20 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da15a20 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da20a25 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da20a25 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da25a30 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da25a30 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da30a35 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da30a35 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da35a40 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da35a40 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da40a45 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da40a45 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da45a50 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da45a50 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da50a55 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da50a55 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da55a60 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da55a60 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da60a65 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da60a65 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da65a70 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da65a70 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da70a75 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da70a75 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da75a80 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da75a80 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da80a85 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da80a85 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da85a90 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da85a90 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da90a95 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da90a95 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.da95a10 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.da95a10 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.CPN_ALLOCATION.Oltre10 = Objarray4(Objarray4.Length - 1) Then
                 Sicav.CPN_ALLOCATION.Oltre10 += MissingPct
+                MissingPct = 0
             End If
 
             '-----------------------------------------------------------------------------------------------
@@ -440,34 +496,42 @@ Partial Module WebFunctions
             Array.Sort(Objarray7)
             If Sicav.MATURITY_ALLOCATION.PCT_1_3 = Objarray7(Objarray7.Length - 1) Then
                 Sicav.MATURITY_ALLOCATION.PCT_1_3 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.MATURITY_ALLOCATION.PCT_3_5 = Objarray7(Objarray7.Length - 1) Then
                 Sicav.MATURITY_ALLOCATION.PCT_3_5 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.MATURITY_ALLOCATION.PCT_5_7 = Objarray7(Objarray7.Length - 1) Then
                 Sicav.MATURITY_ALLOCATION.PCT_5_7 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.MATURITY_ALLOCATION.PCT_7_10 = Objarray7(Objarray7.Length - 1) Then
                 Sicav.MATURITY_ALLOCATION.PCT_7_10 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.MATURITY_ALLOCATION.PCT_10_15 = Objarray7(Objarray7.Length - 1) Then
                 Sicav.MATURITY_ALLOCATION.PCT_10_15 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.MATURITY_ALLOCATION.PCT_15_20 = Objarray7(Objarray7.Length - 1) Then
                 Sicav.MATURITY_ALLOCATION.PCT_15_20 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.MATURITY_ALLOCATION.PCT_20_30 = Objarray7(Objarray7.Length - 1) Then
                 Sicav.MATURITY_ALLOCATION.PCT_20_30 += MissingPct
+                MissingPct = 0
             End If
 
             If Sicav.MATURITY_ALLOCATION.PCT_oltre30 = Objarray7(Objarray7.Length - 1) Then
                 Sicav.MATURITY_ALLOCATION.PCT_oltre30 += MissingPct
+                MissingPct = 0
             End If
 
         End If
