@@ -319,10 +319,11 @@ Partial Module WebFunctions
                 Sicav.RTG_ALLOCATION.B_minus = -1
 
             End If
-            ' The rating gap always goes to NR and never to the largest bucket. Math.Abs turns the
-            ' negative shortfall into the amount added, so a total of 0.97 gives NR += 0.03. With
-            ' no data, NR ends at 1 while every rated bucket holds -1.
-            Sicav.RTG_ALLOCATION.NR += Math.Abs(MissingPct)
+            ' The rating gap always goes to NR and never to the largest bucket. Subtracting
+            ' MissingPct adds a shortfall and takes off an excess, so a total of 0.97 gives
+            ' NR += 0.03 and 1.03 gives NR -= 0.03. With no data, NR ends at 1 while every rated
+            ' bucket holds -1.
+            Sicav.RTG_ALLOCATION.NR -= MissingPct
 
             '-----------------------------------------------------------------------------------------------
             'COUPON
