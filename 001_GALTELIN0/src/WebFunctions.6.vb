@@ -121,10 +121,11 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         ' A value fragment longer than 100 characters is not a single value cell, so the row is
-         ' logged in ERROR_CODE and the weight is left as it was. The pipe-delimited tags let
-         ' several missing rows accumulate in one string.
-         If Len(value) > 100 Then
+         ' A value fragment longer than 100 characters is not a single value cell, nor is the
+         ' "no data" marker ExtractString returns when the page holds no cell end at all, so the
+         ' row is logged in ERROR_CODE and the weight is left as it was. The pipe-delimited tags
+         ' let several missing rows accumulate in one string.
+         If Len(value) > 100 Or value = "no data" Then
             rin.CLASS_ALLOCATION.ERROR_CODE = rin.CLASS_ALLOCATION.ERROR_CODE & "|0 Equity|"
          Else
             strtoFind = ">"
@@ -140,7 +141,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CLASS_ALLOCATION.ERROR_CODE = rin.CLASS_ALLOCATION.ERROR_CODE & "|0 Preferred equity|"
          Else
             strtoFind = ">"
@@ -153,7 +154,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CLASS_ALLOCATION.ERROR_CODE = rin.CLASS_ALLOCATION.ERROR_CODE & "|0 Bond|"
          Else
             strtoFind = ">"
@@ -167,7 +168,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CLASS_ALLOCATION.ERROR_CODE = rin.CLASS_ALLOCATION.ERROR_CODE & "|0 Convertible bond|"
          Else
             strtoFind = ">"
@@ -180,7 +181,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CLASS_ALLOCATION.ERROR_CODE = rin.CLASS_ALLOCATION.ERROR_CODE & "|0 Cash|"
          Else
             strtoFind = ">"
@@ -195,7 +196,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CLASS_ALLOCATION.ERROR_CODE = rin.CLASS_ALLOCATION.ERROR_CODE & "|0 Other investments|"
          Else
             strtoFind = ">"
@@ -209,7 +210,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.MATURITY_ALLOCATION.ERROR_CODE = rin.MATURITY_ALLOCATION.ERROR_CODE & "|no 1-3 data|"
          Else
             ' Maturity rows use "> " with a trailing space as the start marker, unlike the
@@ -225,7 +226,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.MATURITY_ALLOCATION.ERROR_CODE = rin.MATURITY_ALLOCATION.ERROR_CODE & "|no 3-5 data|"
          Else
             strtoFind = "> "
@@ -238,7 +239,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.MATURITY_ALLOCATION.ERROR_CODE = rin.MATURITY_ALLOCATION.ERROR_CODE & "|no 5-7 data|"
          Else
             strtoFind = "> "
@@ -251,7 +252,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.MATURITY_ALLOCATION.ERROR_CODE = rin.MATURITY_ALLOCATION.ERROR_CODE & "|no 7-10 data|"
          Else
             strtoFind = "> "
@@ -263,7 +264,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.MATURITY_ALLOCATION.ERROR_CODE = rin.MATURITY_ALLOCATION.ERROR_CODE & "|no 10-15 data|"
          Else
             strtoFind = "> "
@@ -276,7 +277,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.MATURITY_ALLOCATION.ERROR_CODE = rin.MATURITY_ALLOCATION.ERROR_CODE & "|no 15-20 data|"
          Else
             strtoFind = "> "
@@ -288,7 +289,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.MATURITY_ALLOCATION.ERROR_CODE = rin.MATURITY_ALLOCATION.ERROR_CODE & "|no 20-30 data|"
          Else
             strtoFind = "> "
@@ -300,7 +301,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.MATURITY_ALLOCATION.ERROR_CODE = rin.MATURITY_ALLOCATION.ERROR_CODE & "|no 30+ data|"
          Else
             strtoFind = "> "
@@ -313,7 +314,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.RTG_ALLOCATION.ERROR_CODE = rin.RTG_ALLOCATION.ERROR_CODE & "|no AAA data|"
          Else
             strtoFind = ">"
@@ -325,7 +326,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.RTG_ALLOCATION.ERROR_CODE = rin.RTG_ALLOCATION.ERROR_CODE & "|no AA data|"
          Else
             strtoFind = ">"
@@ -339,7 +340,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.RTG_ALLOCATION.ERROR_CODE = rin.RTG_ALLOCATION.ERROR_CODE & "|no A data|"
          Else
             strtoFind = ">"
@@ -351,7 +352,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.RTG_ALLOCATION.ERROR_CODE = rin.RTG_ALLOCATION.ERROR_CODE & "|no BBB data|"
          Else
             strtoFind = ">"
@@ -363,7 +364,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.RTG_ALLOCATION.ERROR_CODE = rin.RTG_ALLOCATION.ERROR_CODE & "|no BB data|"
          Else
             strtoFind = ">"
@@ -375,7 +376,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.RTG_ALLOCATION.ERROR_CODE = rin.RTG_ALLOCATION.ERROR_CODE & "|no B data|"
          Else
             strtoFind = ">"
@@ -387,7 +388,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.RTG_ALLOCATION.ERROR_CODE = rin.RTG_ALLOCATION.ERROR_CODE & "|no B- data|"
          Else
             strtoFind = ">"
@@ -402,7 +403,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 0%-1% data|"
          Else
             strtoFind = ">"
@@ -417,7 +418,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 0.5%-1% data|"
          Else
             strtoFind = ">"
@@ -429,7 +430,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 1%-1.5% data|"
          Else
             strtoFind = ">"
@@ -441,7 +442,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 1.5%-2% data|"
          Else
             strtoFind = ">"
@@ -453,7 +454,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 2%-2.5% data|"
          Else
             strtoFind = ">"
@@ -465,7 +466,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 2.5%-3% data|"
          Else
             strtoFind = ">"
@@ -477,7 +478,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 3%-3.5% data|"
          Else
             strtoFind = ">"
@@ -489,7 +490,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 3.5%-4% data|"
          Else
             strtoFind = ">"
@@ -501,7 +502,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 4%-4.5% data|"
          Else
             strtoFind = ">"
@@ -514,7 +515,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 4.5%-5% data|"
          Else
             strtoFind = ">"
@@ -526,7 +527,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 5%-5.5% data|"
          Else
             strtoFind = ">"
@@ -538,7 +539,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 5.5%-6% data|"
          Else
             strtoFind = ">"
@@ -551,7 +552,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 6%-6.5% data|"
          Else
             strtoFind = ">"
@@ -564,7 +565,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 6.5%-7% data|"
          Else
             strtoFind = ">"
@@ -577,7 +578,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 7%-7.5% data|"
          Else
             strtoFind = ">"
@@ -590,7 +591,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 7.5%-8% data|"
          Else
             strtoFind = ">"
@@ -602,7 +603,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 8%-8.5% data|"
          Else
             strtoFind = ">"
@@ -614,7 +615,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 8.5%-9% data|"
          Else
             strtoFind = ">"
@@ -626,7 +627,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 9%-9.5% data|"
          Else
             strtoFind = ">"
@@ -638,7 +639,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 9.5%-10% data|"
          Else
             strtoFind = ">"
@@ -650,7 +651,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.CPN_ALLOCATION.ERROR_CODE = rin.CPN_ALLOCATION.ERROR_CODE & "|no 10%+ data|"
          Else
             strtoFind = ">"
@@ -664,7 +665,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.MKT_CAP.ERROR_CODE = rin.MKT_CAP.ERROR_CODE & "|no Giant.cap data|"
          Else
             strtoFind = ">"
@@ -676,7 +677,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.MKT_CAP.ERROR_CODE = rin.MKT_CAP.ERROR_CODE & "|no Big.cap data|"
          Else
             strtoFind = ">"
@@ -688,7 +689,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.MKT_CAP.ERROR_CODE = rin.MKT_CAP.ERROR_CODE & "|no Mid.cap data|"
          Else
             strtoFind = ">"
@@ -700,7 +701,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.MKT_CAP.ERROR_CODE = rin.MKT_CAP.ERROR_CODE & "|no Small.cap data|"
          Else
             strtoFind = ">"
@@ -713,7 +714,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.MKT_CAP.ERROR_CODE = rin.MKT_CAP.ERROR_CODE & "|no Micro.cap data|"
          Else
             strtoFind = ">"
@@ -727,7 +728,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.GEO_ALLOCATION.ERROR_CODE = rin.GEO_ALLOCATION.ERROR_CODE & "|no Africa wgh|"
          Else
             strtoFind = "> "
@@ -740,7 +741,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.GEO_ALLOCATION.ERROR_CODE = rin.GEO_ALLOCATION.ERROR_CODE & "|no Asia DM wgh|"
          Else
             strtoFind = "> "
@@ -753,7 +754,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.GEO_ALLOCATION.ERROR_CODE = rin.GEO_ALLOCATION.ERROR_CODE & "|no Asia EM wgh|"
          Else
             strtoFind = "> "
@@ -766,7 +767,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.GEO_ALLOCATION.ERROR_CODE = rin.GEO_ALLOCATION.ERROR_CODE & "|no Australasia wgh|"
          Else
             strtoFind = "> "
@@ -779,7 +780,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.GEO_ALLOCATION.ERROR_CODE = rin.GEO_ALLOCATION.ERROR_CODE & "|no Canada wgh|"
          Else
             strtoFind = "> "
@@ -792,7 +793,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.GEO_ALLOCATION.ERROR_CODE = rin.GEO_ALLOCATION.ERROR_CODE & "|no Eurozone wgh|"
          Else
             strtoFind = "> "
@@ -805,7 +806,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.GEO_ALLOCATION.ERROR_CODE = rin.GEO_ALLOCATION.ERROR_CODE & "|no Europe EM wgh|"
          Else
             strtoFind = "> "
@@ -818,7 +819,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.GEO_ALLOCATION.ERROR_CODE = rin.GEO_ALLOCATION.ERROR_CODE & "|no EuropeExEur wgh|"
          Else
             strtoFind = "> "
@@ -831,7 +832,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.GEO_ALLOCATION.ERROR_CODE = rin.GEO_ALLOCATION.ERROR_CODE & "|no Japan wgh|"
          Else
             strtoFind = "> "
@@ -844,7 +845,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.GEO_ALLOCATION.ERROR_CODE = rin.GEO_ALLOCATION.ERROR_CODE & "|no LatAm wgh|"
          Else
             strtoFind = "> "
@@ -857,7 +858,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.GEO_ALLOCATION.ERROR_CODE = rin.GEO_ALLOCATION.ERROR_CODE & "|no MiddleEast wgh|"
          Else
             strtoFind = "> "
@@ -870,7 +871,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.GEO_ALLOCATION.ERROR_CODE = rin.GEO_ALLOCATION.ERROR_CODE & "|no UK wgh|"
          Else
             strtoFind = "> "
@@ -883,7 +884,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.GEO_ALLOCATION.ERROR_CODE = rin.GEO_ALLOCATION.ERROR_CODE & "|no USA wgh|"
          Else
             strtoFind = "> "
@@ -897,7 +898,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.SECTOR_ALLOCATION.ERROR_CODE = rin.SECTOR_ALLOCATION.ERROR_CODE & "|no Consumer Staples wgh|"
          Else
             strtoFind = "> "
@@ -910,7 +911,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.SECTOR_ALLOCATION.ERROR_CODE = rin.SECTOR_ALLOCATION.ERROR_CODE & "|no Healthcare wgh|"
          Else
             strtoFind = "> "
@@ -923,7 +924,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.SECTOR_ALLOCATION.ERROR_CODE = rin.SECTOR_ALLOCATION.ERROR_CODE & "|no Technology wgh|"
          Else
             strtoFind = "> "
@@ -936,7 +937,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.SECTOR_ALLOCATION.ERROR_CODE = rin.SECTOR_ALLOCATION.ERROR_CODE & "|no Financials wgh|"
          Else
             strtoFind = "> "
@@ -949,7 +950,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.SECTOR_ALLOCATION.ERROR_CODE = rin.SECTOR_ALLOCATION.ERROR_CODE & "|no Industrials wgh|"
          Else
             strtoFind = "> "
@@ -962,7 +963,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.SECTOR_ALLOCATION.ERROR_CODE = rin.SECTOR_ALLOCATION.ERROR_CODE & "|no Cyclicals wgh|"
          Else
             strtoFind = "> "
@@ -975,7 +976,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.SECTOR_ALLOCATION.ERROR_CODE = rin.SECTOR_ALLOCATION.ERROR_CODE & "|no Telco wgh|"
          Else
             strtoFind = "> "
@@ -988,7 +989,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.SECTOR_ALLOCATION.ERROR_CODE = rin.SECTOR_ALLOCATION.ERROR_CODE & "|no Base Materials wgh|"
          Else
             strtoFind = "> "
@@ -1001,7 +1002,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.SECTOR_ALLOCATION.ERROR_CODE = rin.SECTOR_ALLOCATION.ERROR_CODE & "|no Real Estate wgh|"
          Else
             strtoFind = "> "
@@ -1014,7 +1015,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.SECTOR_ALLOCATION.ERROR_CODE = rin.SECTOR_ALLOCATION.ERROR_CODE & "|no Energy wgh|"
          Else
             strtoFind = "> "
@@ -1027,7 +1028,7 @@ Partial Module WebFunctions
          strtoFind2 = "</td>"
          value = ExtractString(MySourceCodePort, strtoFind, strtoFind2)
          value = CleanedText(value)
-         If Len(value) > 100 Then
+         If Len(value) > 100 Or value = "no data" Then
             rin.SECTOR_ALLOCATION.ERROR_CODE = rin.SECTOR_ALLOCATION.ERROR_CODE & "|no Utilities wgh|"
          Else
             strtoFind = "> "
