@@ -313,4 +313,20 @@ Public Class WebTests
             Assert.True(user.UserExpiry < Today)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Fund_analysis_breakdown_whose_buckets_tie_totals_one()
+        Using New Culture()
+            ' The balanced fund's page lists no coupon: its 21 coupon buckets all tie at 0.
+            Dim c = WebFunctions.SicavOnlineFullInfo("IE0345678912", "USD", False).CPN_ALLOCATION
+            Assert.Equal(1.0, GetType(WebFunctions.CouponAlloc).GetFields().Where(Function(fi) fi.FieldType Is GetType(Double)).Sum(Function(fi) CDbl(fi.GetValue(c))), 6)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Rating_weights_above_one_are_brought_back_to_one_through_NR()
+        Dim f As New WebFunctions.Fund
+        f.RTG_ALLOCATION.AAA = 0.6 : f.RTG_ALLOCATION.AA = 0.38 : f.RTG_ALLOCATION.NR = 0.05
+        Assert.Equal(0.02, WebFunctions.FixPercentValues(f).RTG_ALLOCATION.NR, 10)
+    End Sub
 End Class
