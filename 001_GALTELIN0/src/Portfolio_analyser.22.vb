@@ -35,8 +35,8 @@ Partial Public Class Portfolio_analyser
 
         Dim PtfName As String
 
-        ' A row must be selected in GridPtfNames.
-        PtfName = GridPtfNames.Item(0, GridPtfNames.CurrentCell.RowIndex).Value
+        ' A row must be selected in GridPtfNames; an empty grid has none.
+        If Not IsNothing(GridPtfNames.CurrentCell) Then PtfName = GridPtfNames.Item(0, GridPtfNames.CurrentCell.RowIndex).Value
 
         ' Returning here leaves the panel toggled and the holdings grid already cleared.
         If PtfName = "" Then
