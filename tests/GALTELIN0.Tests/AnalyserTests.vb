@@ -154,6 +154,16 @@ Public Class AnalyserTests
         f.Close()
     End Sub
 
+    <Fact>
+    Public Sub LoadByPortfolioName_NoPortfolioSaved_AsksForOne()
+        Dim f = Open()
+        Assert.Equal(0, f.GridPtfNames.Rows.Count)
+        answerer.Stop()
+        Assert.Single(ClickAnswering(f, "btnLoad2_Click"))
+        answerer.Start()
+        f.Close()
+    End Sub
+
     ' Saving a portfolio ----------------------------------------------------------------------
 
     <Fact>
