@@ -465,13 +465,13 @@ Public Class Morningstar
         End If
         ' Whatever the kept area entries leave below 100 goes to the world index. Example: kept
         ' weights of 40, 25 and 20 leave 15. A total of 100 or more adds nothing and trims
-        ' nothing.
+        ' nothing. With no entry kept, the index fills the empty slot 0 at 100.
         Dim totWgh As Double = 0
         For a = 0 To (geoBMKs.Length - 1)
             totWgh += geoBMKs(a).MktWgh
         Next
         If totWgh < 100 Then
-            ReDim Preserve geoBMKs(geoBMKs.GetUpperBound(0) + 1)
+            If geoBMKs(geoBMKs.GetUpperBound(0)).MktName <> "" Then ReDim Preserve geoBMKs(geoBMKs.GetUpperBound(0) + 1)
             geoBMKs(geoBMKs.GetUpperBound(0)).MktName = "Equity Global World Index"
             geoBMKs(geoBMKs.GetUpperBound(0)).MktCode = "AzW01"
             geoBMKs(geoBMKs.GetUpperBound(0)).MktWgh = (100 - totWgh)
