@@ -479,7 +479,9 @@ Public Class Morningstar
         End If
 
         '###   DEFINIZIONE DEI BENCHMARK FINALI   ###
-        Dim eqWgh As Double = (objFund.CLASS_ALLOCATION.EquityWgh / (objFund.CLASS_ALLOCATION.BondWgh + objFund.CLASS_ALLOCATION.EquityWgh))
+        ' A fund with neither equity nor bonds (cash only) has no equity share: its liquidity
+        ' takes the whole bond part.
+        Dim eqWgh As Double = If(objFund.CLASS_ALLOCATION.BondWgh + objFund.CLASS_ALLOCATION.EquityWgh = 0, 0, (objFund.CLASS_ALLOCATION.EquityWgh / (objFund.CLASS_ALLOCATION.BondWgh + objFund.CLASS_ALLOCATION.EquityWgh)))
         eqWgh = Math.Round(eqWgh, 2)
         Dim bondWgh As Double = 1 - eqWgh
 
