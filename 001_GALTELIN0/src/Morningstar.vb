@@ -559,8 +559,8 @@ Public Class Morningstar
             End If
         Next
         ' Entries are handled by code. OEU02 keeps its own benchmark. OEU01 is swapped for a
-        ' corporate benchmark picked from the average rating and duration. Any other code rebuilds
-        ' the debt list.
+        ' corporate benchmark picked from the average rating and duration. Any other Debt or
+        ' Liquidity entry keeps its own code.
         For a = 0 To (catLevelBMKs.Length - 1)
             Select Case catLevelBMKs(a).MktCode
                 Case "OEU02"
@@ -606,12 +606,10 @@ Public Class Morningstar
                     End If
 
                 Case Else
-                    ' Each pass through here rebuilds debtBMKs from scratch with every Debt and
-                    ' Liquidity entry of the category. Several passes therefore give the same
-                    ' list, and any OEU01 or OEU02 rows added before this point are dropped.
-                    ReDim debtBMKs(0)
+                    ' Any other code is added to debtBMKs under its own code when it is a Debt or
+                    ' Liquidity entry of the category.
                     Dim totDebt2 As Decimal = Nothing
-                    For LV1 = 0 To (catLevelBMKs.Length - 1)
+                    Dim LV1 As Integer = a
                         If PublicFunctions.GetMktClass(catLevelBMKs(LV1).MktName) = "Debt" Or PublicFunctions.GetMktClass(catLevelBMKs(LV1).MktName) = "Liquidity" Then
                             If debtBMKs(debtBMKs.GetUpperBound(0)).MktName = "" Then
                                 debtBMKs(debtBMKs.GetUpperBound(0)).MktName = catLevelBMKs(LV1).MktName
@@ -631,7 +629,6 @@ Public Class Morningstar
                                 totDebt2 += debtBMKs(debtBMKs.GetUpperBound(0)).MktWgh
                             End If
                         End If
-                    Next
 
 
             End Select
