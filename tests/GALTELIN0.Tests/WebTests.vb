@@ -329,4 +329,22 @@ Public Class WebTests
         f.RTG_ALLOCATION.AAA = 0.6 : f.RTG_ALLOCATION.AA = 0.38 : f.RTG_ALLOCATION.NR = 0.05
         Assert.Equal(0.02, WebFunctions.FixPercentValues(f).RTG_ALLOCATION.NR, 10)
     End Sub
+
+    <Fact>
+    Public Sub Fund_analysis_charts_the_areas_and_benchmarks_a_cash_fund_on_its_category()
+        Using New Culture()
+            TestData.UseTempDataFolder()
+            Using m As New Morningstar
+                m.txtISIN.Text = "LU0234567891" : m.txtCrncy.Text = "EUR"
+                Invoke(m, "BtnGetData_Click", Nothing, EventArgs.Empty)
+                Dim areas = m.GeoChart.Series("GeoAllocation").Points.ToDictionary(Function(p) p.AxisLabel, Function(p) Math.Round(p.YValues(0), 6))
+                Assert.Equal(New Dictionary(Of String, Double) From {{"Eurozona", 0.7}, {"Europa ex EUR", 0.18}, {"Regno Unito", 0.12}}, areas)
+
+                ' A money market fund: no equity, no bonds and no area weights; its category mixes cash and bonds.
+                m.txtISIN.Text = "LU0456789012"
+                Invoke(m, "BtnGetData_Click", Nothing, EventArgs.Empty)
+                Assert.Equal({"70,0% EUR Money Market", "20,0% Bond EUR - Global", "10,0% Bond EUR - Corporates"}, Enumerable.Range(0, m.iGridBenchmark.Rows.Count).Select(Function(r) m.iGridBenchmark.Cells(r, 0).Text & " " & m.iGridBenchmark.Cells(r, 1).Text))
+            End Using
+        End Using
+    End Sub
 End Class
