@@ -237,7 +237,7 @@ Partial Public Class Portfolio_analyser
         If My.Computer.FileSystem.FileExists(SavedName) = False Then
             Dim answer As DialogResult
             answer = MessageBox.Show("Si desidera cercare nel disco locale?", "File Default.fndb non trovato", MessageBoxButtons.YesNoCancel)
-            If answer = DialogResult.Yes Then OpenFileCldb.ShowDialog()
+            If answer = DialogResult.Yes AndAlso OpenFileCldb.ShowDialog() = DialogResult.OK Then SavedName = OpenFileCldb.FileName
             If answer = DialogResult.No Then
                 FileSaved.Close()
                 Exit Sub

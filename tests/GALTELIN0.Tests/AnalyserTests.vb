@@ -441,4 +441,25 @@ Public Class AnalyserTests
         f.Close()
     End Sub
 
+    <Fact>
+    Public Sub ReplicaBenchmark_NoDefaultFndb_IsSavedFromTheFilePickedOnDisk()
+        ' Default.fndb is missing; "search the local disk?" is answered Yes and another benchmark
+        ' file is picked: its definitions and the new one are written to FndbPath\FndbFile.
+        Dim f = Open()
+        f.lblFndIsin.Text = "LU0234567891" : f.lblFndName.Text = "Fund" : f.lblFndCrncy.Text = "EUR"
+        ClickAnswering(f, "btnAddMarket_Click")
+        With f.GrigliaBenchmark.Rows(0)
+            .Cells("Weight").Value = "100%" : .Cells("MktName").Value = "Equity EU - Large cap" : .Cells("MktCode").Value = "AzE04"
+        End With
+        File.Delete(Path.Combine(dir, "Default.fndb"))
+        Dim picked = Path.Combine(Directory.CreateDirectory(Path.Combine(dir, "other")).FullName, "Old.fndb")
+        File.WriteAllLines(picked, DataBaseFunctions.EncodeBenchmarkDefinition({New BenchMarksList With {.AssetID = "IE0345678912", .AssetName = "Other", .AssetCrncy = "USD", .CurrBenchCode = "AzU01", .CurrBenchWgh = 1, .CurrBenchNum = "1", .NumOfBenchs = "1"}}))
+        answerer.Stop()
+        Assert.Contains("File Default.fndb non trovato", ClickAnswering(f, "btnSaveFndBench_Click", picked))
+        answerer.Start()
+        Assert.Equal("AzE04", DataBaseFunctions.GetSavedBenchmarkFund("LU0234567891", "EUR", True)(0).CurrBenchCode)
+        Assert.Equal("AzU01", DataBaseFunctions.GetSavedBenchmarkFund("IE0345678912", "USD", True)(0).CurrBenchCode)
+        f.Close()
+    End Sub
+
 End Class
