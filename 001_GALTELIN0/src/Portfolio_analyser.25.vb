@@ -431,6 +431,8 @@ Partial Public Class Portfolio_analyser
 
     Private Sub btnAutoFndBench_Click(sender As System.Object, e As System.EventArgs) Handles btnAutoFndBench.Click
 
+        ' A click while a fetch is still running is ignored: that fetch fills the grid when it completes.
+        If BgWorker.IsBusy Then Exit Sub
         Dim Msg As String
 
         GrigliaBenchmark.Rows.Clear()
@@ -441,7 +443,6 @@ Partial Public Class Portfolio_analyser
         Msg = "RICHIESTA INIZIALIZZATA" & vbCr & "Per avviare l'analisi, chiudere questa" & vbCr & "finestra e attendere il risultato"
         MsgBox(Msg, MsgBoxStyle.OkOnly, "Analisi in corso")
 
-        ' RunWorkerAsync throws if the worker is still busy with an earlier request.
         BgWorker.RunWorkerAsync()
     End Sub
 

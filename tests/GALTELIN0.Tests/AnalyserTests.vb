@@ -462,4 +462,24 @@ Public Class AnalyserTests
         f.Close()
     End Sub
 
+    <Fact>
+    Public Sub AutoBenchmark_ClickedAgainWhileFetching_LetsTheRunningFetchFillTheGrid()
+        Dim f = Open()
+        f.lblFndIsin.Text = "IE0345678912" : f.lblFndCrncy.Text = "USD"
+        ' Runs after the form's own DoWork handler, so the worker stays busy until the gate opens.
+        Dim gate As New ManualResetEventSlim(False)
+        AddHandler f.BgWorker.DoWork, Sub() gate.Wait()
+        Try
+            ClickAnswering(f, "btnAutoFndBench_Click")
+            ClickAnswering(f, "btnAutoFndBench_Click")
+        Finally
+            gate.Set()
+        End Try
+        AnswerDialogs(Sub()
+                          Do While f.BgWorker.IsBusy : Application.DoEvents() : Loop
+                      End Sub)
+        Assert.True(f.GrigliaBenchmark.Rows.Count > 0)
+        f.Close()
+    End Sub
+
 End Class
