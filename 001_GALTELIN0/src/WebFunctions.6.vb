@@ -1250,7 +1250,7 @@ Partial Module WebFunctions
          End If
 
          'SICAV online wrong price?@@@@
-         If rin.PRICE_VAL = 0 Then
+         If IsPeltetec = False And rin.PRICE_VAL = 0 Then
             ur = GetFundUrl(isin, crncy)
             If ur <> "no data" Then
                Dim r2 As Fund

@@ -367,4 +367,16 @@ Public Class BuilderTests
         Assert.Equal(400.0, a.CLASS_ALLOCATION_AMT.BondAmt, 6)
         Assert.Equal(6.0, a.AVG_DUR, 6) ' the only bond fund's duration
     End Sub
+
+    <Fact>
+    Public Sub LookThroughByShortCodeKeepsTheGridCurrencyAndRaisesNoPriceError()
+        ' The look-through's call for codes under 12 characters (True), made directly as the fund
+        ' sites know only full ISINs: no price is read (the grid's last NAV stands), so none is
+        ' wrong, and the caller's currency stays, also beside a USD fund's pages.
+        For Each c In {("LU0123456789", "EUR"), ("IE0345678912", "EUR")}
+            Dim fund = WebFunctions.SicavOnlineFullInfo(c.Item1, c.Item2, True)
+            Assert.Equal({"EUR", ""}, {fund.CRNCY, fund.GenericError & ""})
+            Assert.Equal(0.0, fund.PRICE_VAL)
+        Next
+    End Sub
 End Class
