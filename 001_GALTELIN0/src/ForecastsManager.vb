@@ -496,10 +496,10 @@ Public Class ForecastsManager
         Dim findStartTo As String = "<td>"
         Dim EndLimit As String = "</table>"
         ' Maximum is the number of pairs in the grid. ProgressBar throws if Value leaves
-        ' 0..Maximum, so the starting Value of 1 needs at least one row, and matches counted below
-        ' must not exceed the row count.
+        ' 0..Maximum, so the starting Value of 1 is capped at Maximum for an empty grid, and matches
+        ' counted below must not exceed the row count.
         ProgressRho.Maximum = GridLocalMkts.Rows.Count
-        ProgressRho.Value = 1
+        ProgressRho.Value = Math.Min(1, ProgressRho.Maximum)
         ProgressRho.Visible = True
 
         Dim iPos As Integer = InStr(myHtmlString, myLimit)

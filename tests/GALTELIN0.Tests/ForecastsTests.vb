@@ -173,4 +173,31 @@ Public Class ForecastsTests
             Assert.Equal({1.0}, points(s.GeoChart))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Correlation_download_with_no_market_file_leaves_the_pair_grid_empty()
+        Dim dir = TestData.UseTempDataFolder()
+        Using fm = OpenManager()
+            File.Delete(Path.Combine(dir, "Markets.mkdb"))
+            Dim status = GALTELIN._0.My.MyProject.Forms.frmMain.Tools_Status
+            Dim before = status.Text
+            status.Text = "Connected"
+            ' The "file not found" question is closed, which answers Cancel: no pairs are built.
+            Dim t As New Windows.Forms.Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                       f.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            Try
+                Invoke(fm, "BtnRho_Click", Nothing, EventArgs.Empty)
+            Finally
+                t.Dispose()
+                status.Text = before
+            End Try
+            Assert.Equal(0, fm.GridLocalMkts.Rows.Count)
+            Assert.Equal("", fm.RhoLabel.Text)
+        End Using
+    End Sub
 End Class
