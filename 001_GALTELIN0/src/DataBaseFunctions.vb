@@ -1846,7 +1846,7 @@ Module DataBaseFunctions
 
         If FileName = "" Then
             PrefInstList(0).InstrName = "invalid .pref file"
-            Exit Function
+            Return PrefInstList
         End If
 
         If (GetRightTxt(FileName, Len(FileName) - 4) <> ".pref") Then FileName = FileName & ".pref"
@@ -1859,7 +1859,7 @@ Module DataBaseFunctions
         If Not FileIO.FileSystem.FileExists(FullFilePath) Then
             PrefInstList(0).InstrName = "invalid .pref file"
             MsgBox("unable to find " & FileName, vbCritical, "FILE NOT FOUND")
-            Exit Function
+            Return PrefInstList
         End If
 
         FileInstr = New StreamReader(FullFilePath)
