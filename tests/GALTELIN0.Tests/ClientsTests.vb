@@ -125,6 +125,11 @@ Public Class ClientsTests
     <Fact>
     Public Sub PreferredList_IsOpenedAndSavedUnderANewName()
         Dim dir = UseTempDataFolder()
+        ' The client database may live elsewhere: the lists are listed from DfltFolder, where they are saved.
+        Dim s = GetSavedUserSettings()
+        s.CldbPath = Path.Combine(dir, "elsewhere")
+        Directory.CreateDirectory(s.CldbPath)
+        AnswerDialogs(Sub() SaveUserSettings(s))
         ' A beta of 0 is kept through load and save.
         File.WriteAllText(Path.Combine(dir, "Preferred.pref"), File.ReadAllText(Path.Combine(dir, "Preferred.pref")).Replace("<Beta>1</>", "<Beta>0</>"))
         Dim isins = GetPrefInstrList("Preferred").Select(Function(p) p.InstrIsin).ToArray()
@@ -209,6 +214,15 @@ Public Class ClientsTests
         Dim none As New SuitabilityTest
         Assert.False(IsCRPsuitable("P6 - High risk", none))
         Assert.False(IsCRPsuitable("P7 - Very High risk", none))
+    End Sub
+
+    <Fact>
+    Public Sub GetPrefInstr_ReturnsTheInvalidMarker_ForAnEmptyOrMissingListName()
+        UseTempDataFolder()
+        Assert.Equal("invalid .pref file", GetPrefInstr("AzE04", "")(0).InstrName)
+        Dim missing As PrefInstr() = Nothing
+        Assert.Equal({"FILE NOT FOUND"}, AnswerDialogs(Sub() missing = GetPrefInstr("AzE04", "nosuchlist")))
+        Assert.Equal("invalid .pref file", missing(0).InstrName)
     End Sub
 
 End Class
