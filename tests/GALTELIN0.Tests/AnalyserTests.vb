@@ -300,7 +300,9 @@ Public Class AnalyserTests
         ClickAnswering(f, "btnAddMarket_Click")
         f.GrigliaBenchmark.SetCurCell(1, 2)
         Dim dup = Activator.CreateInstance(GetType(iGBeforeCommitEditEventArgs), BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {1, 2, "Equity EU - Large cap", "Equity EU - Large cap"}, Nothing)
+        answerer.Stop() ' else it may answer the message before AnswerDialogs sees it
         Assert.Contains("Aggiornamento non riuscito", AnswerDialogs(Sub() Invoke(f, "GrigliaBenchmark_BeforeCommitEdit", f.GrigliaBenchmark, dup)))
+        answerer.Start()
         f.Close()
     End Sub
 
