@@ -280,7 +280,8 @@ Partial Public Class Portfolio_analyser
         OriginalFile.Close()
         FileSaved.Close()
 
-        My.Computer.FileSystem.DeleteFile(SavedName)
+        ' A file picked elsewhere is only read: the result goes to FndbPath\FndbFile.
+        If SavedName = UserSettings.FndbPath & "\" & UserSettings.FndbFile Then My.Computer.FileSystem.DeleteFile(SavedName)
         ' RenameFile takes a bare file name, not a path, so the second argument is FndbFile alone
         ' and the file stays in FndbPath.
         My.Computer.FileSystem.RenameFile(UserSettings.FndbPath & "\" & UserSettings.FndbFile & "_temp", UserSettings.FndbFile)

@@ -461,6 +461,7 @@ Public Class AnalyserTests
         answerer.Start()
         Assert.Equal("AzE04", DataBaseFunctions.GetSavedBenchmarkFund("LU0234567891", "EUR", True)(0).CurrBenchCode)
         Assert.Equal("AzU01", DataBaseFunctions.GetSavedBenchmarkFund("IE0345678912", "USD", True)(0).CurrBenchCode)
+        Assert.True(File.Exists(picked))
         f.Close()
     End Sub
 
