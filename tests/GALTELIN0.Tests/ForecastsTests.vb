@@ -121,19 +121,10 @@ Public Class ForecastsTests
         File.Delete(Path.Combine(dir, "Correlations.rfct"))
         Using main As New frmMain
             ' Each "file not found" question is closed, which answers Cancel.
-            Dim t As New Windows.Forms.Timer With {.Interval = 200}
-            AddHandler t.Tick, Sub()
-                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
-                                       f.Close()
-                                   Next
-                               End Sub
-            t.Start()
-            Try
-                main.CheckRetVolUpdate()
-                main.CheckRhoUpdate()
-            Finally
-                t.Dispose()
-            End Try
+            CancellingDialogs(Sub()
+                                  main.CheckRetVolUpdate()
+                                  main.CheckRhoUpdate()
+                              End Sub)
             Assert.Equal({"Detected available Internet connection"}, main.GridAlerts.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)))
         End Using
     End Sub
@@ -183,21 +174,29 @@ Public Class ForecastsTests
             Dim before = status.Text
             status.Text = "Connected"
             ' The "file not found" question is closed, which answers Cancel: no pairs are built.
-            Dim t As New Windows.Forms.Timer With {.Interval = 200}
-            AddHandler t.Tick, Sub()
-                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
-                                       f.Close()
-                                   Next
-                               End Sub
-            t.Start()
             Try
-                Invoke(fm, "BtnRho_Click", Nothing, EventArgs.Empty)
+                CancellingDialogs(Sub() Invoke(fm, "BtnRho_Click", Nothing, EventArgs.Empty))
             Finally
-                t.Dispose()
                 status.Text = before
             End Try
             Assert.Equal(0, fm.GridLocalMkts.Rows.Count)
             Assert.Equal("", fm.RhoLabel.Text)
         End Using
+    End Sub
+
+    ''' <summary>Runs action while a timer closes every dialog it opens, which answers Cancel.</summary>
+    Private Shared Sub CancellingDialogs(action As Action)
+        Dim t As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                   f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Dispose()
+        End Try
     End Sub
 End Class
